@@ -1,0 +1,113 @@
+Partial Class MainForm
+    Inherits System.Windows.Forms.Form
+
+    Private Sub PreFilterCheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+        ScannerControl.PreFilterFiles = PreFilterCheckBox.Checked
+    End Sub
+
+    ''' <summary>
+    ''' The scanner gets the bar value plus one, e.g. 41 becomes 42. The label text, including
+    ''' BuildDriveList, is built on the calling thread and then posted with BeginInvoke, so the
+    ''' caller does not wait for the UI thread.
+    ''' </summary>
+    Private Sub ReportProgress(ByVal message As String)
+        ScannerControl.UpdateProgress(CLng(ScanProgressBar2.Value + 1))
+        ScannerControl.Speak(_errorText2 & EncodedStrings.DecodeString(-393507244) & message)
+        ProgressPercentLabel.BeginInvoke(SpeakCompletedHandler, New Object() {SpeechPrefix & EncodedStrings.DecodeString(-393479660) & BuildDriveList()})
+    End Sub
+
+    Private Sub ConserveMemoryCheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+        ScannerControl.ConserveMemory = ConserveMemoryCheckBox.Checked
+        ' "And" does not short-circuit, so avq() is called even when the box is unchecked.
+        ' Unchecking raises CheckedChanged again, and if this handler is attached that pass writes
+        ' False to ConserveMemory.
+        If CInt(AppContext.awj().avq()) < 2 And ConserveMemoryCheckBox.Checked Then
+            MainErrorProvider.SetError(ConserveMemoryCheckBox, ScanModeWarning)
+            ConserveMemoryCheckBox.Checked = False
+        End If
+    End Sub
+
+    ''' <summary>
+    ''' Needs a selected item, because SelectedItems(0) is read outside OpenReportFile's Try.
+    ''' </summary>
+    Private Sub OnReportItemActivated(ByVal sender As Object, ByVal e As System.EventArgs)
+        OpenReportFile(ReportFilesListView.SelectedItems(0).Text)
+    End Sub
+
+    Private Sub OpenReportFile(ByVal itemText As String)
+        Dim parts As String()
+        Dim fileName As String
+        Dim i As Integer
+        Try
+            ' The first space-separated token is dropped and the rest are rejoined, e.g. "a b c"
+            ' keeps "b" and "c". Empty text leaves fileName empty.
+            parts = itemText.Split(New Char() {" "c})
+            fileName = String.Empty
+            For i = 1 To parts.Length - 1
+                If Not String.IsNullOrEmpty(fileName) Then
+                    fileName = fileName & EncodedStrings.DecodeString(-393538606) & parts(i)
+                Else
+                    fileName = parts(i)
+                End If
+            Next
+            Process.Start(EncodedStrings.DecodeString(-393539014) & fileName & EncodedStrings.DecodeString(-393504393))
+        Catch ex As Exception
+            AppContext.awj().dl(ex, EncodedStrings.DecodeString(-393505632), EventLogEntryType.Information, EncodedStrings.DecodeString(-393505657))
+        End Try
+    End Sub
+
+    Private Sub OnReportItemClicked(ByVal sender As Object, ByVal e As System.EventArgs)
+        OpenReportFile(ResultsListView.SelectedItems(0).Text)
+    End Sub
+
+    Private Sub OnFormShown(ByVal state As Object)
+        LoadSettings()
+    End Sub
+
+    Friend NotInheritable Class UpdateChecker
+        Public Updater As BELRITEC.AppUpdater.AppUpdater
+
+        ''' <summary>
+        ''' Updater must be assigned before this is called.
+        ''' </summary>
+        Public Sub RunUpdateCheck()
+            Updater.CheckForUpdates()
+        End Sub
+    End Class
+
+    Public Delegate Sub RefreshHandler()
+    Private Delegate Sub DragDropCallback()
+    Private Delegate Sub InitializeCallback(ByVal text As String, ByVal flag As Boolean)
+    Private Delegate Sub DragDropNotifier(ByVal text As String)
+    Private Delegate Sub ErrorHandler(ByVal text As String)
+    Public Delegate Sub ClosedHandler()
+    Private Delegate Sub DefinitionDownloader()
+    Private Delegate Sub EnabledHandler(ByVal enabled As Boolean)
+    Private Delegate Sub FileFoundHandler(ByVal text As String)
+    Private Delegate Sub CancelHandler()
+    Private Delegate Sub LicenseValidator()
+    Public Delegate Sub UpdateHandler()
+    Public Delegate Sub CompletedHandler()
+    Private Delegate Sub ExportCallback()
+    Private Delegate Sub ImportCallback()
+    Private Delegate Sub LoadHandler()
+    Private Delegate Sub FileCleaner()
+    Private Delegate Sub DisconnectCallback(ByVal text As String)
+    Private Delegate Sub ConnectCallback(ByVal text As String)
+    Private Delegate Sub NameHandler(ByVal text As String)
+    Private Delegate Sub ErrorCallback(ByVal text As String)
+    Private Delegate Sub RefreshDelegate()
+    Public Delegate Sub AfterDeleteDelegate()
+    Public Delegate Sub EmptyListDelegate()
+    Private Delegate Sub EventLogger(ByVal text As String)
+    Private Delegate Sub ConfigStore(ByVal text As String)
+    Public Delegate Sub PauseCallback()
+    Public Delegate Sub ExitHandler()
+    Private Delegate Sub ClearHandler()
+    Private Delegate Sub ClickOnceChecker()
+    Private Delegate Sub ApplyHandler()
+    Private Delegate Sub ProgressHandler(ByVal value As Integer)
+    Private Delegate Sub IndexHandler(ByVal index As Integer)
+    Private Delegate Sub DetailHandler(ByVal text As String)
+    Private Delegate Sub AlertDispatcher()
+End Class

@@ -1,0 +1,129 @@
+Imports BELRITECPCMed
+Imports System.Text
+
+Partial Friend NotInheritable Class MainForm
+    Inherits Form
+
+#Region "Member Variables"
+
+    Private _activeScanPath As String = String.Empty
+    Private _appHelper As New Helper
+    Private LogPrefix As String = AppDomain.CurrentDomain.BaseDirectory.ToString() + EncodedStrings.DecodeString(-393505350)
+    ''' <summary>
+    ''' WithEvents wires any Handles seScheduleTimer methods to this instance. Assigning a new timer
+    ''' to the field moves those handlers to it.
+    ''' </summary>
+    Friend WithEvents seScheduleTimer As New Schedule.ScheduleTimer
+    ''' <summary>
+    ''' Every resource text is looked up once, while the form is being constructed. So AppContext
+    ''' must be usable before any MainForm is created, and a language change only shows in a new
+    ''' form.
+    ''' </summary>
+    Private _scanPrefix As String = AppContext.GetInstance().GetResourceManager().GetString(EncodedStrings.DecodeString(-393508443))
+    Private _headerText As String = AppContext.GetInstance().GetResourceManager().GetString(EncodedStrings.DecodeString(-393508462))
+    Private ElapsedPrefix As String = AppContext.GetInstance().GetResourceManager().GetString(EncodedStrings.DecodeString(-393508480))
+    Private _mainUpdateText As String = AppContext.GetInstance().GetResourceManager().GetString(EncodedStrings.DecodeString(-393508495))
+    Private _bytecodeUpdateText As String = AppContext.GetInstance().GetResourceManager().GetString(EncodedStrings.DecodeString(-393508497))
+    Private SpeechPrefix As String = AppContext.GetInstance().GetResourceManager().GetString(EncodedStrings.DecodeString(-393508516))
+    Private _activeThreatText As String = AppContext.GetInstance().GetResourceManager().GetString(EncodedStrings.DecodeString(-393508531))
+    Private _detectedFileText As String = AppContext.GetInstance().GetResourceManager().GetString(EncodedStrings.DecodeString(-393508569))
+    Private _errorText As String = AppContext.GetInstance().GetResourceManager().GetString(EncodedStrings.DecodeString(-393508588))
+    Private _confirmText As String = AppContext.GetInstance().GetResourceManager().GetString(EncodedStrings.DecodeString(-393508604))
+    Private _cancelText As String = AppContext.GetInstance().GetResourceManager().GetString(EncodedStrings.DecodeString(-393508107))
+    Private _busyButtonText As String = AppContext.GetInstance().GetResourceManager().GetString(EncodedStrings.DecodeString(-393508103))
+    Private _retryText As String = AppContext.GetInstance().GetResourceManager().GetString(EncodedStrings.DecodeString(-393508497))
+    Private _dialogText As String = AppContext.GetInstance().GetResourceManager().GetString(EncodedStrings.DecodeString(-393510054))
+    Private _counterPrefix As String = AppContext.GetInstance().GetResourceManager().GetString(EncodedStrings.DecodeString(-393508116))
+    Private _driveText As String = AppContext.GetInstance().GetResourceManager().GetString(EncodedStrings.DecodeString(-393508136))
+    Private _baseTitle As String = AppContext.GetInstance().GetResourceManager().GetString(EncodedStrings.DecodeString(-393509581))
+    Private _detailText As String = AppContext.GetInstance().GetResourceManager().GetString(EncodedStrings.DecodeString(-393508170))
+    Private _logBuilder As New StringBuilder
+    ''' <summary>
+    ''' Field initializers run in declaration order, so _logBuilder must stay declared above this
+    ''' line. The builder still holds this formatted text afterwards, so anything appended to it
+    ''' later follows it.
+    ''' </summary>
+    Private ScanModeWarning As String = _logBuilder.AppendFormat(AppContext.GetInstance().GetResourceManager().GetString(EncodedStrings.DecodeString(-393508180)), AppContext.GetInstance().GetProductName()).ToString()
+    Private _errorText2 As String = AppContext.GetInstance().GetResourceManager().GetString(EncodedStrings.DecodeString(-393508234))
+    Private _rowLimit As Integer = 25
+    Private _isBusy As Boolean = False
+    Private _pendingItems As New List(Of DriveScanForm)
+    Private _isClosing As Boolean = False
+    Private _scanLock As Object = New Object
+    Private _hideLock As Object = New Object
+    Private SpeakPending As Boolean = False
+    Private _stateSync As Object = New Object
+    ''' <summary>
+    ''' Each callback delegate is created once per form and bound to this instance. Background work
+    ''' can then hand it back to the window without building a new delegate per call.
+    ''' </summary>
+    Private _dragDropHandler As New DragDropCallback(AddressOf OnDragEnterHandled)
+    Private _initializeHandler As New InitializeCallback(AddressOf InitProgress)
+    Private StatusUpdater As New ErrorHandler(AddressOf SpeakFileScanned)
+    Private SpeakCompletedHandler As New DragDropNotifier(AddressOf SetStatusText)
+    Private _definitionDownloader As New DefinitionDownloader(AddressOf AnnounceScanStatus)
+    Private PictureStateCallback As New EnabledHandler(AddressOf OnSessionEnding)
+    Private _ipDisplayCallback As New FileFoundHandler(AddressOf SetStatusText2)
+    Private _reloadCallback As New CancelHandler(AddressOf SetTitleWithVersion)
+    Private _licenseValidator As New LicenseValidator(AddressOf LoadLogoImage)
+    Private _printHandler As New CompletedHandler(AddressOf ShowUpdateStatus)
+    Private _exportHandler As New ExportCallback(AddressOf ShowDownloadStatus)
+    Private _importHandler As New ImportCallback(AddressOf ShowWebUpdateStatus)
+    Private _processInspector As New LoadHandler(AddressOf ShowWebDownloadStatus)
+    Private _fileCleaner As New FileCleaner(AddressOf ReportProgress)
+    Private _progressState As Object = New Object
+    Private _connectHandler As New ConnectCallback(AddressOf PlayEndSound)
+    Private _disconnectHandler As New DisconnectCallback(AddressOf PlayErrorSound)
+    Private _networkMonitor As New NameHandler(AddressOf MarkSpeakPending)
+    Private MessageAppender As New ErrorCallback(AddressOf ReportStarted)
+    Private _refreshDelegate As New RefreshDelegate(AddressOf runAllDatabaseUpdates)
+    Private _afterDeleteDelegate As New AfterDeleteDelegate(AddressOf updateStatusLabels)
+    Private _emptyListDelegate As New EmptyListDelegate(AddressOf hideStatusPanel)
+    Private _listLock As Object = New Object
+    Private _configStore As New ConfigStore(AddressOf ShowScanSummary)
+    Private _detailTextCallback As New EventLogger(AddressOf CheckLicenseAndClean)
+    Private _pauseHandler As New PauseCallback(AddressOf PauseScan)
+    Private _fileFilter As New ExitHandler(AddressOf ExitApplication)
+    Private _closeHandler As New ClearHandler(AddressOf ClearResults)
+    Private _clickOnceChecker As New ClickOnceChecker(AddressOf CheckClickOnceUpdate)
+    Private _definitionCache As New ApplyHandler(AddressOf ApplySettings)
+    Private _definitionVersion As String = EncodedStrings.DecodeString(-393508247)
+    Private _engineVersion As String = EncodedStrings.DecodeString(-393508297)
+    Private _deleteLock As Object = New Object
+    Private _scanResult As New IndexHandler(AddressOf ShowScanStatus)
+    Private ProgressCallback As New ProgressHandler(AddressOf UpdateProgressBar)
+    Private StatusCallback As New DetailHandler(AddressOf SetStatusLabel)
+    Private RefreshCallback As New AlertDispatcher(AddressOf UpdateTrayText)
+    Private HelpUrl As String = EncodedStrings.DecodeString(-393507853)
+
+#End Region
+
+#Region "Constructor"
+
+    ''' <summary>
+    ''' Field initializers have already run when this body starts, so InitializeComponent can use
+    ''' the texts, delegates and timer above.
+    ''' </summary>
+    Public Sub New()
+        InitializeComponent()
+    End Sub
+
+#End Region
+
+#Region "Methods"
+
+    <System.Diagnostics.DebuggerNonUserCode()> _
+    Protected Overloads Overrides Sub Dispose(ByVal disposing As Boolean)
+        ' Only an explicit Dispose releases the container. The finalizer path passes disposing as
+        ' False and skips it, and the Nothing check covers a form that never assigned a container.
+        If disposing AndAlso (_components IsNot Nothing) Then
+            _components.Dispose()
+        End If
+        ' The base form is disposed last, after the components it may still reference, and this
+        ' runs even when the container was skipped.
+        MyBase.Dispose(disposing)
+    End Sub
+
+#End Region
+
+End Class

@@ -1,0 +1,442 @@
+Imports BELRITECPCMed
+Imports System.IO
+Imports System.Management
+Imports Microsoft.Win32
+Imports System.DirectoryServices.AccountManagement
+Imports System.Deployment.Application
+Imports System.Deployment.Application.ApplicationDeployment
+Imports System.EnterpriseServices
+Imports System.Media
+
+Partial Friend NotInheritable Class MainForm
+    Inherits Form
+
+    Public Sub SaveLog()
+        Try
+            ' Now.ToString follows the current culture; "/" and ":" cannot appear in a file name,
+            ' so they become "-", and "." is dropped. For example, a time of 10:05:09 gives
+            ' "10-05-09". Other culture separators are left as they are.
+            LogFileName = LogPrefix & "\History - " & Now.ToString.Replace("/", "-").Replace(":", "-").Replace(".", "") & ".xml"
+            _appHelper.saveListViewData(Me.ResultsListView, LogFileName)
+        Catch ex As Exception
+            ' A failed save is only logged, so the caller cannot tell whether the history file was
+            ' written.
+            AppContext.Instance.LogEvent(ex, EncodedStrings.DecodeString(-393505632), EventLogEntryType.Information, EncodedStrings.DecodeString(-393505657))
+        End Try
+    End Sub
+
+    Public Sub PlayScanLoop()
+        ' SoundPlayer plays through a single system channel, so starting any other sound stops
+        ' this loop.
+        Dim loopSound As New SoundPlayer(SoundResources.HiBackgroundLoop)
+        loopSound.PlayLooping()
+    End Sub
+
+    Public Sub PlayStartSound()
+        Dim loopSound As New SoundPlayer(SoundResources.SurvivorVersion2)
+        loopSound.Play()
+    End Sub
+
+    Public Sub PlayEndSound()
+        Dim loopSound As New SoundPlayer(SoundResources.MurdergassBySombre)
+        loopSound.Play()
+    End Sub
+
+    Public Sub PlayErrorSound()
+        Dim loopSound As New SoundPlayer(SoundResources.RiverFlowsInYou)
+        loopSound.Play()
+    End Sub
+
+    ''' <summary>
+    ''' This flag is read by SpeakFileScanned so the drive list is announced once and then cleared.
+    ''' </summary>
+    Private Sub MarkSpeakPending()
+        SpeakPending = True
+    End Sub
+
+    Private Sub ReportStarted()
+        shc.NewMessage("Real Time Enabled " & Now.ToString("ddd, dd MMM yyyy", Globalization.CultureInfo.CreateSpecificCulture("en-US")))
+        Application.DoEvents()
+    End Sub
+
+    Private Sub ReportFinished()
+        shc.NewMessage("Real Time Disabled " & Now.ToString("ddd, dd MMM yyyy", Globalization.CultureInfo.CreateSpecificCulture("en-US")))
+        Application.DoEvents()
+    End Sub
+
+    Private Sub BeginStatusUpdate(ByVal file As String)
+        StatusUpdater.BeginInvoke(file, Nothing, Nothing)
+    End Sub
+
+    Private Sub SpeakFileScanned(ByVal file As String)
+
+        Dim DrivesBeingScanned As String
+
+        ' In quick scan mode every file is announced. In other modes only the drive list is
+        ' spoken, and only once for each MarkSpeakPending call.
+        If shc.OnDemandScanMode = OnDemandScanModeType.QuickScan Then
+
+            ' BeginInvoke queues the label update on the UI thread and does not wait for it.
+            ProgressPercentLabel.BeginInvoke(SpeakCompletedHandler, SpeechPrefix & " " & file)
+            shc.OnDemandScanMode = OnDemandScanModeType.QuickScan
+            shc.Speak(SpeechPrefix & " " & file)
+        Else
+            If SpeakPending Then
+                DrivesBeingScanned = BuildDriveList()
+                ProgressPercentLabel.BeginInvoke(SpeakCompletedHandler, SpeechPrefix & " " & DrivesBeingScanned)
+                shc.Speak(SpeechPrefix & " " & DrivesBeingScanned)
+                SpeakPending = False
+            End If
+
+        End If
+
+        shc.UpdateProgress(ScanProgressBar2.Value + 1)
+        Application.DoEvents()
+
+    End Sub
+
+    ''' <summary>
+    ''' This joins the drives with " and ": {"C:\", "D:\"} gives "C:\ and D:\". An empty list gives
+    ''' an empty string.
+    ''' </summary>
+    Private Function BuildDriveList() As String
+        Dim value As String = String.Empty
+        Dim prependcomma As Boolean = False
+        For Each d As String In shc.OnDemandDrivesBeingScannedList
+            If prependcomma Then
+                value &= " and " & d
+            Else
+                value &= d
+            End If
+            prependcomma = True
+        Next
+        Return value
+    End Function
+
+    Private Sub SetStatusText(ByVal filename As String)
+        ' The lock only serialises writers that also lock the label.
+        SyncLock ProgressPercentLabel
+            ProgressPercentLabel.Text = filename
+        End SyncLock
+    End Sub
+
+    Private Sub OnFolderChanged(ByRef s As Object, ByRef e As System.IO.FileSystemEventArgs)
+    End Sub
+
+    Private Sub ShowScanSummary()
+        GetListView35.Items.Clear()
+        LogTextBox.Text = String.Empty
+        shc.scan()
+        Me.InfoLabelFive.Text = "Scan Duration: " & shc.Duration.ToString()
+        Me.InfoLabelFive.Text = ElapsedPrefix & " " & shc.Duration.ToString()
+        RefreshProcessList()
+        ' Errors collected during the scan are logged after the summary and process list are
+        ' refreshed.
+        For Each ex As Exception In shc.Exceptions
+            AppContext.Instance.LogEvent(ex.ToString, EncodedStrings.DecodeString(-393505632), EventLogEntryType.Information, EncodedStrings.DecodeString(-393505657))
+        Next
+    End Sub
+
+    Private Sub OnFileDropped(ByVal sender As System.Object, ByVal e As System.Windows.Forms.DragEventArgs)
+        shc.ScanDataObject(e.Data)
+    End Sub
+
+    Private Sub OnFileDragEnter(ByVal sender As System.Object, ByVal e As System.Windows.Forms.DragEventArgs)
+        ' Any drag is accepted as a move, and the whole data object is handed to the scanner on
+        ' drop.
+        e.Effect = DragDropEffects.Move
+    End Sub
+
+    Public Sub AppendMessage(ByVal message As String)
+        ' The new message is put in front of the existing text, so the newest entry is on top.
+        LogTextBox.BeginInvoke(MessageAppender, message & EncodedStrings.DecodeString(-393508916) & LogTextBox.Text)
+        AppContext.Instance.DoEvents()
+    End Sub
+
+    ''' <summary>
+    ''' Min is not used and the bar always starts at 1. Max must be at least 1, or setting Value to
+    ''' 1 throws; a Max above Integer.MaxValue makes CInt throw.
+    ''' </summary>
+    Public Sub InitProgress(ByVal Min As Long, ByVal Max As Long)
+        ScanProgressBar2.Minimum = 1
+        ScanProgressBar2.Maximum = CInt(Max)
+        ScanProgressBar2.Step = 1
+        ScanProgressBar2.Value = 1
+        Me.Refresh()
+    End Sub
+
+    Public Sub StepProgress(ByVal Value As Long)
+        ' A value of zero or less advances by Step (1), and PerformStep stops at Maximum. A value
+        ' above Maximum is clamped: Maximum 200 and Value 250 show 200.
+        If Value <= 0 Then
+
+            ScanProgressBar2.PerformStep()
+        ElseIf Value <= ScanProgressBar2.Maximum Then
+            ScanProgressBar2.Value = CInt(Value)
+        Else
+
+            ScanProgressBar2.Value = ScanProgressBar2.Maximum
+        End If
+
+        Me.Refresh()
+    End Sub
+
+
+    Public Sub RefreshProcessListAsync()
+        ' The delegate runs RefreshProcessList on a thread-pool thread, and the caller does not
+        ' wait for it.
+        Dim TaskDelegate As New ClosedHandler(AddressOf RefreshProcessList)
+        TaskDelegate.BeginInvoke(Nothing, Nothing)
+
+    End Sub
+
+    Public Sub RefreshProcessList()
+
+        GetListView35.Items.Clear()
+        Dim TheProcessList() As Process
+        TheProcessList = Process.GetProcesses
+        Dim a_item As ListViewItem
+        For Each TheProcess As Process In TheProcessList
+            a_item = GetListView35.Items.Add(TheProcess.ProcessName)
+            ' Tag keeps the Process object so later handlers can act on the listed process. The
+            ' sub-items must stay in the same order as the list's columns.
+            a_item.Tag = TheProcess
+            a_item.SubItems.Add(CStr(TheProcess.Id))
+            a_item.SubItems.Add(TheProcess.VirtualMemorySize64.ToString)
+            a_item.SubItems.Add(CStr(TheProcess.NonpagedSystemMemorySize64))
+            a_item.SubItems.Add(CStr(TheProcess.PagedMemorySize64))
+            a_item.SubItems.Add(CStr(TheProcess.PagedSystemMemorySize64))
+            a_item.SubItems.Add(CStr(TheProcess.PeakPagedMemorySize64))
+            a_item.SubItems.Add(CStr(TheProcess.PeakVirtualMemorySize64))
+            a_item.SubItems.Add(CStr(TheProcess.PeakWorkingSet64))
+            a_item.SubItems.Add(CStr(TheProcess.PrivateMemorySize64))
+            a_item.SubItems.Add(CStr(TheProcess.WorkingSet64))
+            ' Pumping messages for each process keeps the window responsive while a long list
+            ' fills.
+            AppContext.Instance.DoEvents()
+
+        Next TheProcess
+
+    End Sub
+
+    Private Sub OnTimerTick(ByVal sender As System.Object, ByVal e As System.EventArgs)
+        CheckLicenseAndClean()
+    End Sub
+
+    Private Sub CheckLicenseAndClean()
+
+        ' "And" does not short-circuit, so both the key check and the trial check always run.
+        ' Cleaning goes ahead if either one passes; otherwise the user is sent to FourthTabPage.
+        If (AppContext.Instance.IsKeyValid(AppSettings.Instance.RegCode) = False) And (AppContext.Instance.IsTrialValid = False) Then
+            tcMainTabs.SelectedTab = FourthTabPage
+            Exit Sub
+        End If
+        shc.Clean()
+        RefreshProcessList()
+
+    End Sub
+
+    Private Overloads Sub OnFormClosing(ByVal sender As System.Object, ByVal e As System.Windows.Forms.FormClosingEventArgs)
+        Try
+
+
+            ' Any close the user did not start is cancelled. This includes the close raised by
+            ' Application.Exit in OnSessionEnding, whose reason is ApplicationExitCall.
+            If Not e.CloseReason = CloseReason.UserClosing Then
+                e.Cancel = True
+                Exit Sub
+            End If
+
+            tmrInactivity.Stop()
+            tmrSchedule = Nothing
+            ' The window is hidden first so it disappears while the scanner shuts down.
+            Hide()
+            AppContext.Instance.StatusMessage = "Closing Form"
+            shc.ShutDown()
+
+        Catch ex As Exception
+            AppContext.Instance.LogEvent(ex.Message, EncodedStrings.DecodeString(-393505632), EventLogEntryType.Information, EncodedStrings.DecodeString(-393505657))
+        Finally
+            Try
+                If shc IsNot Nothing Then
+                    shc.ShutDown()
+                End If
+            Catch ex As Exception
+                AppContext.Instance.LogEvent(ex.Message, EncodedStrings.DecodeString(-393505632), EventLogEntryType.Information, EncodedStrings.DecodeString(-393505657))
+            End Try
+        End Try
+    End Sub
+
+    Public Sub OnSessionEnding(ByVal sender As Object, ByVal e As Microsoft.Win32.SessionEndingEventArgs)
+        Application.Exit()
+    End Sub
+
+    Private Sub OnFormLoad(ByVal sender As System.Object, ByVal e As System.EventArgs)
+        CheckForIllegalCrossThreadCalls = False
+        RunStartupSequence()
+
+    End Sub
+
+    Private Sub LoadSettings()
+        Try
+            LicenseValidator.TraceLog.LogMessage(("LoadMainAfterWizardIfReqired"))
+            GetTextBox20.Text = shc.QuarantineFolder
+            txtExclude.Text = shc.ExcludeFileFilter
+
+            TrayIcon.ShowBalloonTip(10, String.Empty, Application.ProductName.ToString() & vbCrLf & AppContext.Instance.GetVersionInfo() & EncodedStrings.DecodeString(-393479205), ToolTipIcon.None)
+            ScanThread = New Threading.Thread(AddressOf PlayEndSound)
+            ScanThread.Start()
+            txtExclude.Text = shc.ExcludeFileFilter
+
+            ' The bar is filled inversely to ScanJuice: Maximum 100 and ScanJuice 30 show 70. A
+            ' result outside the bar's range throws, and the outer Catch then skips the rest of
+            ' this block.
+            pbarFixer.Value = pbarFixer.Maximum - shc.ScanJuice
+            nudLimitCPU.Maximum = shc.DriveScanJuiceMin
+            ' With DriveScanJuiceMin 50 and DriveScanJuice 20, the control shows 30. A value
+            ' outside the control's Minimum to Maximum range throws.
+            nudLimitCPU.Value = shc.DriveScanJuiceMin - shc.DriveScanJuice
+            Try
+                chkQuarantineInfectedFile.Checked = AppSettings.Instance.QuarantineInfectedFile
+            Catch ex As Exception
+                AppContext.Instance.LogEvent(ex.Message, EncodedStrings.DecodeString(-393505632), EventLogEntryType.Information, EncodedStrings.DecodeString(-393505657))
+            End Try
+
+
+        Catch ex As Exception
+
+            AppContext.Instance.LogEvent(ex.Message, EncodedStrings.DecodeString(-393505632), EventLogEntryType.Information, EncodedStrings.DecodeString(-393505657))
+
+        End Try
+        Try
+            ' A value of -1 means "download continuously", so the attempt count comes from shc
+            ' instead.
+            If AppSettings.Instance.DownloadAttempts = -1 Then
+                chkCheckandDownloadContinuously.Checked = True
+                nudAttemptDownloads.Value = shc.DownloadAttempts
+            Else
+                nudAttemptDownloads.Value = AppSettings.Instance.DownloadAttempts
+            End If
+
+        Catch ex As Exception
+            AppContext.Instance.LogEvent(ex.Message, EncodedStrings.DecodeString(-393505632), EventLogEntryType.Information, EncodedStrings.DecodeString(-393505657))
+        End Try
+
+        Try
+            ' Each setting is loaded in its own Try so one failure does not stop the remaining
+            ' controls from loading.
+            chkRetryDownloadOnFailure.Checked = AppSettings.Instance.ReAttemptDefDownloadOnFailure
+        Catch ex As Exception
+            AppContext.Instance.LogEvent(ex.Message, EncodedStrings.DecodeString(-393505632), EventLogEntryType.Information, EncodedStrings.DecodeString(-393505657))
+        End Try
+
+
+        Try
+            chkLegacyDefinitionUpdate.Checked = AppSettings.Instance.VerifyDefinitionsOnDownload
+        Catch ex As Exception
+
+            AppContext.Instance.LogEvent(ex.Message, EncodedStrings.DecodeString(-393505632), EventLogEntryType.Information, EncodedStrings.DecodeString(-393505657))
+        End Try
+
+
+        Try
+            chkOnlyScanUnsignedFiles.Checked = shc.OnlyScanUnsignedFiles
+        Catch ex As Exception
+
+            AppContext.Instance.LogEvent(ex, EncodedStrings.DecodeString(-393505632), EventLogEntryType.Information, EncodedStrings.DecodeString(-393505657))
+        End Try
+
+        Try
+            chkPrioritiseOnAccess.Checked = shc.PrioritiseOnAccess
+        Catch ex As Exception
+
+            AppContext.Instance.LogEvent(ex, EncodedStrings.DecodeString(-393505632), EventLogEntryType.Information, EncodedStrings.DecodeString(-393505657))
+        End Try
+
+        Try
+            chkEnableVoice.Checked = shc.EnableSpeech
+        Catch ex As Exception
+            AppContext.Instance.LogEvent(ex.Message, EncodedStrings.DecodeString(-393505632), EventLogEntryType.Information, EncodedStrings.DecodeString(-393505657))
+        End Try
+
+        Try
+            chkDirectInjection.Checked = shc.DirectInjection
+        Catch ex As Exception
+
+            AppContext.Instance.LogEvent(ex, EncodedStrings.DecodeString(-393505632), EventLogEntryType.Information, EncodedStrings.DecodeString(-393505657))
+        End Try
+
+        Try
+            chkFastScan.Checked = shc.FastScan
+        Catch ex As Exception
+
+            AppContext.Instance.LogEvent(ex, EncodedStrings.DecodeString(-393505632), EventLogEntryType.Information, EncodedStrings.DecodeString(-393505657))
+        End Try
+
+        Try
+            chkEnableProcessMon.Checked = shc.EnableProcessMonitoring
+        Catch ex As Exception
+
+            AppContext.Instance.LogEvent(ex, EncodedStrings.DecodeString(-393505632), EventLogEntryType.Information, EncodedStrings.DecodeString(-393505657))
+        End Try
+
+        Try
+            ' This runs after the AppSettings value set above, so shc.QuarantineInfection decides
+            ' the final state of the box.
+            chkQuarantineInfectedFile.Checked = shc.QuarantineInfection
+        Catch ex As Exception
+
+            AppContext.Instance.LogEvent(ex, EncodedStrings.DecodeString(-393505632), EventLogEntryType.Information, EncodedStrings.DecodeString(-393505657))
+        End Try
+
+        Try
+
+            ' There is no Case Else, so any other mode leaves all three default boxes unchanged.
+            Select Case AppSettings.Instance.OnDemandScanMode
+                Case OnDemandScanModeType.QuickScan
+                    chkQuickScanDefault.Checked = True
+                Case OnDemandScanModeType.CustomScan
+                    chkCustomScanDefault.Checked = True
+                Case OnDemandScanModeType.CompleteScan
+                    chkCompleteScanDefault.Checked = True
+            End Select
+        Catch ex As Exception
+
+            AppContext.Instance.LogEvent(ex, EncodedStrings.DecodeString(-393505632), EventLogEntryType.Information, EncodedStrings.DecodeString(-393505657))
+        End Try
+
+
+        Try
+            chkDefaultConserveMemory.Checked = shc.ConserveMemory
+        Catch ex As Exception
+
+            AppContext.Instance.LogEvent(ex, EncodedStrings.DecodeString(-393505632), EventLogEntryType.Information, EncodedStrings.DecodeString(-393505657))
+        End Try
+
+
+        Try
+            chkPreFilterFiles.Checked = shc.PreFilterFiles
+        Catch ex As Exception
+
+            AppContext.Instance.LogEvent(ex, EncodedStrings.DecodeString(-393505632), EventLogEntryType.Information, EncodedStrings.DecodeString(-393505657))
+        End Try
+        ' Removing a page that is not in the collection has no effect, so only one of the two
+        ' tpDiagnostics removals matters.
+        tcMainTabs.TabPages.Remove(tpVersion)
+        tcMainTabs.TabPages.Remove(tpDiagnostics)
+        tcSettingsTabs.TabPages.Remove(tpDiagnostics)
+        ' The log tab is shown only to administrators.
+        If IsAdministrator() = False Then
+            tcMainTabs.TabPages.Remove(LogTabPage)
+        End If
+        tpVersionNumber.Text = CStr(AppSettings.Instance.DefinitionUpdates)
+        GetComboBox25.Text = AppSettings.Instance.CompleteSystemScanPeriod
+        GetComboBox24.Text = AppSettings.Instance.CompleteSystemScanTime
+        ' A date outside the picker's MinDate to MaxDate range throws, and no Try here catches it.
+        GetDateTimePicker28.Value = AppSettings.Instance.CompleteSystemScanStartingFrom
+
+        LicenseValidator.TraceLog.LogMessage(("LoadMainAfterWizardIfReqired done"))
+
+    End Sub
+
+End Class

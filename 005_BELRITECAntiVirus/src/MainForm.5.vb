@@ -1,0 +1,479 @@
+Imports System.Globalization
+Imports System.IO
+Imports System.Net
+Imports System.Reflection
+Imports System.Resources
+Imports System.Threading
+Imports Microsoft.Win32
+Imports BELRITECPCMed
+
+Partial Friend NotInheritable Class MainForm
+    Inherits Form
+
+#Region "Constants"
+
+#End Region
+
+#Region "Private Subs"
+
+    ''' <summary>
+    ''' Each step has its own Try so a failure in one step is logged and the rest of startup still
+    ''' runs. The outer Try only catches what escapes those inner blocks.
+    ''' </summary>
+    Private Sub RunStartupSequence()
+        Try
+            Global.LicenseValidator.TraceLog.Write("Starting Main_From_Load")
+        Catch ex As Exception
+            AppContext.GetCurrent().WriteEntry(ex, "", EventLogEntryType.Information, "")
+        End Try
+
+        Try
+            AddHandler SystemEvents.SessionEnding, AddressOf OnSessionEnding
+            If (Not Helper.InternetConnectionExists()) Then
+                Me.AppUpdater.Poller.Stop()
+            End If
+            ' Or and And here do not short-circuit, so all three AppContext calls always run. The
+            ' updater is shut down only when the licence status is non-zero and the client is
+            ' offline or a client install. Status 0 keeps the updater and enables ThirdLinkLabel.
+            If (Not AppContext.GetCurrent().GetClientIsOnline() _
+                Or AppContext.GetCurrent().GetIsClientInstall()) _
+                And Not AppContext.GetCurrent().CurrentLicenseStatus() = 0 Then
+                Me.AppUpdater.Downloader.Stop()
+                Me.AppUpdater.Downloader.UpdateRetryAttempts = 0
+                Me.AppUpdater.Downloader.DownloadRetryAttempts = 0
+                Me.AppUpdater.Dispose()
+            Else
+                Me.ThirdLinkLabel.Enabled = True
+            End If
+            Try
+                ' Status 0 shows the startup panel and register link instead of the control
+                ' centre.
+                If AppContext.GetCurrent().CurrentLicenseStatus() = 0 Then
+                    Me.ThirdLinkLabel.Visible = False
+                    Me.FifthLinkLabel.Visible = False
+                    Me.StartupPanel.Visible = True
+                    Me.ControlCenterPanel.Visible = False
+                    Me.RegisterLinkLabel.Visible = True
+                End If
+            Catch appEx As Exception
+                AppContext.GetCurrent().WriteEntry(appEx, "", EventLogEntryType.Information, "")
+            End Try
+            ' A failure here is not logged and leaves UseComputerName at its previous value.
+            Try
+                Me.UseComputerName = AppContext.GetCurrent().GetUseComputerName()
+            Catch AppEx As Exception
+
+            End Try
+
+            Try
+                Try
+                    _lastScanTime = DateTime.Now
+                    SetConfig()
+                    ' The form starts minimised and hidden, so only the tray is visible until it
+                    ' is shown again.
+                    Me.WindowState = FormWindowState.Minimized
+                    Me.Visible = False
+                    UpdateTrayText()
+                    Me.MainTabControl.TabPages.Remove(Me.FifthTabPage)
+                Catch ex As Exception
+                    AppContext.GetCurrent().WriteEntry(ex.Message, "", EventLogEntryType.Information, "")
+                End Try
+                Try
+                    If AppContext.GetCurrent().IsClientInstall() Then
+                        Me.MainTabControl.TabPages.Remove(Me.FourthTabPage)
+                    End If
+                Catch ex As Exception
+                    AppContext.GetCurrent().WriteEntry(ex.Message, "", EventLogEntryType.Information, "")
+                End Try
+                Try
+                    ' The RestoreButton visibility set in either branch is overwritten below by
+                    ' the licence-status check.
+                    If AppContext.GetCurrent().CheckClientID(AppSettings.GetInstance().RegCode) Then
+                        DisableRegistration()
+                        Me.PathTextBox.Enabled = False
+                        Me.DescriptionTextBox.Enabled = False
+                        Me.RegisterButton.Enabled = False
+                    Else
+                        Me.AuthorTextBox.Visible = True
+                        Me.RestoreButton.Visible = True
+                    End If
+                Catch ex As Exception
+                    AppContext.GetCurrent().WriteEntry(ex.Message, "", EventLogEntryType.Information, "")
+                End Try
+
+                RefreshProcessListAsync()
+                Me.Hide()
+                ' OnFormShown runs on a pool thread at the same time as the rest of this method,
+                ' so it cannot rely on any later step having finished.
+                ThreadPool.QueueUserWorkItem(AddressOf OnFormShown)
+
+                SemiInitForm()
+                ' BeginInvoke only queues the callback. It runs on the UI thread when the message
+                ' loop processes it, not at this point.
+                Me.ReportDetailLabel.BeginInvoke(Me._reloadCallback)
+                Try
+                    ' A missing quarantine file leaves the list empty without logging. A load
+                    ' failure is logged as Error, unlike the other steps here.
+                    If File.Exists(Me.ScanEngine.QuarantineFolder & "\quarantine.xml") Then
+                        _appHelper.loadListViewData(Me.QuarantineListView, Me.ScanEngine.QuarantineFolder & "\quarantine.xml")
+                    End If
+                Catch ex As Exception
+                    AppContext.GetCurrent().WriteEntry(ex.Message, "", EventLogEntryType.Error, "")
+                End Try
+
+                AppContext.GetCurrent().WriteEntry("Quarantine Listview Count ", Me.QuarantineListView.Items.Count)
+                Me.InfoLabelThree.Text = "Protecting you against " & AppContext.GetCurrent().GetVariableValue("BlocksFound")
+                Me.InfoLabelThree.Text = AppContext.GetCurrent().GetStrings().GetString("UI_Messages_string7") & ": " & AppContext.GetCurrent().GetVariableValue("BlocksFound")
+                Me.FormTitleLabel.BeginInvoke(Me._configStore, New Object() {AppContext.GetCurrent().GetStrings().GetString("MainUI_Label0") & ": " & AppContext.GetCurrent().GetVariableValue("BlocksFound")})
+                Me.InfoLabelOne.BeginInvoke(Me._detailTextCallback, New Object() {AppContext.GetCurrent().GetStrings().GetString("Quarantine Listview Count ") & ": " & AppContext.GetCurrent().GetVariableValue("Quarantine Listview Count ")})
+                If Not IsNothing(AppContext.GetCurrent().GetVariableValue("LicenseTimeSpan")) Then
+                    Me.DetailLabelTwo.Text = AppContext.GetCurrent().GetStrings().GetString("UI_Messages_string9") & ": " & AppContext.GetCurrent().GetVariableValue("LicenseTimeSpan")
+                    If AppContext.GetCurrent().GetVariableValue("OfflineLicenseExpires") IsNot Nothing Then
+                        ' OfflineLicenseExpires is read as minutes, so 1500 gives 1 day 1 hour. A
+                        ' non-numeric value makes CInt throw. That skips everything up to the
+                        ' outer Catch, including the feature panels and host addresses.
+                        Dim TS As TimeSpan = New TimeSpan(0, CInt(AppContext.GetCurrent().GetVariableValue("OfflineLicenseExpires")), 0)
+                        Me.OfflineExpiresLabel.Text = AppContext.GetCurrent().GetStrings().GetString("UI_Messages_string14") & ": " & Helper.TimeSpanInWords(TS)
+                    End If
+                    Me.GetLabel9.Text = AppContext.GetCurrent().GetStrings().GetString("UI_Messages_string3") & ": " & AppContext.GetCurrent().GetVariableValue("DaysRemaining")
+                End If
+                If AppContext.GetCurrent().CurrentLicenseStatus() <> 0 Then
+                    Me.RestoreButton.Visible = True
+                    Me.LaunchButton.Visible = False
+                Else
+                    Me.LaunchButton.Visible = True
+                    Me.RestoreButton.Visible = False
+                End If
+
+                ' Statuses 3 to 6 get identical treatment. Any status outside 0 to 6 leaves the
+                ' title unchanged.
+                Select Case AppContext.GetCurrent().CurrentLicenseStatus()
+                    Case 1
+                        Me.Text = Application.ProductName & " - "
+                        Me.PreviousButton.Enabled = False
+                    Case 0
+                        Me.Text = Application.ProductName & " - "
+                        Me.GetMenuItem33.Visible = True
+                        Me.ApplyButton.Enabled = False
+                        Me.CloseButton.Enabled = False
+                        Me.OkButton.Enabled = False
+                        Me.PreviousButton.Enabled = False
+                        Me.ViewButton.Enabled = False
+                    Case 2
+                        Me.Text = Application.ProductName & " - "
+                        Me.SixthLinkLabel.Visible = True
+                        Me.BrowseButton.Visible = True
+                    Case 3
+                        Me.Text = Application.ProductName & " - "
+                        If AppContext.GetCurrent().GetClientIsOnline() Then Me.GetLinkLabel62.Visible = True
+                        Me.BrowseButton.Visible = True
+                    Case 4
+                        Me.Text = Application.ProductName & " - "
+                        If AppContext.GetCurrent().GetClientIsOnline() Then Me.GetLinkLabel62.Visible = True
+                        Me.BrowseButton.Visible = True
+                    Case 5
+                        Me.Text = Application.ProductName & " - "
+                        If AppContext.GetCurrent().GetClientIsOnline() Then Me.GetLinkLabel62.Visible = True
+                        Me.BrowseButton.Visible = True
+                    Case 6
+                        Me.Text = Application.ProductName & " - "
+                        If AppContext.GetCurrent().GetClientIsOnline() Then Me.GetLinkLabel62.Visible = True
+                        Me.BrowseButton.Visible = True
+                End Select
+
+                ' This must follow the Select because it copies the title that the Select just
+                ' set.
+                Me.GetMenuItem72.Text = Me.Text & " v" & AppContext.GetCurrent().Info.Version.ToString()
+                Me.GetToolStripTextBox70.Enabled = False
+
+                ' The thresholds are cumulative. Status 2 adds drive scanning, 3 adds the scan
+                ' panel, and 4 or above shows GetLinkLabel62 even when offline, overriding the
+                ' online check in the Select.
+                If AppContext.GetCurrent().CurrentLicenseStatus() > 2 Then
+                    Me.ScanPanel.Visible = True
+                    Me.ScanProgressLabel.Visible = True
+                    Me.ScanDrivesTitleLabel.Visible = True
+                    Me.ScanDrivesTitleLabel.Text = CStr(Me.ScanEngine.ScanJuice)
+                End If
+                If AppContext.GetCurrent().CurrentLicenseStatus() > 1 Then
+                    Me.DriveScanPanel.Visible = True
+                    Me.DriveOptionsPanel.Visible = True
+                    Me.DrivePercentLabel.Visible = True
+                    Me.DrivePercentLabel.Text = CStr(Me.ScanEngine.DriveScanJuice)
+                End If
+                If AppContext.GetCurrent().CurrentLicenseStatus() > 3 Then
+                    Me.GetLinkLabel62.Visible = True
+                End If
+
+                Try
+                    ' The absence of 0.dat in the application folder is treated as having no
+                    ' definitions database, so an update is started and the notice label is shown.
+                    If Not File.Exists(AppDomain.CurrentDomain.BaseDirectory.ToString() & "0.dat") Then
+                        Me.DbAvailableLabel.Visible = True
+                        Me.ScanEngine.doMainDBUpdate()
+                    End If
+                Catch ex As Exception
+                    AppContext.GetCurrent().WriteEntry(ex.ToString(), "", EventLogEntryType.Information, "")
+                End Try
+
+                ' This runs after the licence Select, so a client install disables BrowseButton
+                ' even where a status made it visible.
+                If AppContext.GetCurrent().GetIsClientInstall() Then
+                    Me.ScanButton2.Enabled = False
+                    Me.DeleteButton.Enabled = False
+                    Me.SoldToLabel.Visible = True
+                    Me.BrowseButton.Enabled = False
+                End If
+
+                ' This is inside the same Try as the steps above, so an earlier exception skips
+                ' the host address display.
+                ShowHostAddresses()
+
+            Catch ex As Exception
+                AppContext.GetCurrent().WriteEntry(ex.ToString(), "", EventLogEntryType.Information, "")
+            End Try
+            Try
+                Me.ComputerNameLabel.Text = "" & AppContext.GetCurrent().GetComputerName()
+            Catch ex As Exception
+                AppContext.GetCurrent().WriteEntry(ex.ToString(), "", EventLogEntryType.Information, "")
+            End Try
+            Try
+                If Me.ScanEngine.IsOnline Then
+                    ' Both branches are identical except for the Boolean passed to the shield
+                    ' picture.
+                    Me.VersionLabel2.BeginInvoke(Me.StatusCallback, "")
+                    ' The timestamp uses a fixed culture, so its format does not depend on the
+                    ' machine's regional settings.
+                    Me.ScanEngine.NewMessage("" & Now.ToString("G", CultureInfo.CreateSpecificCulture("es-MX")))
+                    Me.ShieldPictureBox.BeginInvoke(Me.PictureStateCallback, True)
+                Else
+                    Me.VersionLabel2.BeginInvoke(Me.StatusCallback, "")
+                    Me.ScanEngine.NewMessage("" & Now.ToString("G", CultureInfo.CreateSpecificCulture("es-MX")))
+                    Me.ShieldPictureBox.BeginInvoke(Me.PictureStateCallback, False)
+                End If
+            Catch ex As Exception
+                AppContext.GetCurrent().WriteEntry(ex.ToString(), "", EventLogEntryType.Information, "")
+            End Try
+
+            Try
+                Me.MinimizePictureBox.Visible = False
+                Me.SizeLabel2.Visible = False
+                Me.ClosePictureBox.Visible = False
+                Me.InfoPictureBox.Visible = False
+                Me.WarningPictureBox.Visible = False
+                Me.TimeLabel2.Visible = False
+                Me.CountLabel.Visible = False
+                Me.PathLabel.Visible = False
+
+                ' The proxy controls are only ever hidden here. ProxyStatusLabel is handled
+                ' separately further down.
+                If Not Me.ScanEngine.isProxyRunning Then
+                    Me.ProxyLabel.Visible = False
+                    Me.ProxyPictureBox.Visible = False
+                End If
+            Catch ex As Exception
+                AppContext.GetCurrent().WriteEntry(ex, "", EventLogEntryType.Information, "")
+            End Try
+
+            Try
+                Me.StatusTimer.Enabled = True
+            Catch ex As Exception
+                AppContext.GetCurrent().WriteEntry(ex, "", EventLogEntryType.Information, "")
+            End Try
+
+            ApplyThemeColors()
+            Me.FolderLabel.Visible = False
+            Me.HeaderLabel.Visible = False
+        Catch ex As Exception
+            AppContext.GetCurrent().WriteEntry(ex, "", EventLogEntryType.Information, "")
+        End Try
+
+        Try
+            ' Reparenting onto the progress bar makes the label draw over the bar. From here on,
+            ' Location is relative to the bar's client area, not the form.
+            Me.FooterLabel.Parent = Me.ScanProgressBar2
+            Me.FooterLabel.ForeColor = Color.Black
+            Me.FooterLabel.Location = New System.Drawing.Point(115, 2)
+        Catch ex As Exception
+            AppContext.GetCurrent().WriteEntry(ex, "", EventLogEntryType.Information, "")
+        End Try
+
+        Try
+            If Me.ScanEngine.isProxyRunning Then
+                Me.ProxyStatusLabel.Visible = True
+            Else
+                Me.ProxyStatusLabel.Visible = False
+            End If
+        Catch aex As Exception
+        End Try
+        Try
+            Global.LicenseValidator.TraceLog.Write("")
+        Catch ex As Exception
+            AppContext.GetCurrent().WriteEntry(ex, "", EventLogEntryType.Information, "")
+        End Try
+
+    End Sub
+
+    Private Sub OnSessionEnding(ByVal e As Boolean)
+        Me.ShieldPictureBox.Visible = e
+    End Sub
+
+    ''' <summary>
+    ''' The text is one "Hostname= " line followed by one line per resolved address, IPv4 and IPv6
+    ''' alike. A resolution failure logs the message and leaves the label untouched.
+    ''' </summary>
+    Private Sub ShowHostAddresses()
+        Try
+            Dim HostName As String = "Hostname= " & Dns.GetHostName() & vbNewLine
+            Dim lstIPs() As IPAddress = Dns.GetHostAddresses(Dns.GetHostName())
+            For Each lst As IPAddress In lstIPs
+                HostName = HostName & lst.ToString() & vbNewLine
+            Next
+            ' BeginInvoke marshals the label update to the UI thread.
+            Me.HostInfoLabel.BeginInvoke(Me._ipDisplayCallback, HostName)
+        Catch ex As Exception
+            AppContext.GetCurrent().WriteEntry(ex.Message, "", EventLogEntryType.Information, "")
+        End Try
+    End Sub
+
+    Private Sub SetStatusText2(ByVal strHostName As String)
+        Me.HostInfoLabel.Text = strHostName
+    End Sub
+
+    Private Sub SetTitleWithVersion()
+        Me.ReportDetailLabel.Text = Me._baseTitle & ": " & Assembly.GetExecutingAssembly().GetName().Version.ToString()
+    End Sub
+
+    ''' <summary>
+    ''' Branding is applied only when Stylish.resources sits beside the calling assembly. Otherwise
+    ''' the brand picture box is hidden and the colours and links keep their designer values.
+    ''' </summary>
+    Public Sub ApplyThemeColors()
+        Try
+            If File.Exists(Path.GetDirectoryName(Assembly.GetCallingAssembly().Location) & Path.DirectorySeparatorChar & "Stylish.resources") Then
+                Global.LicenseValidator.TraceLog.Write("Starting setTrayIcon")
+                Me.BrandPictureBox.Visible = True
+                Me.BrandPictureBox.BeginInvoke(Me._licenseValidator)
+                Dim Icon1 As Color = ReadBackColor()
+                ' Nothing converts to Color.Empty, so a colour is applied only when one was
+                ' actually read and it is not Transparent.
+                If Icon1 <> Nothing AndAlso Icon1 <> Color.Transparent Then
+                    Me.BrandPictureBox.BackColor = Icon1
+                    Me.GetLinkLabel76.BackColor = Icon1
+                    Me.GetLinkLabel75.BackColor = Icon1
+                    Me.GetLinkLabel77.BackColor = Icon1
+                    Me.ThirdLinkLabel.BackColor = Icon1
+                    Me.FifthLinkLabel.BackColor = Icon1
+                    Me.SixthLinkLabel.BackColor = Icon1
+                    Me.SecondLinkLabel.BackColor = Icon1
+                    Me.SeventhLinkLabel.BackColor = Icon1
+                    Me.FirstLinkLabel.BackColor = Icon1
+                    Me.ThemePanel.BackColor = Icon1
+                    Me.FourthLinkLabel.BackColor = Icon1
+                    Me.ResultLabelOne.BackColor = Icon1
+                    Me.GlowLabel.BackColor = Icon1
+                    Me.LogoPictureBox.BackColor = Icon1
+                    Me.TitleLabel.BackColor = Icon1
+                    Me.GetLinkLabel62.BackColor = Icon1
+                End If
+                ' Link labels get LinkColor, while the plain labels ResultLabelOne and TitleLabel
+                ' get it as ForeColor.
+                Dim LinkColor As Color = ReadLinkColor()
+                If LinkColor <> Nothing AndAlso LinkColor <> Color.Transparent Then
+                    Me.GetLinkLabel76.LinkColor = LinkColor
+                    Me.GetLinkLabel75.LinkColor = LinkColor
+                    Me.GetLinkLabel77.LinkColor = LinkColor
+                    Me.ThirdLinkLabel.LinkColor = LinkColor
+                    Me.FifthLinkLabel.LinkColor = LinkColor
+                    Me.SixthLinkLabel.LinkColor = LinkColor
+                    Me.SecondLinkLabel.LinkColor = LinkColor
+                    Me.SeventhLinkLabel.LinkColor = LinkColor
+                    Me.FirstLinkLabel.LinkColor = LinkColor
+                    Me.FourthLinkLabel.LinkColor = LinkColor
+
+                    Me.ResultLabelOne.ForeColor = LinkColor
+                    Me.TitleLabel.ForeColor = LinkColor
+                    Me.GetLinkLabel62.LinkColor = LinkColor
+                End If
+                ' Each URL is read in its own Try, so a bad value for one does not block the
+                ' others. New Uri throws on Nothing or a relative string, and the field then keeps
+                ' its previous value.
+                Try
+                    Dim websiteUrl As String = ReadWebsiteUrl()
+                    Dim websiteUri As Uri = New Uri(websiteUrl)
+                    If Not String.IsNullOrEmpty(websiteUrl) AndAlso websiteUri.Host = "" Then
+                        Me.HelpUrl = websiteUrl
+                    End If
+                Catch ex As Exception
+                    AppContext.GetCurrent().WriteEntry(ex, "", EventLogEntryType.Information, "")
+                End Try
+                Try
+                    Dim homeUrl As String = ReadHomeUrl()
+                    Dim homeUri As Uri = New Uri(homeUrl)
+                    If Not String.IsNullOrEmpty(homeUrl) AndAlso homeUri.Host = "" Then
+                        Me._engineVersion = homeUrl
+                    End If
+                Catch ex As Exception
+                    AppContext.GetCurrent().WriteEntry(ex, "", EventLogEntryType.Information, "")
+                End Try
+                Try
+                    Dim supportUrl As String = ReadSupportUrl()
+                    Dim supportUri As Uri = New Uri(supportUrl)
+                    If Not String.IsNullOrEmpty(ReadSupportUrl()) AndAlso supportUri.Host = "" Then
+                        Me._definitionVersion = supportUrl
+                    End If
+                Catch ex As Exception
+                    AppContext.GetCurrent().WriteEntry(ex, "", EventLogEntryType.Information, "")
+                End Try
+                Global.LicenseValidator.TraceLog.Write("")
+                ' The early Return keeps the brand picture box visible. Only the no-file path
+                ' reaches the line that hides it.
+                Return
+            End If
+            Me.BrandPictureBox.Visible = False
+        Catch ex As Exception
+            ' Any failure not caught by the inner blocks ends theming at that point and shows a
+            ' message box instead of a log entry.
+            MsgBox("", MsgBoxStyle.OkOnly)
+        End Try
+    End Sub
+
+    Private Sub LoadLogoImage()
+        Me.BrandPictureBox.Image = LoadBitmapResource()
+    End Sub
+
+    ''' <summary>
+    ''' A new file-based resource manager is built on every call, and nothing is cached between
+    ''' calls. CType throws if the stored object is not a Bitmap.
+    ''' </summary>
+    Private Shared Function LoadBitmapResource() As Bitmap
+        Dim resources As ResourceManager = ResourceManager.CreateFileBasedResourceManager(Path.GetDirectoryName(Assembly.GetExecutingAssembly().Location) & Path.DirectorySeparatorChar & "", "", Nothing)
+        Dim logo As Bitmap = CType(resources.GetObject(""), Bitmap)
+        Return logo
+    End Function
+
+    ''' <summary>
+    ''' This reads a string from the resource file and passes it through StringHelper.Decode before
+    ''' returning it. It builds its own resource manager on every call.
+    ''' </summary>
+    Public Shared Function ReadHomeUrl() As String
+        Dim resources As ResourceManager = ResourceManager.CreateFileBasedResourceManager(Path.GetDirectoryName(Assembly.GetExecutingAssembly().Location) & Path.DirectorySeparatorChar & "", "", Nothing)
+        Dim url As String = StringHelper.Decode(CStr(resources.GetObject("")))
+        Return url
+    End Function
+
+    Public Shared Function ReadSupportUrl() As String
+        Dim resources As ResourceManager = ResourceManager.CreateFileBasedResourceManager(Path.GetDirectoryName(Assembly.GetExecutingAssembly().Location) & Path.DirectorySeparatorChar & "", "", Nothing)
+        Dim url As String = StringHelper.Decode(CStr(resources.GetObject("")))
+        Return url
+    End Function
+
+    Public Shared Function ReadWebsiteUrl() As String
+        Dim resources As ResourceManager = ResourceManager.CreateFileBasedResourceManager(Path.GetDirectoryName(Assembly.GetExecutingAssembly().Location) & Path.DirectorySeparatorChar & "", "", Nothing)
+        Dim url As String = StringHelper.Decode(CStr(resources.GetObject("")))
+        Return url
+    End Function
+
+#End Region
+
+End Class

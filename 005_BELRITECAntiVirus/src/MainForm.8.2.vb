@@ -1,0 +1,420 @@
+Imports System.IO
+Imports BELRITECPCMed
+Imports BELRITEC.AntiVirus.ComputerStorageManagement
+Imports BELRITEC.ProcessManagement
+Imports BELRITECPCMed.ServiceProcess
+Imports Microsoft.Win32
+Imports System.Management
+Imports System.Security.Permissions
+Imports System.Threading
+
+Partial Public Class MainForm
+    Inherits System.Windows.Forms.Form
+
+    Dim MyCryptoClass As Helper
+
+    Private Sub LinkLabel1_LinkClicked(ByVal e As Object, ByVal e1 As System.Windows.Forms.LinkLabelLinkClickedEventArgs)
+        lblCrystalAVPro_Click(e, e1)
+    End Sub
+
+    Private Sub lnkSubmit_LinkClicked(ByVal sender As Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs)
+        lnkSubmitKey_Click(sender, e)
+    End Sub
+
+    Private Sub lblProtectFromAllOtherPCThreats_LinkClicked(ByVal sender As Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs)
+        lblExpandCrystalAVPro_LinkClicked(sender, e)
+    End Sub
+
+    Private Sub lblExpandCrystalAVPro_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+        lblCrystalAVPro_Click(sender, e)
+    End Sub
+
+    Private Sub linkSignup_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+        pnlCrystalAVPro_Click(sender, e)
+    End Sub
+
+    Private Sub pnlRealTimeProtection_Paint(ByVal sender As Object, ByVal e As System.EventArgs)
+        pnlRealTimeProtection.SelectedTab = tbpReports
+    End Sub
+
+    Sub FollowUsOnTwitter()
+        Try
+            Process.Start("http://twitter.com/#!/AVCrystal\")
+        Catch ex As Exception
+            TraceLog.Instance.DebugLog(ex.Message, "Failed to follow us on twitter.", EventLogEntryType.Information, "")
+        End Try
+    End Sub
+
+    Private Sub lnkFeedBackCrystallizePatronageProgram_LinkClicked(ByVal sender As Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs)
+        FollowUsOnTwitter()
+    End Sub
+
+    Private Sub btnFollowUs_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+        FollowUsOnTwitter()
+    End Sub
+
+    Private Sub frmMainPage_Activated(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Activated
+        Refresh()
+    End Sub
+
+    Private Sub pnlRealTimeProtection_DragDrop(ByVal sender As Object, ByVal e As System.Windows.Forms.DragEventArgs) Handles Me.DragDrop
+        frmMainPage_DragDrop(sender, e)
+    End Sub
+
+    Private Sub MainForm__Resize(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
+        pnlRealTimeProtection_DragEnter(sender, e)
+    End Sub
+
+    Private Sub lblLearnMore_MouseEnter(ByVal sender As Object, ByVal e As System.EventArgs)
+        lblExpandCrystalAVPro.Cursor = Cursors.Hand
+    End Sub
+
+    Private Sub lblLearnMore_Paint(ByVal sender As Object, ByVal e As System.EventArgs)
+        lblLearnMore_MouseClick(sender, e)
+    End Sub
+
+    Private Sub pnlCrystalAVPro_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
+        frmMainPage_DragDrop(sender, e)
+    End Sub
+
+    Private Sub lblPriceInfo_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+        frmMainPage_DragDrop(sender, e)
+    End Sub
+
+    Private Sub chkMonitorFilesystem_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+        pnlCrystalAVPro_DragDrop(sender, e)
+    End Sub
+
+    Private Sub chkMonitorEMails_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+        pnlCrystalAVPro_MouseClick(sender, e)
+    End Sub
+
+    Private Sub chkScanFloppies_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+        pnlCrystalAVPro_Enter(sender, e)
+    End Sub
+
+    Private Sub chkScanUSBOnInsert_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+        lblAllOtherPCThreats_Click(sender, e)
+    End Sub
+
+    Private Sub txtRealTimeEventLogPath_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+        cboProcessPriority_SelectedValueChanged(sender, e)
+    End Sub
+
+    Private Sub chkMonitorCreateFiles_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+        BtnPreferencesClick(sender, e)
+    End Sub
+
+    Private Sub chkMonitorModifyFiles_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+        ApplyNewScheduleSettings(sender, e)
+    End Sub
+
+    Private Sub chkMonitorOpenFiles_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+        btnResetPreference(sender, e)
+    End Sub
+
+    Private Sub chkMonitorExecuteFiles_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+        chkAutoRefreshEvents_CheckedChanged(sender, e)
+    End Sub
+
+    Private Sub chkMonitorTempFiles_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+        frmSettings_Load(sender, e)
+    End Sub
+
+    Private Sub trkBarScanSpeedValue_ValueChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+        ProgramSettingsCache.ScanJuice = ProgramSettingsCache.ScanJuiceMin - (trkBarScanSpeedValue.Value * 2)
+    End Sub
+
+    Private Sub chkMonitorAllFiles_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+        nUpDownQuarantineExpiryDays_ValueChanged(sender, e)
+    End Sub
+
+    Private Sub nUpDownFileCheckMaxSize_ValueChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+        txtAutoDownloadRetryAttempts_ValueChanged(sender, e)
+    End Sub
+
+    Private Sub chkScanEmailWithAI_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+        cboDefAutoUpdateEvery_SelectedIndexChanged(sender, e)
+    End Sub
+
+    Private Sub btnUpdateSettings_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+        btnSignUpNow_Click(sender, e)
+    End Sub
+
+    Private Sub chkReattemptDefDownloadOnFailure_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+        lblResetEventLogFilePathToDefault_Click(sender, e)
+    End Sub
+
+    Private Sub chkHeuristicScan_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+        chkAutoDownloadVerify_CheckedChanged(sender, e)
+    End Sub
+
+    Private Sub btnRescan_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+        txtMaxFileSize_Click(sender, e)
+    End Sub
+
+    Private Sub btnScanNow_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+        txtDefAutoUpdates_TextChanged(sender, e)
+    End Sub
+
+    Private Sub lblCrystallizePriceInfo_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+        chkMoveFilesFoundOnScan_CheckedChanged(sender, e)
+    End Sub
+
+    Private Sub lblAntiSpyWithProActiveModeDone_MouseEnter(ByVal sender As Object, ByVal e As System.EventArgs)
+        chkEnableAllMonitoring_CheckedChanged(sender, e)
+    End Sub
+
+    Private Sub lblAntiSpyWithProActiveModeDone_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+        lblCrystallizePatronageAccount_Click(sender, e)
+    End Sub
+
+    Private Sub btnScanEmail_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+        chkRealTimeScanAllEMail_CheckedChanged(sender, e)
+    End Sub
+
+    Private Sub lnkCrystallizePurchaseKey_LinkClicked(ByVal sender As Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs)
+        lblCrystallizePatronageAccount_Click(sender, e)
+    End Sub
+
+    Private Sub lnkNoKeyGoToSystemSummary_LinkClicked(ByVal sender As Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs)
+        dnloadCompleteSchedules_Click(sender, e)
+    End Sub
+
+    Private Sub frmReport_Level(ByVal sender As System.Object, ByVal e1 As System.Windows.Forms.LinkLabelLinkClickedEventArgs)
+        frmMainPage_DragDrop(sender, e1)
+    End Sub
+
+    Private Sub lblSignInGate_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+        lblProtectFromAllOtherPCThreats_Click(sender, e)
+    End Sub
+
+    Private Sub btnThreatReport_CheckedChanged_1(ByVal sender As System.Object, ByVal e As System.EventArgs)
+        lnkFeedBackCrystallizePatronageProgram_Click(sender, e)
+    End Sub
+
+    Private Sub btnResetPreference_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+        chkMonitorOrExcludeList_CheckedChanged(sender, e)
+    End Sub
+
+    Private Sub btnInfectionsCount_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+        chkScanOrExcludeRestoration_CheckedChanged(sender, e)
+    End Sub
+
+    Private Sub pnlCrystalAVPro_MouseDown(ByVal sender As Object, ByVal e As System.EventArgs)
+        SystemTray_BallonTipTextChanged(sender, e)
+    End Sub
+
+    Private Sub pnlRealTimeProtection_Drop(ByVal sender As Object, ByVal e As System.EventArgs)
+        TabControlSettings_Selected(sender, e)
+    End Sub
+
+    Private Sub lstQuarantine_ItemActivate(ByVal sender As Object, ByVal e As System.EventArgs)
+        lnkSubmitKey_Click(sender, e)
+    End Sub
+
+    Private Sub pnlRealTimeProtection_Resize(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.ResizeEnd
+        pnlCrystalAVPro_Leave(sender, e)
+    End Sub
+
+    Private Sub pnlCrystalAVPro_DragOver(ByVal sender As System.Object, ByVal e As System.Windows.Forms.DragEventArgs) Handles Me.DragOver
+        dnloadCompleteSchedules_Click(sender, e)
+    End Sub
+
+    Private Sub lnkBtnQuickScan_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+        LinkLabel1_Click(sender, e)
+    End Sub
+
+    Private Sub lnkBtnScanThisComputer_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+        btnChangeLogFolderLocation_Click(sender, e)
+    End Sub
+
+    Private Sub btnSetScanType_Scan(ByVal sender As Object, ByVal e As System.EventArgs)
+        lblTotalInfectionsCount_Click(sender, e)
+    End Sub
+
+    Private Sub btnSetScanType_CleanFoundViruses(ByVal sender As Object, ByVal e As System.EventArgs)
+        btnExportDiagnosticInfo_Click(sender, e)
+    End Sub
+
+    Private Sub btnResetSchedules_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+
+        EncryptSettings.DefaultSettings.CompleteSystemScanStartingFrom = CDate(dateCompleteSystemScanStartingFrom.Value.ToShortDateString)
+        EncryptSettings.DefaultSettings.Save()
+
+        LoadSchedulerSettings()
+    End Sub
+
+    Private Sub btnOpenSupportCenter_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+        Try
+            Process.Start("http://forums.BELRITEC.com/")
+
+        Catch ex As Exception
+            'Just don't do anything if we get an exception. 
+        End Try
+
+    End Sub
+
+    Private Sub UpdateInfectionsCountLabel(ByVal lngCount As Long, ByVal dbType As Database)
+        If lngCount > 3 AndAlso dbType = Database.Main Then
+            lblTotalInfectionsCount.Text = "" & lblTotalInfectionsCount.Text
+        ElseIf lngCount < 0 Then
+            lblTotalInfectionsCount.Text = "" & lblTotalInfectionsCount.Text
+        End If
+    End Sub
+
+    Private Sub btnCancelRestore_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+        updatePerformance()
+    End Sub
+
+    Private Sub frmMainPage_Resize(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Resize
+        Refresh()
+        Application.DoEvents()
+    End Sub
+
+    Private Sub btnClearLog_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+        lblTotalInfectionsCount.Text = String.Empty
+    End Sub
+
+    Private Sub checkforams(ByVal sender As Object, ByVal e As System.EventArgs)
+        chkAutoDownloadDefinitions_CheckedChanged_2(sender, e)
+    End Sub
+
+    Public Function VerifyDownloadedDB(ByVal strfileName As String) As Boolean
+
+        VerifyDownloadedDB = False
+
+        Try
+
+            Dim strCurrentRootDirectory As String = AppDomain.CurrentDomain.BaseDirectory.ToString
+            VerifyDownloadedDB = VerifyDB(strCurrentRootDirectory & "\System\" & strfileName)
+
+        Catch ex As Exception
+
+        End Try
+
+    End Function
+
+    Public Function VerifyDB(ByVal xmlFilename As String) As Boolean
+        Dim strDefrag As String() = Nothing
+        Dim DatabaseBytes As Byte()
+        VerifyDB = False
+        Try
+
+            Try
+                Dim defFile As New StreamReader(xmlFilename)
+                'Get md5 last stored by the update server
+                strDefrag = defFile.ReadLine().Split(":"c)
+                defFile.Close()
+            Catch ex As Exception
+
+            End Try
+
+            'Pipe the rest of the database file to md5 and get the actual md5
+            Dim objFileStream As FileStream
+            objFileStream = New System.IO.FileStream(xmlFilename, System.IO.FileMode.Open)
+
+            Try
+                ReDim DatabaseBytes(objFileStream.Length - 513)
+                objFileStream.Seek(512, SeekOrigin.Begin)
+                objFileStream.Read(DatabaseBytes, 0, objFileStream.Length - 513)
+                objFileStream.Close()
+
+                Dim strActualMD5 As String = MyCryptoClass.GetMD5Hash(DatabaseBytes)
+
+                'if the two match then the server has not been compromised
+                If strActualMD5 = strDefrag(5) Then VerifyDB = True
+
+            Catch ex As Exception
+
+            End Try
+
+        Catch ex As Exception
+
+        End Try
+
+    End Function
+
+    Private Sub btnSetFileCheckExclusions_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+        If (Environment.OSVersion.ToString <> "Microsoft Windows NT 6.0.6002 Service Pack 2") Then
+            TraceLog.Instance.WriteXml("ReattemptOnFailureToDownloadDefs", chkReattemptOnFailureToDownload.Checked)
+        Else
+            EncryptSettings.DefaultSettings.ReAttemptDefDownloadOnFailure = chkReattemptOnFailureToDownload.Checked
+            EncryptSettings.DefaultSettings.Save()
+        End If
+
+        ProgramSettingsCache.ReattemptonFailedDefDownload = chkReattemptOnFailureToDownload.Checked
+    End Sub
+
+    Private Sub chkReattemptOnFailureToDownload_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+        btnSetFileCheckExclusions_SelectedIndexChanged(sender, e)
+    End Sub
+
+    Private Sub chkAutoDownloadDefinitions_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+        If chkAutoRetryUntilDownloadedSuccessfully.Checked Then
+            If (Environment.OSVersion.ToString <> "Microsoft Windows NT 6.0.6002 Service Pack 2") Then
+                TraceLog.Instance.WriteXml("DownloadAttempts", -1)
+            Else
+                EncryptSettings.DefaultSettings.DownloadAttempts = -1
+                EncryptSettings.DefaultSettings.Save()
+            End If
+            ProgramSettingsCache.DownloadAttempts = -1
+        Else
+            If (Environment.OSVersion.ToString <> "Microsoft Windows NT 6.0.6002 Service Pack 2") Then
+                TraceLog.Instance.WriteXml("DownloadAttempts", nUpDwnChkBxAutoDownloadAttempts.Value)
+            Else
+                EncryptSettings.DefaultSettings.DownloadAttempts = nUpDwnChkBxAutoDownloadAttempts.Value
+                EncryptSettings.DefaultSettings.Save()
+            End If
+            ProgramSettingsCache.DownloadAttempts = nUpDwnChkBxAutoDownloadAttempts.Value
+        End If
+
+        nUpDwnChkBxAutoDownloadAttempts.Enabled = Not (chkAutoRetryUntilDownloadedSuccessfully.Checked)
+    End Sub
+
+    Private Sub nUpDwnChkBxAutoDownloadAttempts_ValueChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+        If nUpDwnChkBxAutoDownloadAttempts.Value >= 0 Then
+            EncryptSettings.DefaultSettings.DownloadAttempts = nUpDwnChkBxAutoDownloadAttempts.Value
+            EncryptSettings.DefaultSettings.Save()
+
+            ProgramSettingsCache.DownloadAttempts = nUpDwnChkBxAutoDownloadAttempts.Value
+        End If
+    End Sub
+
+    Private Sub chkVerifyAutoDownload_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+        EncryptSettings.DefaultSettings.VerifyDefinitionsOnDownload = chkVerifyAutoDownload.Checked
+        ProgramSettingsCache.VerifyDefinitionsOnDownload = chkVerifyAutoDownload.Checked
+    End Sub
+
+    Private Sub chkAutoDownloadDefinitions_CheckedChanged_1(ByVal sender As Object, ByVal e As System.EventArgs)
+        chkUseAutoDefinitionUpdates_CheckedChanged(sender, e)
+    End Sub
+
+    Private Sub SetListQuarantineListView(ByVal strFullFilePath As String, ByVal strInfectionType As String, ByVal dtInfected As Date, ByVal strQuarantinePath As String)
+        Try
+            If ProgramSettingsCache.QuarantineInfection And Not (New System.IO.DriveInfo(strFullFilePath.Split("\"c)(0) & "\").DriveType = IO.DriveType.CDRom) Then
+                If Not (File.Exists(strQuarantinePath)) Then
+                    Exit Sub
+                Else
+                    With lstvwQuarantine.Items.Add(strInfectionType)
+                        .SubItems.Add(strQuarantinePath)
+                        .SubItems.Add(dtInfected.ToLocalTime)
+                        .SubItems.Add(strFullFilePath)
+                        .SubItems.Add(dtInfected.ToUniversalTime)
+                    End With
+                    Try
+                        Dim trFillQuarantineList As New System.Threading.Thread(AddressOf SaveQuarantineListView)
+                        trFillQuarantineList.IsBackground = True
+                        trFillQuarantineList.Start()
+                    Catch ex As Exception
+                        ProgramSettingsCache.NewMessage(ex.Message)
+                    End Try
+                End If
+            End If
+        Catch ex As Exception
+            ProgramSettingsCache.NewMessage(ex.Message)
+        End Try
+    End Sub
+
+    Delegate Sub SetQuarantineListViewCallback()
+End Class

@@ -1,0 +1,571 @@
+Imports System.ComponentModel
+Imports System.Globalization
+Imports System.IO
+Imports BELRITECPCMed
+
+Partial Friend NotInheritable Class MainForm
+  Inherits System.Windows.Forms.Form
+
+  'Update GUI with percent done
+  Private Sub OnDownloadProgressForMain(ByVal sender As Object, ByVal e As DownloadEventArgs)
+
+    Try
+      Try
+        MinimizePictureBox.Visible = True
+        SizeLabel2.Visible = True
+      Catch ex As Exception
+        AppContext.GetLogger().LogError(ex, EncodedStrings.DecodeString(-393505632), EventLogEntryType.Information, EncodedStrings.DecodeString(-393505657))
+      End Try
+
+      Try
+        toolstripAddonProgressBar.Value = e.PercentDone
+      Catch ex As Exception
+        AppContext.GetLogger().LogError(ex, EncodedStrings.DecodeString(-393505632), EventLogEntryType.Information, EncodedStrings.DecodeString(-393505657))
+      End Try
+
+      Try
+        labelAddonProgress.Text = e.PercentDone.ToString & EncodedStrings.DecodeString(-393483858) & e.TotalFileSize.ToString & EncodedStrings.DecodeString(-393483886)
+        tbNotificationArea.Text = EncodedStrings.DecodeString(-393483895) & e.PercentDone.ToString & EncodedStrings.DecodeString(-393483929) & e.CurrentFileSize & tbNotificationArea.Text
+      Catch ex As Exception
+        AppContext.GetLogger().LogError(ex, EncodedStrings.DecodeString(-393505632), EventLogEntryType.Information, EncodedStrings.DecodeString(-393505657))
+      End Try
+
+      Try
+        GetToolStripTextBox70.Text = EncodedStrings.DecodeString(-393483941) & e.PercentDone.ToString & EncodedStrings.DecodeString(-393483996)
+      Catch ex As Exception
+        AppContext.GetLogger().LogError(ex, EncodedStrings.DecodeString(-393505632), EventLogEntryType.Information, EncodedStrings.DecodeString(-393505657))
+      End Try
+      Application.DoEvents()
+
+    Catch ex As Exception
+      AppContext.GetLogger().LogError(ex, EncodedStrings.DecodeString(-393505632), EventLogEntryType.Information, EncodedStrings.DecodeString(-393505657))
+    End Try
+
+  End Sub
+
+  Private Sub ShowScanControls()
+    buttonAddOnReportHelp.Enabled = False
+    ButtonBar2Updates.Enabled = True
+    scanProgressPanel.Visible = True
+    ClosePictureBox.Visible = True
+    TimeLabel2.Visible = True
+    Application.DoEvents()
+  End Sub
+
+  Private Sub AnnounceScanStatus(ByVal message As String)
+    ClosePictureBox.Visible = False
+    TimeLabel2.Visible = False
+    buttonAddOnReportHelp.Enabled = True
+    ButtonBarAddOnUpdates.Enabled = False
+    ButtonBarAddOnUpdates.Tag = EncodedStrings.DecodeString(-393508107)
+    ButtonBarAddOnUpdates.Text = EncodedStrings.DecodeString(-393508107)
+    DS.Speak(message)
+    tbAddOnNotificationArea.Text = message & EncodedStrings.DecodeString(-393508916) & tbAddOnNotificationArea.Text
+    Application.DoEvents()
+  End Sub
+
+  Private Sub OnDownloadProgressForPanel(ByVal sender As Object, ByVal e As DownloadEventArgs)
+
+    Try
+      ClosePictureBox.Visible = True
+      TimeLabel2.Visible = True
+      addOnDownloadProgressBar.Value = e.PercentDone
+      labelAddOnDownloadProgress.Text = e.PercentDone.ToString & EncodedStrings.DecodeString(-393483858) & e.TotalFileSize.ToString & EncodedStrings.DecodeString(-393483886)
+      tbAddOnNotificationArea.Text = EncodedStrings.DecodeString(-393483895) & e.PercentDone.ToString & EncodedStrings.DecodeString(-393483929) & e.CurrentFileSize & tbAddOnNotificationArea.Text
+
+      GetToolStripTextBox70.Text = EncodedStrings.DecodeString(-393483988) & e.PercentDone.ToString & EncodedStrings.DecodeString(-393483996)
+      Application.DoEvents()
+    Catch ex As Exception
+      AppContext.GetLogger().LogError(ex, EncodedStrings.DecodeString(-393505632), EventLogEntryType.Information, EncodedStrings.DecodeString(-393505657))
+    End Try
+
+  End Sub
+
+  Private Sub OnScanStopped(ByVal sender As Object, ByVal e As EventArgs)
+    Try
+      MinimizePictureBox.Visible = False
+      SizeLabel2.Visible = False
+      buttonDiagnosticReportHelp.Enabled = True
+      ButtonBar2Updates.Enabled = False
+      ButtonBar2Updates.Tag = EncodedStrings.DecodeString(-393508107)
+      ButtonBar2Updates.Text = EncodedStrings.DecodeString(-393508107)
+      If Me.Visible = False Then
+        TrayIcon.ShowBalloonTip(10, Application.ProductName.ToString & EncodedStrings.DecodeString(-393483530), EncodedStrings.DecodeString(-393483552), ToolTipIcon.Info)
+      End If
+      Application.DoEvents()
+    Catch ex As Exception
+      AppContext.GetLogger().LogError(ex, EncodedStrings.DecodeString(-393505632), EventLogEntryType.Information, EncodedStrings.DecodeString(-393505657))
+    End Try
+  End Sub
+
+  Private Sub OnScanFinished(ByVal sender As Object, ByVal e As EventArgs)
+    Try
+      ClosePictureBox.Visible = False
+      TimeLabel2.Visible = False
+      buttonAddOnReportHelp.Enabled = True
+      ButtonBarAddOnUpdates.Enabled = False
+      ButtonBarAddOnUpdates.Tag = EncodedStrings.DecodeString(-393508107)
+      ButtonBarAddOnUpdates.Text = EncodedStrings.DecodeString(-393508107)
+      If Me.Visible = False Then
+        TrayIcon.ShowBalloonTip(10, Application.ProductName.ToString & EncodedStrings.DecodeString(-393483596), EncodedStrings.DecodeString(-393483602), ToolTipIcon.Info)
+      End If
+      scanProgressPanel.Visible = False
+      Application.DoEvents()
+      DS.Speak(EncodedStrings.DecodeString(-393483602))
+    Catch ex As Exception
+      AppContext.GetLogger().LogError(ex, EncodedStrings.DecodeString(-393505632), EventLogEntryType.Information, EncodedStrings.DecodeString(-393505657))
+    End Try
+  End Sub
+
+  Private Sub AppendToLogBox(ByVal target As String, ByVal message As String)
+    Select Case target
+      Case EncodedStrings.DecodeString(-393484728)
+        tbNotificationArea.Text = EncodedStrings.DecodeString(-393508916) & message & tbNotificationArea.Text
+      Case EncodedStrings.DecodeString(-393483659)
+        tbAddOnNotificationArea.Text = EncodedStrings.DecodeString(-393508916) & message & tbAddOnNotificationArea.Text
+      Case EncodedStrings.DecodeString(-393483654)
+        tbDriveScanNotificationArea.Text = EncodedStrings.DecodeString(-393508916) & message & tbDriveScanNotificationArea.Text
+      Case EncodedStrings.DecodeString(-393483669)
+        SearchTextBox.Text = EncodedStrings.DecodeString(-393508916) & message & SearchTextBox.Text
+    End Select
+    DS.Speak(message)
+  End Sub
+
+  Private Sub ApplyBusyButton()
+    IgnoreButton.Tag = EncodedStrings.DecodeString(-393508103)
+    IgnoreButton.Text = EncodedStrings.DecodeString(-393508103)
+    IgnoreButton.Text = _busyButtonText
+    ScanButton2.Enabled = False
+  End Sub
+
+  Private Sub RestoreReadyButton()
+    IgnoreButton.Tag = EncodedStrings.DecodeString(-393508107)
+    IgnoreButton.Text = EncodedStrings.DecodeString(-393508107)
+    IgnoreButton.Text = _cancelText
+    ScanButton2.Enabled = True
+  End Sub
+
+  Private Sub LogScanStart()
+    DS.NewMessage(EncodedStrings.DecodeString(-393483683) & Now.ToString(EncodedStrings.DecodeString(-393479610), CultureInfo.CreateSpecificCulture(EncodedStrings.DecodeString(-393503184))))
+    btnStopScan.Enabled = True
+    btnStartScan.Enabled = False
+    Application.DoEvents()
+  End Sub
+
+  Private Sub OnDriveJuiceChanged(ByVal sender As Object, ByVal e As EventArgs)
+    DS.DriveScanJuice = DS.DriveScanJuiceMin - DriveScanJuiceTrackBar.Value
+    DriveScanJuiceLabel.Text = CStr(DS.DriveScanJuice)
+    AppSettings.Current().DriveScanJuice = DS.DriveScanJuice
+    AppSettings.Current().Save()
+  End Sub
+
+  Private Sub AnnounceFileScanned(ByVal addOnName As String)
+    MinimizePictureBox.Visible = False
+    SizeLabel2.Visible = False
+    tbNotificationArea.Text = EncodedStrings.DecodeString(-393483741) & addOnName & tbNotificationArea.Text
+    DS.Speak(EncodedStrings.DecodeString(-393483283) & addOnName)
+    buttonDiagnosticReportHelp.Enabled = True
+    ButtonBar2Updates.Enabled = False
+    ButtonBar2Updates.Tag = EncodedStrings.DecodeString(-393508107)
+    ButtonBar2Updates.Text = EncodedStrings.DecodeString(-393508107)
+    Application.DoEvents()
+  End Sub
+
+  Private Sub AnnounceDriveScanned(ByVal addOnName As String)
+    ClosePictureBox.Visible = False
+    TimeLabel2.Visible = False
+    tbAddOnNotificationArea.Text = EncodedStrings.DecodeString(-393483351) & addOnName & tbAddOnNotificationArea.Text
+    DS.Speak(EncodedStrings.DecodeString(-393483436) & addOnName)
+    buttonAddOnReportHelp.Enabled = True
+    ButtonBarAddOnUpdates.Enabled = False
+    ButtonBarAddOnUpdates.Tag = EncodedStrings.DecodeString(-393508107)
+    ButtonBarAddOnUpdates.Text = EncodedStrings.DecodeString(-393508107)
+    Application.DoEvents()
+  End Sub
+
+  Private Sub ResetDriveScanUi()
+    ClosePictureBox.Visible = False
+    TimeLabel2.Visible = False
+    buttonAddOnReportHelp.Enabled = True
+    ButtonBarAddOnUpdates.Enabled = False
+    ButtonBarAddOnUpdates.Tag = EncodedStrings.DecodeString(-393508107)
+    ButtonBarAddOnUpdates.Text = EncodedStrings.DecodeString(-393508107)
+    scanProgressPanel.Visible = False
+    Application.DoEvents()
+  End Sub
+
+  Private Sub ResetScanUi()
+    MinimizePictureBox.Visible = False
+    SizeLabel2.Visible = False
+    buttonDiagnosticReportHelp.Enabled = True
+    ButtonBar2Updates.Enabled = False
+    ButtonBar2Updates.Tag = EncodedStrings.DecodeString(-393508107)
+    ButtonBar2Updates.Text = EncodedStrings.DecodeString(-393508107)
+    toolstripAddonProgressBar.Value = 0
+    Application.DoEvents()
+  End Sub
+
+  Private Sub OnFormClosingCancel(ByVal sender As Object, ByVal e As CancelEventArgs)
+
+  End Sub
+
+  Private Sub OnTrayIconDoubleClick(ByVal sender As Object, ByVal e As EventArgs)
+    If Me.Visible = False Then
+      Me.Show()
+    End If
+
+    If Me.WindowState = FormWindowState.Minimized Then
+      Me.WindowState = FormWindowState.Normal
+    End If
+
+    OpenMenuItem.Visible = True
+    SaveMenuItem.Visible = False
+  End Sub
+
+  Private Sub OnFirstLinkClicked(ByVal sender As Object, ByVal e As LinkLabelLinkClickedEventArgs)
+    onScanFileClick(sender, e)
+  End Sub
+
+  Private Sub OnSecondLinkClicked(ByVal sender As Object, ByVal e As LinkLabelLinkClickedEventArgs)
+    handleDeleteChecked(sender, e)
+  End Sub
+
+  Private Sub OnThirdLinkClicked(ByVal sender As Object, ByVal e As LinkLabelLinkClickedEventArgs)
+    onRefreshRequested(sender, e)
+  End Sub
+
+  Private Sub OnFourthLinkClicked(ByVal sender As Object, ByVal e As LinkLabelLinkClickedEventArgs)
+    handlePreview(sender, e)
+  End Sub
+
+  Private Sub OnFifthLinkClicked(ByVal sender As Object, ByVal e As LinkLabelLinkClickedEventArgs)
+    handleStatusLabels(sender, e)
+  End Sub
+
+  Private Sub OnFirstMenuClicked(ByVal sender As Object, ByVal e As EventArgs)
+    onRefreshRequested(sender, e)
+  End Sub
+
+  Private Sub OnSecondMenuClicked(ByVal sender As Object, ByVal e As EventArgs)
+    onCheckUpdateClick(sender, e)
+  End Sub
+
+  Private Sub OnShowHistoryTab(ByVal sender As Object, ByVal e As EventArgs)
+    MainTabControl.SelectedTab = FourthTabPage
+  End Sub
+
+  Public Sub OpenHomepage()
+    Try
+      System.Diagnostics.Process.Start(_definitionVersion)
+    Catch ex As Exception
+      AppContext.GetLogger().LogError(ex.Message, EncodedStrings.DecodeString(-393505632), EventLogEntryType.Information, EncodedStrings.DecodeString(-393505657))
+    End Try
+  End Sub
+
+  Public Sub OpenSupportPage()
+    Try
+      System.Diagnostics.Process.Start(_engineVersion)
+    Catch ex As Exception
+      AppContext.GetLogger().LogError(ex.Message, EncodedStrings.DecodeString(-393505632), EventLogEntryType.Information, EncodedStrings.DecodeString(-393505657))
+    End Try
+  End Sub
+
+  Private Sub OnHomepageLinkClicked(ByVal sender As Object, ByVal e As LinkLabelLinkClickedEventArgs)
+    OpenHomepage()
+  End Sub
+
+  Private Sub OnHomepageMenuClicked(ByVal sender As Object, ByVal e As EventArgs)
+    OpenHomepage()
+  End Sub
+
+  Private Sub OnRefreshAndReload(ByVal sender As Object, ByVal e As EventArgs) Handles Me.Activated
+    Me.Refresh()
+    UpdateTrayText()
+  End Sub
+
+  Private Sub OnDragEnterHandled(ByVal sender As Object, ByVal e As DragEventArgs) Handles Me.DragDrop
+    OnFileDropped(sender, e)
+  End Sub
+
+  Private Sub OnDragEnterForwarded(ByVal sender As Object, ByVal e As EventArgs) Handles MyBase.Load
+    OnFormLoad(sender, e)
+  End Sub
+
+  Private Sub OnHoverShowHandCursor(ByVal sender As Object, ByVal e As EventArgs)
+    labelNotifyIcon.Cursor = Cursors.Hand
+  End Sub
+
+  Private Sub OnSupportLinkClicked(ByVal sender As Object, ByVal e As EventArgs)
+    handleSupport(sender, e)
+  End Sub
+
+  Private Sub OnFormClosingCollect(ByVal sender As Object, ByVal e As FormClosingEventArgs) Handles Me.FormClosing
+
+    OnFormClosing(sender, e)
+    GC.Collect()
+
+  End Sub
+
+  Private Sub OnCancelForwarded(ByVal sender As Object, ByVal e As EventArgs)
+
+    handleCancel(sender, e)
+
+  End Sub
+
+  Private Sub OnOptionOneChanged(ByVal sender As Object, ByVal e As EventArgs)
+    onTimerTick(sender, e)
+  End Sub
+
+  Private Sub OnOptionTwoChanged(ByVal sender As Object, ByVal e As EventArgs)
+    handleOptionTwo(sender, e)
+  End Sub
+
+  Private Sub OnOptionThreeChanged(ByVal sender As Object, ByVal e As EventArgs)
+    handleOptionThree(sender, e)
+  End Sub
+
+  Private Sub OnOptionFourChanged(ByVal sender As Object, ByVal e As EventArgs)
+    handleOptionFour(sender, e)
+  End Sub
+
+  Private Sub OnOptionFiveChanged(ByVal sender As Object, ByVal e As EventArgs)
+    onMemoryScanClick(sender, e)
+  End Sub
+
+  Private Sub OnOptionSixChanged(ByVal sender As Object, ByVal e As EventArgs)
+    handleOptionSix(sender, e)
+  End Sub
+
+  Private Sub OnOptionSevenChanged(ByVal sender As Object, ByVal e As EventArgs)
+    handleOptionSeven(sender, e)
+  End Sub
+
+  Private Sub OnOptionEightChanged(ByVal sender As Object, ByVal e As EventArgs)
+    handleOptionEight(sender, e)
+  End Sub
+
+  Private Sub OnOptionNineChanged(ByVal sender As Object, ByVal e As EventArgs)
+    onStartDeleteClick(sender, e)
+  End Sub
+
+  Private Sub OnStartScanClicked(ByVal sender As Object, ByVal e As EventArgs)
+    handleStartScan(sender, e)
+  End Sub
+
+  Private Sub OnScanJuiceChanged(ByVal sender As Object, ByVal e As EventArgs)
+    DS.ScanJuice = DS.ScanJuiceMin - ScanJuiceTrackBar.Value * 2
+    ScanJuiceLabel.Text = CStr(DS.ScanJuice)
+    AppSettings.Current().ScanJuice = DS.ScanJuice
+    AppSettings.Current().Save()
+  End Sub
+
+  Private Sub OnCheckAllClicked(ByVal sender As Object, ByVal e As EventArgs)
+    onQuarantineInfectionChanged(sender, e)
+  End Sub
+
+  Private Sub OnClearClicked(ByVal sender As Object, ByVal e As EventArgs)
+    browseQuarantineFolder(sender, e)
+  End Sub
+
+  Private Sub OnSaveClicked(ByVal sender As Object, ByVal e As EventArgs)
+    onPauseButtonClick(sender, e)
+  End Sub
+
+  Private Sub OnLoadClicked(ByVal sender As Object, ByVal e As EventArgs)
+    onResumeButtonClick(sender, e)
+  End Sub
+
+  Private Sub OnPauseClicked(ByVal sender As Object, ByVal e As EventArgs)
+    onStopDriveMonitorClick(sender, e)
+  End Sub
+
+  Private Sub OnResumeClicked(ByVal sender As Object, ByVal e As EventArgs)
+    onStartDriveMonitorClick(sender, e)
+  End Sub
+
+  Private Sub OnQuarantineClicked(ByVal sender As Object, ByVal e As EventArgs)
+    handleQuarantine(sender, e)
+  End Sub
+
+  Private Sub OnRestoreClicked(ByVal sender As Object, ByVal e As EventArgs)
+    handleRestore(sender, e)
+  End Sub
+
+  Private Sub OnDeleteClicked(ByVal sender As Object, ByVal e As EventArgs)
+    onDailyUpdateClick(sender, e)
+  End Sub
+
+  Private Sub OnUpdateClicked(ByVal sender As Object, ByVal e As EventArgs)
+    onMainUpdateClick(sender, e)
+  End Sub
+
+  Private Sub OnDetailsClicked(ByVal sender As Object, ByVal e As EventArgs)
+    handleDetails(sender, e)
+  End Sub
+
+  Private Sub OnExportClicked(ByVal sender As Object, ByVal e As EventArgs)
+    handleExport(sender, e)
+  End Sub
+
+  Private Sub OnDetailsLinkClicked(ByVal sender As Object, ByVal e As LinkLabelLinkClickedEventArgs)
+    onUpdateLinkClicked(sender, e)
+  End Sub
+
+  Private Sub OnHelpLinkClicked(ByVal sender As Object, ByVal e As LinkLabelLinkClickedEventArgs)
+    OnTimerTicked(sender, e)
+  End Sub
+
+  Private Sub OnAboutLinkClicked(ByVal sender As Object, ByVal e As LinkLabelLinkClickedEventArgs)
+    handleCancel(sender, e)
+  End Sub
+
+  Private Sub OnSettingsClicked(ByVal sender As Object, ByVal e As EventArgs)
+    handleSettings(sender, e)
+  End Sub
+
+  Private Sub OnHomeClicked(ByVal sender As Object, ByVal e As EventArgs)
+    handleHome(sender, e)
+  End Sub
+
+  Private Sub OnIgnoreClicked(ByVal sender As Object, ByVal e As EventArgs)
+    onPauseMenuClick(sender, e)
+  End Sub
+
+  Private Sub OnUnignoreClicked(ByVal sender As Object, ByVal e As EventArgs)
+    onResumeMenuClick(sender, e)
+  End Sub
+
+  Private Sub OnWhitelistClicked(ByVal sender As Object, ByVal e As EventArgs)
+    handleWhitelist(sender, e)
+  End Sub
+
+  Private Sub OnBlacklistClicked(ByVal sender As Object, ByVal e As EventArgs)
+    handleBlacklist(sender, e)
+  End Sub
+
+  Private Sub OnPreviewClicked(ByVal sender As Object, ByVal e As EventArgs)
+    handlePreview(sender, e)
+  End Sub
+
+  Private Sub OnSelectAllClicked(ByVal sender As Object, ByVal e As EventArgs) Handles Me.ResizeEnd
+    handleSelectAll(sender, e)
+  End Sub
+
+  Private Sub OnDropHandled(ByVal sender As Object, ByVal e As DragEventArgs) Handles Me.DragOver
+    OnFileDragEnter(sender, e)
+  End Sub
+
+  Private Sub OnHelpMenuClicked(ByVal sender As Object, ByVal e As EventArgs)
+    handleHelpMenu(sender, e)
+  End Sub
+
+  Private Sub OnReportClicked(ByVal sender As Object, ByVal e As EventArgs)
+    handleReport(sender, e)
+  End Sub
+
+  Private Sub OnFeedbackClicked(ByVal sender As Object, ByVal e As EventArgs)
+    handleFeedback(sender, e)
+  End Sub
+
+  Private Sub OnUpdateCheckClicked(ByVal sender As Object, ByVal e As EventArgs)
+    handleUpdateCheck(sender, e)
+  End Sub
+
+  Private Sub OnScanDateChanged(ByVal sender As Object, ByVal e As EventArgs)
+
+    AppSettings.Current().CompleteSystemScanStartingFrom = CDate(GetDateTimePicker28.Value.ToShortDateString)
+    AppSettings.Current().Save()
+
+    buildLabelCompareScanDates()
+  End Sub
+
+  Private Sub OnOpenWebsiteClicked(ByVal sender As Object, ByVal e As EventArgs)
+    Try
+      System.Diagnostics.Process.Start(EncodedStrings.DecodeString(-393483503))
+    Catch ex As Exception
+      AppContext.GetLogger().LogError(ex, EncodedStrings.DecodeString(-393505632), EventLogEntryType.Information, EncodedStrings.DecodeString(-393505657))
+    End Try
+  End Sub
+
+  Private Sub NotifyDatabaseState(ByVal remainingCount As Long, ByVal scanInProgress As Database)
+
+    If (remainingCount > 3) AndAlso scanInProgress = Database.[False] Then
+      DS.NewMessage(EncodedStrings.DecodeString(-393538305))
+    ElseIf remainingCount < 0 Then
+      DS.NewMessage(EncodedStrings.DecodeString(-393538384))
+    End If
+  End Sub
+
+  Private Sub OnRescanClicked(ByVal sender As Object, ByVal e As EventArgs)
+    ToolStripButtonBarbeerNow.Enabled = False
+    FooterLabel.Refresh()
+    Application.DoEvents()
+    BarbeerExec()
+    ToolStripButtonBarbeerNow.Enabled = True
+  End Sub
+
+  Private Sub OnRefreshClicked(ByVal sender As Object, ByVal e As EventArgs) Handles Me.Resize
+    Me.Refresh()
+    Application.DoEvents()
+  End Sub
+
+  Private Sub OnLoadFormClicked(ByVal sender As Object, ByVal e As EventArgs)
+    handleLoadForm(sender, e)
+  End Sub
+
+  Public Function FileExistsWithValidHash(ByVal fileName As String) As Boolean
+
+    Dim retVal As Boolean = False
+
+    Try
+      Dim myDefFileDBHash As String = AppDomain.CurrentDomain.BaseDirectory.ToString
+
+      retVal = IsFileHashValid(myDefFileDBHash & EncodedStrings.DecodeString(-393538449) & fileName)
+
+    Catch fileX As Exception
+
+    End Try
+    Return retVal
+
+  End Function
+
+  Public Function IsFileHashValid(ByVal fileName As String) As Boolean
+
+    Dim hashValuesArray As String()
+    Dim retVal As Boolean = False
+
+    Try
+
+      Try
+        Dim hashReader As New StreamReader(fileName)
+        hashValuesArray = hashReader.ReadLine.Split(":"c)
+        hashReader.Close()
+      Catch hashReadX As Exception
+
+      End Try
+
+      Dim myScanMD5 As String
+      Dim firstFileStream As New FileStream(fileName, FileMode.Open)
+      Try
+
+        Dim myTextBuffer(CInt(firstFileStream.Length - 513)) As Byte
+        firstFileStream.Seek(512, System.IO.SeekOrigin.Begin)
+        firstFileStream.Read(myTextBuffer, 0, CInt(firstFileStream.Length - 513))
+        firstFileStream.Close()
+
+        myScanMD5 = _appHelper.GetMD5Hash(myTextBuffer)
+        If myScanMD5 = hashValuesArray(5) Then
+          retVal = True
+        End If
+
+      Catch fileHashChecksumX1 As Exception
+
+      End Try
+
+    Catch fileX As Exception
+
+    End Try
+    Return retVal
+
+  End Function
+End Class

@@ -1,0 +1,56 @@
+Imports System.IO
+
+Friend NotInheritable Class ReportBrowserForm
+    Private reportFolder As String = AppContext.awl().azc().awy()
+    Private reportHelper As BELRITECPCMed.Helper = New BELRITECPCMed.Helper()
+
+    Public Sub New()
+        InitializeComponent()
+    End Sub
+
+    <System.Runtime.ConstrainedExecution.PrePrepareMethod()> _
+    Private Sub ReportBrowserForm_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
+        ' This flag is Shared, so cross-thread checks are off for every control in the process,
+        ' not only this form.
+        Control.CheckForIllegalCrossThreadCalls = False
+        System.Runtime.CompilerServices.RuntimeHelpers.PrepareConstrainedRegions()
+        Try
+            LoadReportFiles()
+        Catch ex As Exception
+            AppContext.awj().dl(ex, EncodedStrings.DecodeString(-393505632), EventLogEntryType.Information, EncodedStrings.DecodeString(-393505657))
+        End Try
+    End Sub
+
+    <System.Runtime.ConstrainedExecution.PrePrepareMethod()> _
+    Public Sub LoadReportFiles()
+        System.Runtime.CompilerServices.RuntimeHelpers.PrepareConstrainedRegions()
+        Dim files As String()
+        Try
+            If Directory.Exists(AppContext.awl().azc().awy()) Then
+                ' Items are appended without clearing, so a second call lists each file twice. Tag
+                ' keeps the full path for the selection handler.
+                files = Directory.GetFiles(reportFolder)
+                For Each reportPath As String In files
+                    FileNameListView.Items.Add(Path.GetFileNameWithoutExtension(reportPath).ToString()).Tag = reportPath
+                Next
+            End If
+        Catch ex As Exception
+            AppContext.awj().dl(ex, EncodedStrings.DecodeString(-393505632), EventLogEntryType.Information, EncodedStrings.DecodeString(-393505657))
+        End Try
+    End Sub
+
+    <System.Runtime.ConstrainedExecution.PrePrepareMethod()> _
+    Private Sub FileNameListView_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles FileNameListView.SelectedIndexChanged
+        System.Runtime.CompilerServices.RuntimeHelpers.PrepareConstrainedRegions()
+        Try
+            ' Clearing first leaves the detail list empty when the selection is removed, since the
+            ' event also fires with no selected item.
+            ReportListView.Items.Clear()
+            If FileNameListView.SelectedItems.Count > 0 Then
+                reportHelper.loadListViewData(ReportListView, FileNameListView.SelectedItems(0).Tag.ToString())
+            End If
+        Catch ex As Exception
+            AppContext.awj().dl(ex, EncodedStrings.DecodeString(-393505632), EventLogEntryType.Information, EncodedStrings.DecodeString(-393505657))
+        End Try
+    End Sub
+End Class
