@@ -1,0 +1,10 @@
+#!/bin/bash
+# Builds every part in Security.slnx and runs the tests under mono (and Xvfb where there is no display).
+set -eo pipefail
+cd "$(dirname "$0")"
+export MONO_IOMAP=all
+dotnet build Security.slnx -nologo -v q
+RUNNER=$(ls ~/.nuget/packages/xunit.runner.console/2.9.3/tools/net472/xunit.console.exe)
+XVFB=""; [ -z "$DISPLAY" ] && XVFB="xvfb-run -a"
+$XVFB mono "$RUNNER" tests/bin/Debug/Security.Tests.dll -noshadow -parallel none | tee /tmp/security-tests.log
+awk '/Total:/ {gsub(",","");t=$3;f=$5+$7} END {print t-f " passed, " f " failed"}' /tmp/security-tests.log
