@@ -6,7 +6,7 @@ export MONO_IOMAP=all
 dotnet build Security.slnx -nologo -v q
 # The definition update server stand-in (stubs/update-server) on 127.0.0.1:8765, for the update tests.
 python3 -m http.server 8765 --bind 127.0.0.1 --directory stubs/update-server >/dev/null 2>&1 &
-SERVER=$!; trap 'kill $SERVER' EXIT; sleep 1
+SERVER=$!; trap 'kill $SERVER 2>/dev/null || true' EXIT; sleep 1
 RUNNER=$(ls ~/.nuget/packages/xunit.runner.console/2.9.3/tools/net472/xunit.console.exe)
 XVFB=""; [ -z "$DISPLAY" ] && XVFB="xvfb-run -a"
 $XVFB mono "$RUNNER" tests/bin/Debug/Security.Tests.dll -noshadow -parallel none | tee /tmp/security-tests.log
