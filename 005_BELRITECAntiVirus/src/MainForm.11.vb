@@ -2,7 +2,7 @@ Imports BELRITECPCMed
 Imports Schedule
 
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
-Partial Public Class MainForm
+Partial Friend Class MainForm
     Inherits System.Windows.Forms.Form
 
     'Required by the Windows Form Designer
@@ -92,7 +92,7 @@ Partial Public Class MainForm
     Friend WithEvents ColumnHeader27 As System.Windows.Forms.ColumnHeader
     Friend WithEvents ColumnHeader28 As System.Windows.Forms.ColumnHeader
     Friend WithEvents ColumnHeader29 As System.Windows.Forms.ColumnHeader
-    Friend WithEvents MenuStrip1 As System.Windows.Forms.MenuStrip
+    Friend WithEvents MenuStrip1 As System.Windows.Forms.Panel
     Friend WithEvents FileToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents ApplicationExitToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents HistoryToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem

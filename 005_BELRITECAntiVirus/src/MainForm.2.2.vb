@@ -7,7 +7,7 @@ Imports BELRITECPCMed
 Imports VerticalProgressBar
 Imports System.Management
 
-Partial Public Class MainForm
+Partial Friend Class MainForm
     Inherits System.Windows.Forms.Form
 
 #Region "Class Members Declarations"
@@ -43,10 +43,6 @@ Partial Public Class MainForm
     Dim vnq As String = LanguageSettings.Instance().GetResourceManager().GetString("")
 
 #End Region
-
-    Public Sub New()
-        InitializeComponent()
-    End Sub
 
 #Region "Component Designer generated code"
 

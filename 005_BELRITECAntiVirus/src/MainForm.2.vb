@@ -82,11 +82,11 @@ Partial Friend NotInheritable Class MainForm
     Private _listLock As Object = New Object
     Private _configStore As New ConfigStore(AddressOf ShowScanSummary)
     Private _detailTextCallback As New EventLogger(AddressOf CheckLicenseAndClean)
-    Private _pauseHandler As New PauseCallback(AddressOf PauseScan)
+    Private _pauseHandler As New PauseCallback(AddressOf PauseTheScan)
     Private _fileFilter As New ExitHandler(AddressOf ExitApplication)
-    Private _closeHandler As New ClearHandler(AddressOf ClearResults)
-    Private _clickOnceChecker As New ClickOnceChecker(AddressOf CheckClickOnceUpdate)
-    Private _definitionCache As New ApplyHandler(AddressOf ApplySettings)
+    Private _closeHandler As New ClearHandler(AddressOf UpdateElapsedLabel)
+    Private _clickOnceChecker As New ClickOnceChecker(AddressOf UpdateFileCountLabel)
+    Private _definitionCache As New ApplyHandler(AddressOf UpdateScanRateLabel)
     Private _definitionVersion As String = EncodedStrings.DecodeString(-393508247)
     Private _engineVersion As String = EncodedStrings.DecodeString(-393508297)
     Private _deleteLock As Object = New Object
@@ -106,22 +106,7 @@ Partial Friend NotInheritable Class MainForm
     ''' </summary>
     Public Sub New()
         InitializeComponent()
-    End Sub
-
-#End Region
-
-#Region "Methods"
-
-    <System.Diagnostics.DebuggerNonUserCode()> _
-    Protected Overloads Overrides Sub Dispose(ByVal disposing As Boolean)
-        ' Only an explicit Dispose releases the container. The finalizer path passes disposing as
-        ' False and skips it, and the Nothing check covers a form that never assigned a container.
-        If disposing AndAlso (_components IsNot Nothing) Then
-            _components.Dispose()
-        End If
-        ' The base form is disposed last, after the components it may still reference, and this
-        ' runs even when the container was skipped.
-        MyBase.Dispose(disposing)
+        JoinControls()
     End Sub
 
 #End Region

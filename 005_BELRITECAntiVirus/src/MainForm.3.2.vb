@@ -1,6 +1,6 @@
 Imports System.ComponentModel
 
-Partial Public Class MainForm
+Partial Friend Class MainForm
     Inherits System.Windows.Forms.Form
 
 #Region " Member Variables - Primary UI Elements "
@@ -49,7 +49,7 @@ Partial Public Class MainForm
     Friend WithEvents mv As TextBox
     Friend WithEvents mw As Label
     Friend WithEvents mx As Label
-    Friend WithEvents my As Label
+    Friend WithEvents myLabel As Label
     Friend WithEvents mz As Label
     Friend WithEvents na As TextBox
     Friend WithEvents nb As Label

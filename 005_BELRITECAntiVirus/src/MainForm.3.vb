@@ -72,7 +72,7 @@ Partial Friend NotInheritable Class MainForm
     Friend WithEvents restoreButton As BELRITEC.AntiVirus.GlassButton
     Friend WithEvents deleteAllButton As BELRITEC.AntiVirus.GlassButton
     Friend WithEvents gameModeButton As BELRITEC.AntiVirus.GlassButton
-    Friend WithEvents button2 As BELRITEC.AntiVirus.GlassButton
+    Friend WithEvents button2 As System.Windows.Forms.Button
     Friend WithEvents nosButton As BELRITEC.AntiVirus.GlassButton
     Friend WithEvents superChargeButton As BELRITEC.AntiVirus.GlassButton
     Friend WithEvents turboButton As BELRITEC.AntiVirus.GlassButton

@@ -1,4 +1,4 @@
-Partial Public Class MainForm
+Partial Friend Class MainForm
     Inherits System.Windows.Forms.Form
 
 #Region "Properties"

@@ -219,7 +219,7 @@ Partial Friend NotInheritable Class MainForm
 
     End Sub
 
-    Private Sub OnTimerTick(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub OnCleanTimerTick(ByVal sender As System.Object, ByVal e As System.EventArgs)
         CheckLicenseAndClean()
     End Sub
 
@@ -248,7 +248,7 @@ Partial Friend NotInheritable Class MainForm
             End If
 
             tmrInactivity.Stop()
-            tmrSchedule = Nothing
+            seScheduleTimer = Nothing
             ' The window is hidden first so it disappears while the scanner shuts down.
             Hide()
             AppContext.Instance.StatusMessage = "Closing Form"
@@ -279,7 +279,7 @@ Partial Friend NotInheritable Class MainForm
 
     Private Sub LoadSettings()
         Try
-            LicenseValidator.TraceLog.LogMessage(("LoadMainAfterWizardIfReqired"))
+            TraceLog.LogMessage(("LoadMainAfterWizardIfReqired"))
             GetTextBox20.Text = shc.QuarantineFolder
             txtExclude.Text = shc.ExcludeFileFilter
 
@@ -435,7 +435,7 @@ Partial Friend NotInheritable Class MainForm
         ' A date outside the picker's MinDate to MaxDate range throws, and no Try here catches it.
         GetDateTimePicker28.Value = AppSettings.Instance.CompleteSystemScanStartingFrom
 
-        LicenseValidator.TraceLog.LogMessage(("LoadMainAfterWizardIfReqired done"))
+        TraceLog.LogMessage(("LoadMainAfterWizardIfReqired done"))
 
     End Sub
 

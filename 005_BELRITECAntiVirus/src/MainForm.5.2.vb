@@ -1,4 +1,4 @@
-Partial Public Class MainForm
+Partial Friend Class MainForm
     Inherits System.Windows.Forms.Form
 
 #Region "Global Class Properties"
@@ -74,7 +74,7 @@ Partial Public Class MainForm
                     ' the same second build the same name.
                     TheScanResultFileName = ScanReportName & "Scan_Report_Results_" & Now.ToString("yyyyMMdd_HHmmss") & ".csv"
 
-                    Call saveListViewData(lstResults, TheScanResultFileName)
+                    Call _appHelper.saveListViewData(lstResults, TheScanResultFileName)
                     DisplayScanReport(TheScanResultFileName)
 
                 End If

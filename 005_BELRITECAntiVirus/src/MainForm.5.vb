@@ -68,7 +68,6 @@ Partial Friend NotInheritable Class MainForm
             Try
                 Try
                     _lastScanTime = DateTime.Now
-                    SetConfig()
                     ' The form starts minimised and hidden, so only the tray is visible until it
                     ' is shown again.
                     Me.WindowState = FormWindowState.Minimized
@@ -89,7 +88,6 @@ Partial Friend NotInheritable Class MainForm
                     ' The RestoreButton visibility set in either branch is overwritten below by
                     ' the licence-status check.
                     If AppContext.GetCurrent().CheckClientID(AppSettings.GetInstance().RegCode) Then
-                        DisableRegistration()
                         Me.PathTextBox.Enabled = False
                         Me.DescriptionTextBox.Enabled = False
                         Me.RegisterButton.Enabled = False
@@ -107,7 +105,6 @@ Partial Friend NotInheritable Class MainForm
                 ' so it cannot rely on any later step having finished.
                 ThreadPool.QueueUserWorkItem(AddressOf OnFormShown)
 
-                SemiInitForm()
                 ' BeginInvoke only queues the callback. It runs on the UI thread when the message
                 ' loop processes it, not at this point.
                 Me.ReportDetailLabel.BeginInvoke(Me._reloadCallback)

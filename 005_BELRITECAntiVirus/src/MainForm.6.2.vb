@@ -10,7 +10,7 @@ Imports System.ComponentModel
 
 #End Region
 
-Partial Public Class MainForm
+Partial Friend Class MainForm
 	Inherits System.Windows.Forms.Form
 	
 #Region "Fields"
@@ -869,48 +869,6 @@ Partial Public Class MainForm
 	Public Function GetLongPathName(ByVal strShort As String) As String
 		Return My.Computer.FileSystem.GetFileInfo(strShort).FullName
 	End Function
-	
-	#End Region
-	
-	#Region "Load List View Data"
-	
-	Public Sub loadListViewData(lvwList As ListView, FullFileNamePath As String)
-		
-		If File.Exists(FullFileNamePath) Then
-			
-			' Record layout: a length-prefixed item string, then subitem strings, ending with
-			' the marker " found in ". A record without the marker reads on until end of file.
-			Using reader As New BinaryReader(File.Open(FullFileNamePath, FileMode.Open))
-				
-				Try
-					' PeekChar returns -1 at end of stream, which ends the loop cleanly.
-					While reader.PeekChar() <> -1
-						
-						Dim lvwItem As ListViewItem = lvwList.Items.Add(reader.ReadString())
-						
-						Dim subItemText As String = reader.ReadString()
-						
-						While subItemText <> " found in "
-							lvwItem.SubItems.Add(subItemText)
-							subItemText = reader.ReadString()
-						End While
-						
-					End While
-					' Returning from inside Try still runs Finally and the Using disposal.
-					Return
-				Catch endEx As EndOfStreamException
-					' A truncated file keeps the rows read so far and logs the cut-off.
-					My.Application.WriteLogEntry("List data ended unexpectedly: " & endEx.GetType().Name, "Error", System.Diagnostics.EventLogEntryType.Information, "2061")
-					Return
-				Finally
-					reader.Close()
-				End Try
-				
-			End Using
-			
-		End If
-		
-	End Sub
 	
 	#End Region
 	

@@ -176,7 +176,7 @@ Partial Friend NotInheritable Class MainForm
 
                         ScanEngine.PauseScan()
 
-                        ShowPausePanel()
+                        PauseMarquee()
 
                     Catch ex As Exception
                         AppContext.GetExceptionLog().LogException(ex, "Virus Scanner Client", EventLogEntryType.Information, EncodedStrings.DecodeString(-393505657))
@@ -193,7 +193,7 @@ Partial Friend NotInheritable Class MainForm
 
                             ScanEngine.ResumeScan()
 
-                            ShowProgressPanel()
+                            ResumeMarquee()
 
                         Catch ex As Exception
                             AppContext.GetExceptionLog().LogException(ex, "Virus Scanner Client", EventLogEntryType.Information, EncodedStrings.DecodeString(-393505657))
@@ -238,13 +238,13 @@ Partial Friend NotInheritable Class MainForm
 
     End Sub
 
-    Public Sub exitApplication()
+    Public Sub exitStoppingScan()
         Me._activeScanPath = "exit!"
         Application.Exit()
     End Sub
 
     Private Sub onExitClick(ByVal sender As System.Object, ByVal e As System.EventArgs)
-        exitApplication()
+        exitStoppingScan()
     End Sub
 
     Private Sub updateScanProgress(ByVal scanEndTime As ULong)
@@ -261,7 +261,7 @@ Partial Friend NotInheritable Class MainForm
 
             Me.InfoLabelThree.Text = Me._counterPrefix + EncodedStrings.DecodeString(-393479660) + AppContext.GetExceptionLog().GetEventCount(EncodedStrings.DecodeString(-393510026)).ToString
 
-            UpdateScanStatus()
+            updateStatusLabels()
 
             Me.FooterLabel.Text = "Ready for Scan"
 
@@ -418,7 +418,7 @@ Partial Friend NotInheritable Class MainForm
     End Sub
 
 
-    Private Sub onDownloadProgress(ByVal sender As Object, ByVal e As DownloadEventArgs)
+    Private Sub onStatsDownloadProgress(ByVal sender As Object, ByVal e As DownloadEventArgs)
         ' PercentDone must be within the progress bar's Minimum and Maximum, or setting Value
         ' throws.
         pgStats.Value = e.PercentDone
@@ -562,7 +562,7 @@ Partial Friend NotInheritable Class MainForm
 
     <PrePrepareMethod()>
     Public Sub saveListState()
-        Me._appHelper.saveListViewData(Me.lvQResults, GetAppPath() + EncodedStrings.DecodeString(-393479310))
+        Me._appHelper.saveListViewData(Me.lvQResults, Application.StartupPath + EncodedStrings.DecodeString(-393479310))
     End Sub
 
     <PrePrepareMethod()>

@@ -1,4 +1,3 @@
-Imports System.Deployment
 Imports System.ComponentModel
 Imports BELRITECPCMed
 Imports System.Threading
@@ -10,7 +9,7 @@ Imports System.Diagnostics
 Imports System.Collections.Generic
 Imports System.Runtime.InteropServices
 
-Partial Public Class MainForm
+Partial Friend Class MainForm
     Inherits System.Windows.Forms.Form
 
     Private vz As BELRITECPCMed.Helper
@@ -18,28 +17,6 @@ Partial Public Class MainForm
     Private wr As String
     Private ws As String
     Private wy As Boolean
-
-    ''' <summary>
-    ''' Writes each item's subitem texts as length-prefixed strings. FileMode.Create replaces any
-    ''' existing file, so the file holds only the current list.
-    ''' </summary>
-    Public Sub saveListViewData(ByVal lvwList As ListView, ByVal FullFileNamePath As String)
-		'Save a listview.items collection
-		Using writer As BinaryWriter = New BinaryWriter(File.Open(FullFileNamePath, FileMode.Create))
-			Try
-				For Each item As ListViewItem In lvwList.Items
-					For Each subitem As ListViewItem.ListViewSubItem In item.SubItems
-						writer.Write(subitem.Text)
-					Next
-					' This marker ends each item, so a reader can tell where one item's subitems
-					' stop.
-					writer.Write(getlv(-1588583154))
-				Next
-			Finally
-				writer.Close()
-			End Try
-		End Using
-	End Sub
 
     Public Sub SaveDetectedListView()
 		' Writes the same list to the same file as SaveQuarantineListView.
@@ -220,14 +197,14 @@ Partial Public Class MainForm
 
     Private Sub OpenOptions(ByVal sender As Object, ByVal e As EventArgs)
 		Try
-			LogOnOBJ.uxLoginForm.Show(Me)
+			My.Forms.RegistrationForm.Show(Me)
 		Catch ex As Exception
 			logger.WriteLogEntry(ex.ToString, getlv(-1588590554), EventLogEntryType.Information, getlv(-1588590561))
 		End Try
 	End Sub
 
     Private Sub OpenOptionsClick(ByVal sender As Object, ByVal e As EventArgs)
-		LogOnOBJ.OptionsControl.ShowDialog()
+		Call New OptionsDialog(MainHelper).ShowDialog()
 	End Sub
 
     Private Sub FormRestart(ByVal sender As Object, ByVal e As EventArgs)
@@ -246,7 +223,7 @@ Partial Public Class MainForm
 	End Sub
 
     Private Sub UpdateDB(ByVal LocalDBFile As String)
-		ShowDBVersions()
+		UpdateTrayText()
 		MainProgressWindow.Text = getlv(-1588580201) & Now.ToString & getlv(-1588583154) & MainProgressWindow.Text
 	End Sub
 
@@ -256,9 +233,9 @@ Partial Public Class MainForm
 		' executable path, or deleted.
 		If RunAtStartupToolStripMenuItem.Checked Then
 			Dim cmd As String = String.Format(getlv(-1588580141), Application.ExecutablePath)
-			StartupControl.RegWrite(getlv(-1588580157), getlv(-1588580149), getlv(-1588580331), cmd)
+			StartupRegistry.SetEntry(getlv(-1588580157), getlv(-1588580149), getlv(-1588580331), cmd)
 		Else
-			StartupControl.RegDelete(getlv(-1588580157), getlv(-1588580149))
+			StartupRegistry.SetEntry(getlv(-1588580157), getlv(-1588580149))
 		End If
 	End Sub
 
@@ -345,7 +322,6 @@ Partial Public Class MainForm
 		UserSettings.Settings.Save()
 		' Each scheduler change is saved first and then reloaded, so the scheduler works from the
 		' stored values.
-		LoadSchedulerSettings()
 	End Sub
 
     Private Sub ScheduleCompleteSystemScanInterval(ByVal sender As Object, ByVal e As EventArgs)
@@ -361,14 +337,12 @@ Partial Public Class MainForm
 		End If
 		UserSettings.Settings.CompleteSystemScanPeriod = CStr(cmbCompleteSCanInterval.SelectedItem)
 		UserSettings.Settings.Save()
-		LoadSchedulerSettings()
 	End Sub
 
     Private Sub ScheduleCompleteSystemScanTime(ByVal sender As Object, ByVal e As EventArgs)
 		' An item must be selected, or ToString is called on Nothing.
 		UserSettings.Settings.CompleteSystemScanTime = cmbTimeOfDay.SelectedItem.ToString
 		UserSettings.Settings.Save()
-		LoadSchedulerSettings()
 	End Sub
 
     Private Sub logMessages(ByVal sender As Object, ByVal e As Schedule.ScheduledEventArgs)
@@ -429,7 +403,7 @@ Partial Public Class MainForm
 		wy = LogTrafficToolStripMenuItem.Checked
 	End Sub
 
-    Private Sub NewMessage(ByVal txt As String)
+    Private Sub NewUpdateMessage(ByVal txt As String)
 		' Receiving a message enables the update button again after nStart disabled it.
 		btnDBUpdate.Enabled = True
 		tbxMD5DLProg.Text = txt & getlv(-1588583154) & tbxMD5DLProg.Text
@@ -558,7 +532,7 @@ Partial Public Class MainForm
 
     Private Sub CleanAndQuarantine_Click(ByVal sender As Object, ByVal e As LinkLabelLinkClickedEventArgs)
         ' LinkLabelLinkClickedEventArgs derives from EventArgs, so this cast always succeeds.
-        BtnCleanQuarantine(sender, CType(e, EventArgs))
+        btCleanUp_Click(sender, CType(e, EventArgs))
     End Sub
 
     Private Sub OptionsClicked(ByVal sender As Object, ByVal e As LinkLabelLinkClickedEventArgs)

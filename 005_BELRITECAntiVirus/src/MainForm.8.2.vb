@@ -8,29 +8,24 @@ Imports System.Management
 Imports System.Security.Permissions
 Imports System.Threading
 
-Partial Public Class MainForm
+Partial Friend Class MainForm
     Inherits System.Windows.Forms.Form
 
     Dim MyCryptoClass As Helper
 
     Private Sub LinkLabel1_LinkClicked(ByVal e As Object, ByVal e1 As System.Windows.Forms.LinkLabelLinkClickedEventArgs)
-        lblCrystalAVPro_Click(e, e1)
     End Sub
 
     Private Sub lnkSubmit_LinkClicked(ByVal sender As Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs)
-        lnkSubmitKey_Click(sender, e)
     End Sub
 
     Private Sub lblProtectFromAllOtherPCThreats_LinkClicked(ByVal sender As Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs)
-        lblExpandCrystalAVPro_LinkClicked(sender, e)
     End Sub
 
     Private Sub lblExpandCrystalAVPro_Click(ByVal sender As Object, ByVal e As System.EventArgs)
-        lblCrystalAVPro_Click(sender, e)
     End Sub
 
     Private Sub linkSignup_Click(ByVal sender As Object, ByVal e As System.EventArgs)
-        pnlCrystalAVPro_Click(sender, e)
     End Sub
 
     Private Sub pnlRealTimeProtection_Paint(ByVal sender As Object, ByVal e As System.EventArgs)
@@ -58,11 +53,10 @@ Partial Public Class MainForm
     End Sub
 
     Private Sub pnlRealTimeProtection_DragDrop(ByVal sender As Object, ByVal e As System.Windows.Forms.DragEventArgs) Handles Me.DragDrop
-        frmMainPage_DragDrop(sender, e)
+        MainForm_DragDrop(sender, e)
     End Sub
 
     Private Sub MainForm__Resize(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
-        pnlRealTimeProtection_DragEnter(sender, e)
     End Sub
 
     Private Sub lblLearnMore_MouseEnter(ByVal sender As Object, ByVal e As System.EventArgs)
@@ -70,55 +64,42 @@ Partial Public Class MainForm
     End Sub
 
     Private Sub lblLearnMore_Paint(ByVal sender As Object, ByVal e As System.EventArgs)
-        lblLearnMore_MouseClick(sender, e)
     End Sub
 
     Private Sub pnlCrystalAVPro_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
-        frmMainPage_DragDrop(sender, e)
     End Sub
 
     Private Sub lblPriceInfo_Click(ByVal sender As Object, ByVal e As System.EventArgs)
-        frmMainPage_DragDrop(sender, e)
     End Sub
 
     Private Sub chkMonitorFilesystem_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs)
-        pnlCrystalAVPro_DragDrop(sender, e)
     End Sub
 
     Private Sub chkMonitorEMails_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs)
-        pnlCrystalAVPro_MouseClick(sender, e)
     End Sub
 
     Private Sub chkScanFloppies_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs)
-        pnlCrystalAVPro_Enter(sender, e)
     End Sub
 
     Private Sub chkScanUSBOnInsert_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs)
-        lblAllOtherPCThreats_Click(sender, e)
     End Sub
 
     Private Sub txtRealTimeEventLogPath_Click(ByVal sender As Object, ByVal e As System.EventArgs)
-        cboProcessPriority_SelectedValueChanged(sender, e)
     End Sub
 
     Private Sub chkMonitorCreateFiles_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs)
-        BtnPreferencesClick(sender, e)
     End Sub
 
     Private Sub chkMonitorModifyFiles_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs)
-        ApplyNewScheduleSettings(sender, e)
     End Sub
 
     Private Sub chkMonitorOpenFiles_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs)
-        btnResetPreference(sender, e)
     End Sub
 
     Private Sub chkMonitorExecuteFiles_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs)
-        chkAutoRefreshEvents_CheckedChanged(sender, e)
     End Sub
 
     Private Sub chkMonitorTempFiles_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs)
-        frmSettings_Load(sender, e)
     End Sub
 
     Private Sub trkBarScanSpeedValue_ValueChanged(ByVal sender As Object, ByVal e As System.EventArgs)
@@ -126,115 +107,87 @@ Partial Public Class MainForm
     End Sub
 
     Private Sub chkMonitorAllFiles_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs)
-        nUpDownQuarantineExpiryDays_ValueChanged(sender, e)
     End Sub
 
     Private Sub nUpDownFileCheckMaxSize_ValueChanged(ByVal sender As Object, ByVal e As System.EventArgs)
-        txtAutoDownloadRetryAttempts_ValueChanged(sender, e)
     End Sub
 
     Private Sub chkScanEmailWithAI_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs)
-        cboDefAutoUpdateEvery_SelectedIndexChanged(sender, e)
     End Sub
 
     Private Sub btnUpdateSettings_Click(ByVal sender As Object, ByVal e As System.EventArgs)
-        btnSignUpNow_Click(sender, e)
     End Sub
 
     Private Sub chkReattemptDefDownloadOnFailure_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs)
-        lblResetEventLogFilePathToDefault_Click(sender, e)
     End Sub
 
     Private Sub chkHeuristicScan_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs)
-        chkAutoDownloadVerify_CheckedChanged(sender, e)
     End Sub
 
     Private Sub btnRescan_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
-        txtMaxFileSize_Click(sender, e)
     End Sub
 
     Private Sub btnScanNow_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
-        txtDefAutoUpdates_TextChanged(sender, e)
     End Sub
 
     Private Sub lblCrystallizePriceInfo_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
-        chkMoveFilesFoundOnScan_CheckedChanged(sender, e)
     End Sub
 
     Private Sub lblAntiSpyWithProActiveModeDone_MouseEnter(ByVal sender As Object, ByVal e As System.EventArgs)
-        chkEnableAllMonitoring_CheckedChanged(sender, e)
     End Sub
 
     Private Sub lblAntiSpyWithProActiveModeDone_Click(ByVal sender As Object, ByVal e As System.EventArgs)
-        lblCrystallizePatronageAccount_Click(sender, e)
     End Sub
 
     Private Sub btnScanEmail_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
-        chkRealTimeScanAllEMail_CheckedChanged(sender, e)
     End Sub
 
     Private Sub lnkCrystallizePurchaseKey_LinkClicked(ByVal sender As Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs)
-        lblCrystallizePatronageAccount_Click(sender, e)
     End Sub
 
     Private Sub lnkNoKeyGoToSystemSummary_LinkClicked(ByVal sender As Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs)
-        dnloadCompleteSchedules_Click(sender, e)
     End Sub
 
     Private Sub frmReport_Level(ByVal sender As System.Object, ByVal e1 As System.Windows.Forms.LinkLabelLinkClickedEventArgs)
-        frmMainPage_DragDrop(sender, e1)
     End Sub
 
     Private Sub lblSignInGate_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
-        lblProtectFromAllOtherPCThreats_Click(sender, e)
     End Sub
 
     Private Sub btnThreatReport_CheckedChanged_1(ByVal sender As System.Object, ByVal e As System.EventArgs)
-        lnkFeedBackCrystallizePatronageProgram_Click(sender, e)
     End Sub
 
     Private Sub btnResetPreference_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
-        chkMonitorOrExcludeList_CheckedChanged(sender, e)
     End Sub
 
     Private Sub btnInfectionsCount_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
-        chkScanOrExcludeRestoration_CheckedChanged(sender, e)
     End Sub
 
     Private Sub pnlCrystalAVPro_MouseDown(ByVal sender As Object, ByVal e As System.EventArgs)
-        SystemTray_BallonTipTextChanged(sender, e)
     End Sub
 
     Private Sub pnlRealTimeProtection_Drop(ByVal sender As Object, ByVal e As System.EventArgs)
-        TabControlSettings_Selected(sender, e)
     End Sub
 
     Private Sub lstQuarantine_ItemActivate(ByVal sender As Object, ByVal e As System.EventArgs)
-        lnkSubmitKey_Click(sender, e)
     End Sub
 
     Private Sub pnlRealTimeProtection_Resize(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.ResizeEnd
-        pnlCrystalAVPro_Leave(sender, e)
     End Sub
 
     Private Sub pnlCrystalAVPro_DragOver(ByVal sender As System.Object, ByVal e As System.Windows.Forms.DragEventArgs) Handles Me.DragOver
-        dnloadCompleteSchedules_Click(sender, e)
     End Sub
 
     Private Sub lnkBtnQuickScan_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs)
-        LinkLabel1_Click(sender, e)
     End Sub
 
     Private Sub lnkBtnScanThisComputer_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs)
-        btnChangeLogFolderLocation_Click(sender, e)
     End Sub
 
     Private Sub btnSetScanType_Scan(ByVal sender As Object, ByVal e As System.EventArgs)
-        lblTotalInfectionsCount_Click(sender, e)
     End Sub
 
     Private Sub btnSetScanType_CleanFoundViruses(ByVal sender As Object, ByVal e As System.EventArgs)
-        btnExportDiagnosticInfo_Click(sender, e)
     End Sub
 
     Private Sub btnResetSchedules_Click(ByVal sender As Object, ByVal e As System.EventArgs)
@@ -242,7 +195,6 @@ Partial Public Class MainForm
         EncryptSettings.DefaultSettings.CompleteSystemScanStartingFrom = CDate(dateCompleteSystemScanStartingFrom.Value.ToShortDateString)
         EncryptSettings.DefaultSettings.Save()
 
-        LoadSchedulerSettings()
     End Sub
 
     Private Sub btnOpenSupportCenter_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
@@ -277,7 +229,7 @@ Partial Public Class MainForm
     End Sub
 
     Private Sub checkforams(ByVal sender As Object, ByVal e As System.EventArgs)
-        chkAutoDownloadDefinitions_CheckedChanged_2(sender, e)
+        chkAutoDownloadDefinitions_CheckedChanged(sender, e)
     End Sub
 
     Public Function VerifyDownloadedDB(ByVal strfileName As String) As Boolean
@@ -343,7 +295,6 @@ Partial Public Class MainForm
             EncryptSettings.DefaultSettings.Save()
         End If
 
-        ProgramSettingsCache.ReattemptonFailedDefDownload = chkReattemptOnFailureToDownload.Checked
     End Sub
 
     Private Sub chkReattemptOnFailureToDownload_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs)
@@ -383,11 +334,10 @@ Partial Public Class MainForm
 
     Private Sub chkVerifyAutoDownload_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
         EncryptSettings.DefaultSettings.VerifyDefinitionsOnDownload = chkVerifyAutoDownload.Checked
-        ProgramSettingsCache.VerifyDefinitionsOnDownload = chkVerifyAutoDownload.Checked
     End Sub
 
     Private Sub chkAutoDownloadDefinitions_CheckedChanged_1(ByVal sender As Object, ByVal e As System.EventArgs)
-        chkUseAutoDefinitionUpdates_CheckedChanged(sender, e)
+        chkAutoDownloadDefinitions_CheckedChanged(sender, e)
     End Sub
 
     Private Sub SetListQuarantineListView(ByVal strFullFilePath As String, ByVal strInfectionType As String, ByVal dtInfected As Date, ByVal strQuarantinePath As String)

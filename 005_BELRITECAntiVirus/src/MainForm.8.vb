@@ -227,7 +227,7 @@ Partial Friend NotInheritable Class MainForm
   End Sub
 
   Private Sub OnSecondLinkClicked(ByVal sender As Object, ByVal e As LinkLabelLinkClickedEventArgs)
-    handleDeleteChecked(sender, e)
+    deleteCheckedItems()
   End Sub
 
   Private Sub OnThirdLinkClicked(ByVal sender As Object, ByVal e As LinkLabelLinkClickedEventArgs)
@@ -235,11 +235,10 @@ Partial Friend NotInheritable Class MainForm
   End Sub
 
   Private Sub OnFourthLinkClicked(ByVal sender As Object, ByVal e As LinkLabelLinkClickedEventArgs)
-    handlePreview(sender, e)
   End Sub
 
   Private Sub OnFifthLinkClicked(ByVal sender As Object, ByVal e As LinkLabelLinkClickedEventArgs)
-    handleStatusLabels(sender, e)
+    updateStatusLabels()
   End Sub
 
   Private Sub OnFirstMenuClicked(ByVal sender As Object, ByVal e As EventArgs)
@@ -296,7 +295,7 @@ Partial Friend NotInheritable Class MainForm
   End Sub
 
   Private Sub OnSupportLinkClicked(ByVal sender As Object, ByVal e As EventArgs)
-    handleSupport(sender, e)
+    btnSupport_Click(sender, e)
   End Sub
 
   Private Sub OnFormClosingCollect(ByVal sender As Object, ByVal e As FormClosingEventArgs) Handles Me.FormClosing
@@ -308,7 +307,6 @@ Partial Friend NotInheritable Class MainForm
 
   Private Sub OnCancelForwarded(ByVal sender As Object, ByVal e As EventArgs)
 
-    handleCancel(sender, e)
 
   End Sub
 
@@ -317,15 +315,12 @@ Partial Friend NotInheritable Class MainForm
   End Sub
 
   Private Sub OnOptionTwoChanged(ByVal sender As Object, ByVal e As EventArgs)
-    handleOptionTwo(sender, e)
   End Sub
 
   Private Sub OnOptionThreeChanged(ByVal sender As Object, ByVal e As EventArgs)
-    handleOptionThree(sender, e)
   End Sub
 
   Private Sub OnOptionFourChanged(ByVal sender As Object, ByVal e As EventArgs)
-    handleOptionFour(sender, e)
   End Sub
 
   Private Sub OnOptionFiveChanged(ByVal sender As Object, ByVal e As EventArgs)
@@ -333,15 +328,12 @@ Partial Friend NotInheritable Class MainForm
   End Sub
 
   Private Sub OnOptionSixChanged(ByVal sender As Object, ByVal e As EventArgs)
-    handleOptionSix(sender, e)
   End Sub
 
   Private Sub OnOptionSevenChanged(ByVal sender As Object, ByVal e As EventArgs)
-    handleOptionSeven(sender, e)
   End Sub
 
   Private Sub OnOptionEightChanged(ByVal sender As Object, ByVal e As EventArgs)
-    handleOptionEight(sender, e)
   End Sub
 
   Private Sub OnOptionNineChanged(ByVal sender As Object, ByVal e As EventArgs)
@@ -349,7 +341,7 @@ Partial Friend NotInheritable Class MainForm
   End Sub
 
   Private Sub OnStartScanClicked(ByVal sender As Object, ByVal e As EventArgs)
-    handleStartScan(sender, e)
+    btScan_Click()
   End Sub
 
   Private Sub OnScanJuiceChanged(ByVal sender As Object, ByVal e As EventArgs)
@@ -384,11 +376,10 @@ Partial Friend NotInheritable Class MainForm
   End Sub
 
   Private Sub OnQuarantineClicked(ByVal sender As Object, ByVal e As EventArgs)
-    handleQuarantine(sender, e)
   End Sub
 
   Private Sub OnRestoreClicked(ByVal sender As Object, ByVal e As EventArgs)
-    handleRestore(sender, e)
+    RestoreSelectedQuarantineFiles(sender, e)
   End Sub
 
   Private Sub OnDeleteClicked(ByVal sender As Object, ByVal e As EventArgs)
@@ -400,11 +391,9 @@ Partial Friend NotInheritable Class MainForm
   End Sub
 
   Private Sub OnDetailsClicked(ByVal sender As Object, ByVal e As EventArgs)
-    handleDetails(sender, e)
   End Sub
 
   Private Sub OnExportClicked(ByVal sender As Object, ByVal e As EventArgs)
-    handleExport(sender, e)
   End Sub
 
   Private Sub OnDetailsLinkClicked(ByVal sender As Object, ByVal e As LinkLabelLinkClickedEventArgs)
@@ -412,19 +401,17 @@ Partial Friend NotInheritable Class MainForm
   End Sub
 
   Private Sub OnHelpLinkClicked(ByVal sender As Object, ByVal e As LinkLabelLinkClickedEventArgs)
-    OnTimerTicked(sender, e)
+    onTimerTick(sender, e)
   End Sub
 
   Private Sub OnAboutLinkClicked(ByVal sender As Object, ByVal e As LinkLabelLinkClickedEventArgs)
-    handleCancel(sender, e)
   End Sub
 
   Private Sub OnSettingsClicked(ByVal sender As Object, ByVal e As EventArgs)
-    handleSettings(sender, e)
+    btnOptions_Click(sender, e)
   End Sub
 
   Private Sub OnHomeClicked(ByVal sender As Object, ByVal e As EventArgs)
-    handleHome(sender, e)
   End Sub
 
   Private Sub OnIgnoreClicked(ByVal sender As Object, ByVal e As EventArgs)
@@ -436,19 +423,15 @@ Partial Friend NotInheritable Class MainForm
   End Sub
 
   Private Sub OnWhitelistClicked(ByVal sender As Object, ByVal e As EventArgs)
-    handleWhitelist(sender, e)
   End Sub
 
   Private Sub OnBlacklistClicked(ByVal sender As Object, ByVal e As EventArgs)
-    handleBlacklist(sender, e)
   End Sub
 
   Private Sub OnPreviewClicked(ByVal sender As Object, ByVal e As EventArgs)
-    handlePreview(sender, e)
   End Sub
 
   Private Sub OnSelectAllClicked(ByVal sender As Object, ByVal e As EventArgs) Handles Me.ResizeEnd
-    handleSelectAll(sender, e)
   End Sub
 
   Private Sub OnDropHandled(ByVal sender As Object, ByVal e As DragEventArgs) Handles Me.DragOver
@@ -456,19 +439,17 @@ Partial Friend NotInheritable Class MainForm
   End Sub
 
   Private Sub OnHelpMenuClicked(ByVal sender As Object, ByVal e As EventArgs)
-    handleHelpMenu(sender, e)
+    btnHelp_Click(sender, e)
   End Sub
 
   Private Sub OnReportClicked(ByVal sender As Object, ByVal e As EventArgs)
-    handleReport(sender, e)
   End Sub
 
   Private Sub OnFeedbackClicked(ByVal sender As Object, ByVal e As EventArgs)
-    handleFeedback(sender, e)
   End Sub
 
   Private Sub OnUpdateCheckClicked(ByVal sender As Object, ByVal e As EventArgs)
-    handleUpdateCheck(sender, e)
+    onCheckUpdateClick(sender, e)
   End Sub
 
   Private Sub OnScanDateChanged(ByVal sender As Object, ByVal e As EventArgs)
@@ -476,7 +457,6 @@ Partial Friend NotInheritable Class MainForm
     AppSettings.Current().CompleteSystemScanStartingFrom = CDate(GetDateTimePicker28.Value.ToShortDateString)
     AppSettings.Current().Save()
 
-    buildLabelCompareScanDates()
   End Sub
 
   Private Sub OnOpenWebsiteClicked(ByVal sender As Object, ByVal e As EventArgs)
@@ -500,7 +480,6 @@ Partial Friend NotInheritable Class MainForm
     ToolStripButtonBarbeerNow.Enabled = False
     FooterLabel.Refresh()
     Application.DoEvents()
-    BarbeerExec()
     ToolStripButtonBarbeerNow.Enabled = True
   End Sub
 
@@ -510,7 +489,6 @@ Partial Friend NotInheritable Class MainForm
   End Sub
 
   Private Sub OnLoadFormClicked(ByVal sender As Object, ByVal e As EventArgs)
-    handleLoadForm(sender, e)
   End Sub
 
   Public Function FileExistsWithValidHash(ByVal fileName As String) As Boolean

@@ -48,7 +48,7 @@ Partial Friend NotInheritable Class MainForm
     End Sub
 
     Private Sub ReturnToStart()
-        ShowHomePage()
+        MainTabControl.SelectedIndex = 0
     End Sub
 
 #End Region
@@ -211,7 +211,7 @@ Partial Friend NotInheritable Class MainForm
         DirectCast(WebUpdateButton, Control).Enabled = False
         DirectCast(WebUpdateButton, Control).Tag = EncodedStrings.DecodeString(-393508107)
         DirectCast(WebUpdateButton, ButtonBase).Text = EncodedStrings.DecodeString(-393508107)
-        UpdateProgressBar.Value = 0
+        pgUpdateLast.Value = 0
         Application.DoEvents()
     End Sub
 
@@ -238,7 +238,7 @@ Partial Friend NotInheritable Class MainForm
             WarningPictureBox.Visible = True
             PathLabel.Visible = True
 
-            UpdateProgressBar.Value = e.PercentDone
+            pgUpdateLast.Value = e.PercentDone
             TitleLabel2.Text = e.PercentDone.ToString() + EncodedStrings.DecodeString(-393483858) + e.TotalFileSize.ToString() + EncodedStrings.DecodeString(-393483886)
 
             SearchTextBox.Text = EncodedStrings.DecodeString(-393483895) + e.PercentDone.ToString() + EncodedStrings.DecodeString(-393483929) + CStr(e.CurrentFileSize) + SearchTextBox.Text
@@ -329,7 +329,7 @@ Partial Friend NotInheritable Class MainForm
     Private Sub OnWebSafeUpdateClick(ByVal sender As Object, ByVal e As System.EventArgs)
         Try
             ' Reset fields
-            UpdateProgressBar.Value = 0
+            pgUpdateLast.Value = 0
             TitleLabel2.Text = String.Empty
             ScanEngine.doWebSafeDBUpdate()
             DirectCast(WebUpdateButton, Control).Enabled = True
@@ -404,7 +404,7 @@ Partial Friend NotInheritable Class MainForm
     End Sub
 
     Private Sub LogDatabaseUpdate(ByVal databaseName As String, ByVal version As String, ByVal count As UInt64)
-        RefreshVersionInfo()
+        SetTitleWithVersion()
         ' RefreshCallback is queued on the form's thread and runs after this method returns.
         Me.BeginInvoke(RefreshCallback)
         ' The logged time is always the daily database's local time, whatever databaseName is
@@ -548,7 +548,7 @@ Partial Friend NotInheritable Class MainForm
             ' ordered by level.
             ScanEngine.OnDemandScanMode = OnDemandScanModeType.Protected
             If AppContext.GetCurrent().GetLevel() < ScanState.Protected Then
-                ScanModeErrorProvider.SetError(Menu_ON_DEMAND_OPTION_PRO, ScanModeWarning)
+                ScanModeErrorProvider.SetError(Menu_ON_DEMAND_OPTION_PRO.Owner, ScanModeWarning)
             End If
         End If
     End Sub
@@ -559,7 +559,7 @@ Partial Friend NotInheritable Class MainForm
             ' This is the same rule as the Protected case: the mode is set first, and the warning
             ' is only shown when the level is below Maximum.
             If AppContext.GetCurrent().GetLevel() < ScanState.Maximum Then
-                ScanModeErrorProvider.SetError(Memu_ON_DEMAND_OPTION_MAX, ScanModeWarning)
+                ScanModeErrorProvider.SetError(Memu_ON_DEMAND_OPTION_MAX.Owner, ScanModeWarning)
             End If
         End If
     End Sub

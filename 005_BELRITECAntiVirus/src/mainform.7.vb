@@ -262,7 +262,7 @@ Partial Friend NotInheritable Class MainForm
         _appHelper.saveListViewData(ResultsListView, LogFileName)
         LogTextBox.Text = EncodedStrings.DecodeString(-393482976) & FileExistsWithValidHash(EncodedStrings.DecodeString(-393482991)).ToString() & EncodedStrings.DecodeString(-393508916) & LogTextBox.Text
         LogTextBox.Text = EncodedStrings.DecodeString(-393483007) & Twister.VerifyDownloadedDB(EncodedStrings.DecodeString(-393482991)).ToString() & EncodedStrings.DecodeString(-393508916) & LogTextBox.Text
-        SetStatus(EncodedStrings.DecodeString(-393482502))
+        SetStatusText(EncodedStrings.DecodeString(-393482502))
         ' FileMode.Open throws if the file is missing, and nothing in this handler catches it.
         Dim fs As New FileStream(Application.StartupPath & EncodedStrings.DecodeString(-393507582), FileMode.Open, FileAccess.Read)
         If fs IsNot Nothing Then
@@ -291,7 +291,7 @@ Partial Friend NotInheritable Class MainForm
     End Sub
 
     Private Sub OnDatabaseReloaded(ByVal message As String)
-        ResetUpdateControls()
+        ResetUpdatePanel()
         Twister.NewMessage(EncodedStrings.DecodeString(-393482682) & Now.ToString())
     End Sub
 
@@ -470,7 +470,6 @@ Partial Friend NotInheritable Class MainForm
         ' before ApplySchedule runs.
         AppSettings.Instance().DefinitionUpdates = CInt(DefinitionUpdatesComboBox.SelectedItem)
         AppSettings.Instance().Save()
-        ApplySchedule()
     End Sub
 
     Private Sub GetComboBox25_SelectedIndexChanged(ByVal sender As Object, ByVal e As EventArgs)
@@ -487,14 +486,12 @@ Partial Friend NotInheritable Class MainForm
         End If
         AppSettings.Instance().CompleteSystemScanPeriod = CStr(GetComboBox25.SelectedItem)
         AppSettings.Instance().Save()
-        ApplySchedule()
     End Sub
 
     Private Sub GetComboBox24_SelectedIndexChanged(ByVal sender As Object, ByVal e As EventArgs)
         ' Throws NullReferenceException if the event fires with no item selected.
         AppSettings.Instance().CompleteSystemScanTime = GetComboBox24.SelectedItem.ToString()
         AppSettings.Instance().Save()
-        ApplySchedule()
     End Sub
 
     Private Sub onScheduledEvent(ByVal sender As Object, ByVal e As Schedule.ScheduledEventArgs)

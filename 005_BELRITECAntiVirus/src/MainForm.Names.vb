@@ -1,0 +1,101 @@
+' Names the code files give the window's controls, joined to them in JoinControls.
+Partial Class MainForm
+
+    Friend UpdateButton, WebUpdateButton, IgnoreButton, ButtonBarAddOnUpdates, ButtonBar2Updates, ScanButton2, BrowseButton, btnPauseScan As System.Windows.Forms.Button
+    Friend btnProgUpdate, CheckUpdateButton, CheckWebUpdateButton, btnDBUpdate, buttonAddOnReportHelp, btnStartScan, ImportButton, PauseButton As System.Windows.Forms.Button
+    Friend btnDMStopMe, StopButton, buttonDiagnosticReportHelp, LaunchButton, PreviousButton, btnResumeUpdate, btnPauseUpdate, btnUpdate As System.Windows.Forms.Button
+    Friend btnStartMonitor, btnStopMonitor, ResumeButton, ClearButton, Endpoint_Restore, iepopup, iepopoff, StartButton As System.Windows.Forms.Button
+    Friend btScan, ApplyButton, CloseButton, OkButton, ViewButton, RegisterButton, btnUpdateLast, btnDailyUpdate As System.Windows.Forms.Button
+    Friend btnStopScan, StartScanButton, StopScanButton, btScanCaption As System.Windows.Forms.Button
+    Friend ConserveMemoryCheckBox, quarantineCheckbox, cbQuarntine, chkReattemptOnFailureToDownload, chkQuarantineInfectedFile, chkAutoRetryUntilDownloadedSuccessfully, chkVerifyAutoDownload, GetCheckBox13 As System.Windows.Forms.CheckBox
+    Friend PreFilterCheckBox, chkCheckandDownloadContinuously, chkRetryDownloadOnFailure, chkLegacyDefinitionUpdate, chkOnlyScanUnsignedFiles, chkPrioritiseOnAccess, chkEnableVoice, chkDirectInjection As System.Windows.Forms.CheckBox
+    Friend chkFastScan, chkEnableProcessMon, chkQuickScanDefault, chkCustomScanDefault, chkCompleteScanDefault, chkDefaultConserveMemory, chkPreFilterFiles As System.Windows.Forms.CheckBox
+    Friend GetComboBox25, GetComboBox24, cboLanguage, cmbCompleteSCanInterval, cmbUpdateInterval, cmbTimeOfDay As System.Windows.Forms.ComboBox
+    Friend GetDateTimePicker28, scrCompleteStartAt, dateCompleteSystemScanStartingFrom As System.Windows.Forms.DateTimePicker
+    Friend ScanModeErrorProvider, MainErrorProvider As System.Windows.Forms.ErrorProvider
+    Friend frmSelectLocationDialog, FolderDialog As System.Windows.Forms.FolderBrowserDialog
+    Friend FooterLabel, CountLabel, LABEL_SCANTEXT, SizeLabel2, TimeLabel2, PathLabel, lblScanStatusAlert, lblItemCount As System.Windows.Forms.Label
+    Friend ProgressPercentLabel, InfoLabelOne, VersionLabel2, lblTotalInfectionsCount, lblDrivePercent, InfoLabelThree, InfoLabelFive, LABEL_FolderName As System.Windows.Forms.Label
+    Friend lstQueueCount, LABEL_DURATION, ReportDetailLabel, DetailLabelTwo, GetLabel9, ScanDrivesTitleLabel, DrivePercentLabel, HeaderLabel As System.Windows.Forms.Label
+    Friend ProxyStatusLabel, HostInfoLabel, ResultLabelOne, lblScanEndTime, lblScanFileCount, lblStatsFilesScanned, lblUpdatePaused, LogLabel As System.Windows.Forms.Label
+    Friend lblStarting, TitleLabel2, lblEndpoint_Backup_Status, GetLabel29, GetLabel32, FileCountLabel, FormTitleLabel, OfflineExpiresLabel As System.Windows.Forms.Label
+    Friend ScanProgressLabel, DbAvailableLabel, SoldToLabel, ComputerNameLabel, ProxyLabel, FolderLabel, GlowLabel, lblVaultDir As System.Windows.Forms.Label
+    Friend lblScanMemCount, lblLastScanTime, lblLastScanFilesScanned, DetailLabelOne, lblUpdateDone3, lblUpDone2, lblQDeleted, lblProgramUpdateBarStatus As System.Windows.Forms.Label
+    Friend lblActualJuice, DriveScanJuiceLabel, ScanJuiceLabel, lblMainDBDowloadProgressBarStatus, labelNotifyIcon, lblExpandCrystalAVPro, labelAddonProgress, labelAddOnDownloadProgress As System.Windows.Forms.Label
+    Friend GetLinkLabel62, ThirdLinkLabel, SixthLinkLabel, FifthLinkLabel, GetLinkLabel76, GetLinkLabel75, GetLinkLabel77, SecondLinkLabel As System.Windows.Forms.LinkLabel
+    Friend SeventhLinkLabel, FirstLinkLabel, FourthLinkLabel, RegisterLinkLabel As System.Windows.Forms.LinkLabel
+    Friend lvwQuarantine, ResultsListView, lvQResults, lvQDetections, GetListView35, lstFileEvents, lstMemoryProcess, lvwModulesList As System.Windows.Forms.ListView
+    Friend lvwFIleChangeList, lvwDetectionList, lvwScannedFilesList, lvwScanFileQueue, lvwErrors, ReportsListView, ReportFilesListView, lvwFileQueueList As System.Windows.Forms.ListView
+    Friend lstvwQuarantine, lstResults As System.Windows.Forms.ListView
+    Friend TrayIcon, NotifyIcon1 As System.Windows.Forms.NotifyIcon
+    Friend nUpDwnChkBxAutoDownloadAttempts, nudLimitCPU, nudAttemptDownloads As System.Windows.Forms.NumericUpDown
+    Friend dlgOpenFile, SourceFileChooser As System.Windows.Forms.OpenFileDialog
+    Friend scanProgressPanel, pnlQuarantine, pnlCabinet, ScanPanel, DriveScanPanel, DriveOptionsPanel, ThemePanel, StartupPanel As System.Windows.Forms.Panel
+    Friend ControlCenterPanel, pnlDetections, ResultsGroup As System.Windows.Forms.Panel
+    Friend InfoPictureBox, MinimizePictureBox, ClosePictureBox, WarningPictureBox, ShieldPictureBox, BrandPictureBox, pbEndpoint_Backup_Status, ProxyPictureBox As System.Windows.Forms.PictureBox
+    Friend LogoPictureBox As System.Windows.Forms.PictureBox
+    Friend ScanProgressBar2, MarqueeProgressBar, ProgressBarMain, DriveScanProgressBar, PROGRESSBAR_1, pbDBDownload, ScanProgressBar, pbarFixer As System.Windows.Forms.ProgressBar
+    Friend pgStats, toolstripAddonProgressBar, EngineUpdateProgressBar, pgUpdateLast, pbCPU, pbRAM, pbMainDBDownload, pbProgramU As System.Windows.Forms.ProgressBar
+    Friend addOnDownloadProgressBar As System.Windows.Forms.ProgressBar
+    Friend tabProgramUpdatesControls, tcMainTabs, tcSettingsTabs, tabMain, tbOptions, pnlRealTimeProtection As System.Windows.Forms.TabControl
+    Friend FourthTabPage, tpDiagnostics, tabProgram, tabUpdates, tpVersion, LogTabPage, tpVersionNumber, tabRegistration As System.Windows.Forms.TabPage
+    Friend FifthTabPage, tbpReports As System.Windows.Forms.TabPage
+    Friend MainProgressWindow, LogTextBox, tbxMD5DLProg, tbxProgramUpdateMessages, tbAddOnNotificationArea, SearchTextBox, UpdateLogTextBox, tbNotificationArea As System.Windows.Forms.TextBox
+    Friend GetTextBox20, txtExclude, tbDriveScanNotificationArea, PathTextBox, DescriptionTextBox, AuthorTextBox, txtHexViewer, ExcludeFileFilter As System.Windows.Forms.TextBox
+    Friend txtExcludeFiles As System.Windows.Forms.TextBox
+    Friend tmrInactivity, StatusTimer As System.Windows.Forms.Timer
+    Friend ToolStripButtonBarbeerNow As System.Windows.Forms.ToolStripButton
+    Friend StopScanningToolStripMenuItem, StartScanningToolStripMenuItem, Menu_ON_DEMAND_OPTION_PRO, Memu_ON_DEMAND_OPTION_MAX, GetMenuItem2, Menu_ON_DEMAND_OPTION_STD, HelpMenuItem2, PauseScanningToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend ResumeScanningToolStripMenuItem, RunAtStartupToolStripMenuItem, OpenMenuItem, SaveMenuItem, GetMenuItem33, GetMenuItem72, LogTrafficToolStripMenuItem, GetMenuItem69 As System.Windows.Forms.ToolStripMenuItem
+    Friend menuItemHide, menuItemShow As System.Windows.Forms.ToolStripMenuItem
+    Friend GetToolStripTextBox70, NewToolStripTextBox1 As System.Windows.Forms.ToolStripTextBox
+    Friend ScanJuice, scrThreshold, trkBarScanSpeedValue, DriveScanJuiceTrackBar, ScanJuiceTrackBar As System.Windows.Forms.TrackBar
+    Friend CPUCounter, RAMCounter As PerformanceCounter
+    Friend autoUpdater, llLive, UpdateScheduler As BELRITEC.AppUpdater.AppUpdater
+    Friend ScanEngine, shc, vars, Twister, Scanner, ScannerControl, MainHelper, DS, ProgramSettingsCache As ObraTra.ScanEngine
+    Private ReadOnly logger As AppContext = AppContext.Instance
+    Private UseComputerName As Boolean
+
+    Private Sub JoinControls()
+        myScanner = Engine : _serverScanner = Engine : ScanEngine = Engine : shc = Engine : vars = Engine : Twister = Engine : Scanner = Engine : ScannerControl = Engine : MainHelper = Engine : DS = Engine : ProgramSettingsCache = Engine
+        tcMainTabs = TabControl1 : tabMain = TabControl1 : mainTabControl = TabControl1 : tcSettingsTabs = TabControl2
+        tbOptions = TabControl2 : FourthTabPage = TabPage6 : tabRegistration = TabPage6 : FifthTabPage = TabPage5
+        tpDiagnostics = TabPage5 : tpVersion = TabPage10 : tpVersionNumber = TabPage10 : LogTabPage = TabPage9
+        lvQDetections = ListView6 : ResultsListView = ListView6 : lvwDetectionList = ListView6 : lvQResults = ListView6
+        lvwQuarantine = ListView3 : QuarantineListView = ListView3 : lstvwQuarantine = ListView3 : lstMemoryProcess = ListView1
+        processListView = ListView1 : lvwModulesList = ListView2 : processModuleListView = ListView2 : lvwScannedFilesList = ListView4
+        ScannedFileListView = ListView4 : lvwFIleChangeList = ListView5 : lstFileEvents = ListView5 : ReportsListView = ListView7
+        ReportFilesListView = ListView7 : GetListView35 = ListView7 : lvwErrors = ListView10 : ExceptionsListView = ListView10
+        btnListExceptions = Button38 : lvwScanFileQueue = ListView11 : lvwFileQueueList = ListView11 : ScanQueListView = ListView11
+        btnListScanFileQue = Button15 : LogTextBox = TextBox2 : MainProgressWindow = TextBox2 : UpdateLogTextBox = TextBox6
+        TrayIcon = MainIcon : NotifyIcon1 = MainIcon : GetToolStripTextBox70 = ToolStripTextBox1 : GetComboBox25 = FoundHereCombo
+        cmbCompleteSCanInterval = FoundHereCombo : GetComboBox24 = ComboBox5 : cmbTimeOfDay = ComboBox5 : cmbUpdateInterval = ComboBox2
+        GetDateTimePicker28 = DateTimePicker1 : dateCompleteSystemScanStartingFrom = DateTimePicker1 : GetTextBox20 = TextBox3
+        txtExclude = TextBox1 : txtExcludeFiles = TextBox1 : ExcludeFileFilter = TextBox1 : trkBarScanSpeedValue = TrackBar1
+        ScanJuiceTrackBar = TrackBar1 : ScanJuice = TrackBar1 : scrThreshold = TrackBar2 : DriveScanJuiceTrackBar = TrackBar2
+        chkQuarantineInfectedFile = CheckBox4 : quarantineCheckbox = CheckBox4 : cbQuarntine = CheckBox4 : chkRetryDownloadOnFailure = CheckBox1
+        chkReattemptOnFailureToDownload = CheckBox1 : chkCheckandDownloadContinuously = CheckBox2 : chkAutoRetryUntilDownloadedSuccessfully = CheckBox2
+        chkLegacyDefinitionUpdate = CheckBox3 : chkVerifyAutoDownload = CheckBox3 : nudAttemptDownloads = NumericUpDown1
+        nUpDwnChkBxAutoDownloadAttempts = NumericUpDown1 : pbMainDBDownload = ProgressBar2 : btnDBUpdate = Button19
+        tbxMD5DLProg = TextBox12 : pgUpdateLast = ProgressBar1 : btnDailyUpdate = Button21 : frmSelectLocationDialog = FolderBrowserDialog1
+        FolderDialog = FolderBrowserDialog1 : dlgOpenFile = OpenFileDialog1 : SourceFileChooser = OpenFileDialog1
+        MainErrorProvider = ErrorProvider1 : ScanModeErrorProvider = ErrorProvider1 : pbarFixer = refresher : CPUCounter = PerformanceCounter1
+        RAMCounter = PerformanceCounter2 : StatusTimer = timerEmpty : autoUpdater = appUpdater : llLive = appUpdater
+        UpdateScheduler = appUpdater : lstResults = ListView6
+    End Sub
+
+    ' Marking a detection as a threat copies it to the quarantine list.
+    Private Sub CopyDetection(ByVal item As ListViewItem)
+        QuarantineListView.Items.Add(CType(item.Clone(), ListViewItem))
+    End Sub
+
+    ' The brand colours stand in Stylish.resources beside the program, under hidden names.
+    Private Shared Function ReadBackColor() As Color
+        Return CType(Resources.ResourceManager.CreateFileBasedResourceManager(AppDomain.CurrentDomain.BaseDirectory, "", Nothing).GetObject(""), Color)
+    End Function
+
+    Private Shared Function ReadLinkColor() As Color
+        Return ReadBackColor()
+    End Function
+
+End Class

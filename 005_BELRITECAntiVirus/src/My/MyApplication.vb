@@ -1,0 +1,62 @@
+''' <summary>The editions, one for each licence status from 0 (unlicensed: Trial) up.</summary>
+Friend Enum TipoEdicion
+    Trial
+    Demo
+    Standar
+    Business
+    CCM
+    Metanoia
+    Hermes
+End Enum
+
+Namespace My
+    ''' <summary>The program starts with the main window; the rest are names the files use.</summary>
+    Partial Friend Class MyApplication
+        Public Sub New()
+            SaveMySettingsOnExit = True
+        End Sub
+
+        Protected Overrides Sub OnCreateMainForm()
+            MainForm = Global.BELRITEC.AntiVirus.My.Forms.MainForm
+        End Sub
+
+        Public ReadOnly Property Edicion As TipoEdicion
+            Get
+                Return CType(AppContext.Instance.CurrentLicenseStatus(), TipoEdicion)
+            End Get
+        End Property
+
+        ''' <summary>The registered machine, once the licence service has granted a licence.</summary>
+        Public ReadOnly Property Registro As String
+            Get
+                Return If(AppContext.Instance.CurrentLicenseStatus() = 0, "", AppContext.Instance.GetMachineID())
+            End Get
+        End Property
+
+        Public Property RelEditDialog As String
+
+        Public Function GetServerRegistrationStatus(ByVal code As String) As Boolean
+            Return AppContext.Instance.IsKeyValid(code)
+        End Function
+
+        Public Function bRegistrationDaysLeft() As Boolean
+            Return AppContext.Instance.IsTrialValid()
+        End Function
+
+        Public Sub SetStat(ByVal name As String, ByVal value As Object)
+            AppContext.Instance.Log(name, value)
+        End Sub
+
+        Public Function GetStat(ByVal name As String) As Object
+            Return AppContext.Instance.GetVariableValue(name)
+        End Function
+
+        Public Sub WriteLogEntry(ByVal ParamArray entry As Object())
+            AppContext.Instance.Log(entry)
+        End Sub
+
+        Public Sub STARTUP_CORE2LOG(ByVal ParamArray entry As Object())
+            AppContext.Instance.Log(entry)
+        End Sub
+    End Class
+End Namespace
