@@ -46,7 +46,7 @@ Public Class AppTests
 
     <Fact>
     Public Sub HiddenStringsGiveOneStandInPerKey()
-        Assert.Equal(EncodedStrings.DecodeString(-393505632), EncodedStrings.getlv(-393505632))
+        Assert.Equal(EncodedStrings.DecodeString(-393505632), BELRITECPCMed.getlv(-393505632))
         Assert.NotEqual(EncodedStrings.DecodeString(-393505632), EncodedStrings.DecodeString(-393505657))
         Assert.Equal("", StringHelper.Decode(Nothing))
     End Sub

@@ -43,3 +43,13 @@ Friend Class UpdatesForm
         Show()
     End Sub
 End Class
+
+''' <summary>What the scan engine offers and how it is set.</summary>
+Friend Class Features
+    Inherits OptionsDialog
+
+    Public Sub New(ByVal engine As Object)
+        MyBase.New(engine)
+        Text = "Features"
+    End Sub
+End Class

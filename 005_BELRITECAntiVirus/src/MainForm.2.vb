@@ -43,7 +43,7 @@ Partial Friend NotInheritable Class MainForm
     ''' line. The builder still holds this formatted text afterwards, so anything appended to it
     ''' later follows it.
     ''' </summary>
-    Private ScanModeWarning As String = _logBuilder.AppendFormat(AppContext.GetInstance().GetResourceManager().GetString(EncodedStrings.DecodeString(-393508180)), AppContext.GetInstance().GetProductName()).ToString()
+    Private ScanModeWarning As String = _logBuilder.AppendFormat(AppContext.GetInstance().GetResourceManager().GetString(EncodedStrings.DecodeString(-393508180)) & "", AppContext.GetInstance().GetProductName()).ToString()
     Private _errorText2 As String = AppContext.GetInstance().GetResourceManager().GetString(EncodedStrings.DecodeString(-393508234))
     Private _rowLimit As Integer = 25
     Private _isBusy As Boolean = False

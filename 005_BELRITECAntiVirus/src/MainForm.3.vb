@@ -69,7 +69,7 @@ Partial Friend NotInheritable Class MainForm
     Friend WithEvents scanPauseResumeButton As BELRITEC.AntiVirus.GlassButton
     Friend WithEvents deleteButton As BELRITEC.AntiVirus.GlassButton
     Friend WithEvents restoreAllButton As BELRITEC.AntiVirus.GlassButton
-    Friend WithEvents restoreButton As BELRITEC.AntiVirus.GlassButton
+    Friend WithEvents restoreButton As Button
     Friend WithEvents deleteAllButton As BELRITEC.AntiVirus.GlassButton
     Friend WithEvents gameModeButton As BELRITEC.AntiVirus.GlassButton
     Friend WithEvents button2 As System.Windows.Forms.Button

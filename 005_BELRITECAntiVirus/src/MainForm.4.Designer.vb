@@ -110,6 +110,13 @@ Partial Class MainForm
         Me.CheckBox4 = New System.Windows.Forms.CheckBox
         Me.TextBox3 = New System.Windows.Forms.TextBox
         Me.CheckBox5 = New System.Windows.Forms.CheckBox
+        Me.chkOnlyScanUnsignedFiles = New System.Windows.Forms.CheckBox
+        Me.chkPrioritiseOnAccess = New System.Windows.Forms.CheckBox
+        Me.chkEnableVoice = New System.Windows.Forms.CheckBox
+        Me.chkDirectInjection = New System.Windows.Forms.CheckBox
+        Me.chkFastScan = New System.Windows.Forms.CheckBox
+        Me.chkEnableProcessMon = New System.Windows.Forms.CheckBox
+        Me.ConserveMemoryCheckBox = New System.Windows.Forms.CheckBox
         Me.Button9 = New System.Windows.Forms.Button
         Me.Label39 = New System.Windows.Forms.Label
         Me.Label40 = New System.Windows.Forms.Label
@@ -883,6 +890,13 @@ Partial Class MainForm
         Me.TabPage11.Controls.Add(Me.CheckBox4)
         Me.TabPage11.Controls.Add(Me.TextBox3)
         Me.TabPage11.Controls.Add(Me.CheckBox5)
+        Me.TabPage11.Controls.Add(Me.chkOnlyScanUnsignedFiles)
+        Me.TabPage11.Controls.Add(Me.chkPrioritiseOnAccess)
+        Me.TabPage11.Controls.Add(Me.chkEnableVoice)
+        Me.TabPage11.Controls.Add(Me.chkDirectInjection)
+        Me.TabPage11.Controls.Add(Me.chkFastScan)
+        Me.TabPage11.Controls.Add(Me.chkEnableProcessMon)
+        Me.TabPage11.Controls.Add(Me.ConserveMemoryCheckBox)
         Me.TabPage11.Controls.Add(Me.Button9)
         Me.TabPage11.Controls.Add(Me.Label39)
         Me.TabPage11.Controls.Add(Me.Label40)
@@ -955,6 +969,20 @@ Partial Class MainForm
         resources.ApplyResources(Me.CheckBox5, "CheckBox5")
         Me.CheckBox5.Name = "CheckBox5"
         Me.CheckBox5.UseVisualStyleBackColor = True
+        resources.ApplyResources(Me.chkOnlyScanUnsignedFiles, "chkOnlyScanUnsignedFiles")
+        Me.chkOnlyScanUnsignedFiles.Name = "chkOnlyScanUnsignedFiles"
+        resources.ApplyResources(Me.chkPrioritiseOnAccess, "chkPrioritiseOnAccess")
+        Me.chkPrioritiseOnAccess.Name = "chkPrioritiseOnAccess"
+        resources.ApplyResources(Me.chkEnableVoice, "chkEnableVoice")
+        Me.chkEnableVoice.Name = "chkEnableVoice"
+        resources.ApplyResources(Me.chkDirectInjection, "chkDirectInjection")
+        Me.chkDirectInjection.Name = "chkDirectInjection"
+        resources.ApplyResources(Me.chkFastScan, "chkFastScan")
+        Me.chkFastScan.Name = "chkFastScan"
+        resources.ApplyResources(Me.chkEnableProcessMon, "chkEnableProcessMon")
+        Me.chkEnableProcessMon.Name = "chkEnableProcessMon"
+        resources.ApplyResources(Me.ConserveMemoryCheckBox, "ConserveMemoryCheckBox")
+        Me.ConserveMemoryCheckBox.Name = "ConserveMemoryCheckBox"
         '
         'Button9
         '

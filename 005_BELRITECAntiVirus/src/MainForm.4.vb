@@ -432,8 +432,8 @@ Partial Friend NotInheritable Class MainForm
         tpVersionNumber.Text = CStr(AppSettings.Instance.DefinitionUpdates)
         GetComboBox25.Text = AppSettings.Instance.CompleteSystemScanPeriod
         GetComboBox24.Text = AppSettings.Instance.CompleteSystemScanTime
-        ' A date outside the picker's MinDate to MaxDate range throws, and no Try here catches it.
-        GetDateTimePicker28.Value = AppSettings.Instance.CompleteSystemScanStartingFrom
+        ' A stored date below the picker's range (the time-only default) shows as today.
+        GetDateTimePicker28.Value = If(AppSettings.Instance.CompleteSystemScanStartingFrom < GetDateTimePicker28.MinDate, Today, AppSettings.Instance.CompleteSystemScanStartingFrom)
 
         TraceLog.LogMessage(("LoadMainAfterWizardIfReqired done"))
 

@@ -28,7 +28,7 @@ Partial Class MainForm
     Friend lvwFIleChangeList, lvwDetectionList, lvwScannedFilesList, lvwScanFileQueue, lvwErrors, ReportsListView, ReportFilesListView, lvwFileQueueList As System.Windows.Forms.ListView
     Friend lstvwQuarantine, lstResults As System.Windows.Forms.ListView
     Friend TrayIcon, NotifyIcon1 As System.Windows.Forms.NotifyIcon
-    Friend nUpDwnChkBxAutoDownloadAttempts, nudLimitCPU, nudAttemptDownloads As System.Windows.Forms.NumericUpDown
+    Friend nUpDwnChkBxAutoDownloadAttempts, nudAttemptDownloads As System.Windows.Forms.NumericUpDown
     Friend dlgOpenFile, SourceFileChooser As System.Windows.Forms.OpenFileDialog
     Friend scanProgressPanel, pnlQuarantine, pnlCabinet, ScanPanel, DriveScanPanel, DriveOptionsPanel, ThemePanel, StartupPanel As System.Windows.Forms.Panel
     Friend ControlCenterPanel, pnlDetections, ResultsGroup As System.Windows.Forms.Panel
@@ -49,7 +49,7 @@ Partial Class MainForm
     Friend ResumeScanningToolStripMenuItem, RunAtStartupToolStripMenuItem, OpenMenuItem, SaveMenuItem, GetMenuItem33, GetMenuItem72, LogTrafficToolStripMenuItem, GetMenuItem69 As System.Windows.Forms.ToolStripMenuItem
     Friend menuItemHide, menuItemShow As System.Windows.Forms.ToolStripMenuItem
     Friend GetToolStripTextBox70, NewToolStripTextBox1 As System.Windows.Forms.ToolStripTextBox
-    Friend ScanJuice, scrThreshold, trkBarScanSpeedValue, DriveScanJuiceTrackBar, ScanJuiceTrackBar As System.Windows.Forms.TrackBar
+    Friend ScanJuice, scrThreshold, trkBarScanSpeedValue, DriveScanJuiceTrackBar, ScanJuiceTrackBar, nudLimitCPU As System.Windows.Forms.TrackBar
     Friend CPUCounter, RAMCounter As PerformanceCounter
     Friend autoUpdater, llLive, UpdateScheduler As BELRITEC.AppUpdater.AppUpdater
     Friend ScanEngine, shc, vars, Twister, Scanner, ScannerControl, MainHelper, DS, ProgramSettingsCache As ObraTra.ScanEngine
@@ -82,6 +82,18 @@ Partial Class MainForm
         MainErrorProvider = ErrorProvider1 : ScanModeErrorProvider = ErrorProvider1 : pbarFixer = refresher : CPUCounter = PerformanceCounter1
         RAMCounter = PerformanceCounter2 : StatusTimer = timerEmpty : autoUpdater = appUpdater : llLive = appUpdater
         UpdateScheduler = appUpdater : lstResults = ListView6
+        StartupPanel = MenuStrip1 : ControlCenterPanel = Panel7 : RegisterLinkLabel = LinkPaypal : AuthorTextBox = notificationTextBox
+        PathTextBox = ifKeyTextBox : RegisterButton = Button20 : DescriptionTextBox = TextBox5 : restoreButton = ChangeRulerButton
+        LaunchButton = Button14 : ReportDetailLabel = Label12 : InfoLabelThree = Label20 : InfoLabelOne = Label2 : DbAvailableLabel = Label21
+        ComputerNameLabel = PcCountLabel : FormTitleLabel = PcCountDateLabel : VersionLabel2 = Label17 : HostInfoLabel = Label45
+        FooterLabel = infoMessage : ScanProgressBar2 = refresher : ShieldPictureBox = PictureBox3 : InfoPictureBox = PictureBox1
+        WarningPictureBox = PictureBox2 : ClosePictureBox = floatingContainerPicture : MinimizePictureBox = rulerProfilePicture
+        ProxyPictureBox = rulerProfilePicture : SizeLabel2 = threatView : TimeLabel2 = Label36 : CountLabel = Label43 : PathLabel = Label42
+        ProxyLabel = Label37 : FolderLabel = Label66 : HeaderLabel = Label67 : ProxyStatusLabel = Label41 : ThirdLinkLabel = bottomCredits
+        FifthLinkLabel = bottomCredits : GetMenuItem72 = ToolStripMenuItem3 : GetMenuItem33 = ToolStripMenuItem4 : PreviousButton = Button23
+        ApplyButton = Button23 : CloseButton = Button23 : OkButton = Button23 : ViewButton = Button23 : nudLimitCPU = TrackBar2
+        chkPreFilterFiles = CheckBox5 : PreFilterCheckBox = CheckBox5 : BrandPictureBox = rulerProfilePicture : btScan = LoadSudoButton
+        chkDefaultConserveMemory = ConserveMemoryCheckBox : tmrInactivity = timerEmpty
     End Sub
 
     ' Marking a detection as a threat copies it to the quarantine list.

@@ -1,0 +1,21 @@
+Imports System.Windows.Forms
+Imports Xunit
+
+Public Class MainFormTests
+    ' The window is made as the program makes it, shown (its Load runs the startup) and closed.
+    <Fact>
+    Public Sub MainFormStartsAndClosesWithNoNullReference()
+        Dim form = BELRITEC.AntiVirus.My.MyProject.Forms.MainForm
+        form.Show()
+        Dim until = Now.AddSeconds(8)
+        While Now < until
+            Application.DoEvents()
+        End While
+        form.Close()
+        Dim nre = New NullReferenceException().Message
+        For Each entry In BELRITEC.AntiVirus.AppContext.Instance.Entries.ToArray()
+            Dim text = String.Join(" | ", entry)
+            Assert.False(text.Contains(nre) OrElse text.Contains("NullReferenceException"), text)
+        Next
+    End Sub
+End Class
