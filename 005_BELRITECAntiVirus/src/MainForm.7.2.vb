@@ -322,6 +322,7 @@ Partial Friend Class MainForm
 		UserSettings.Settings.Save()
 		' Each scheduler change is saved first and then reloaded, so the scheduler works from the
 		' stored values.
+		LoadSchedulerSettings()
 	End Sub
 
     Private Sub ScheduleCompleteSystemScanInterval(ByVal sender As Object, ByVal e As EventArgs)
@@ -337,12 +338,14 @@ Partial Friend Class MainForm
 		End If
 		UserSettings.Settings.CompleteSystemScanPeriod = CStr(cmbCompleteSCanInterval.SelectedItem)
 		UserSettings.Settings.Save()
+		LoadSchedulerSettings()
 	End Sub
 
     Private Sub ScheduleCompleteSystemScanTime(ByVal sender As Object, ByVal e As EventArgs)
 		' An item must be selected, or ToString is called on Nothing.
 		UserSettings.Settings.CompleteSystemScanTime = cmbTimeOfDay.SelectedItem.ToString
 		UserSettings.Settings.Save()
+		LoadSchedulerSettings()
 	End Sub
 
     Private Sub logMessages(ByVal sender As Object, ByVal e As Schedule.ScheduledEventArgs)

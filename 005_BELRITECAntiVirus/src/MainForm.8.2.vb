@@ -195,6 +195,7 @@ Partial Friend Class MainForm
         EncryptSettings.DefaultSettings.CompleteSystemScanStartingFrom = CDate(dateCompleteSystemScanStartingFrom.Value.ToShortDateString)
         EncryptSettings.DefaultSettings.Save()
 
+        LoadSchedulerSettings()
     End Sub
 
     Private Sub btnOpenSupportCenter_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)

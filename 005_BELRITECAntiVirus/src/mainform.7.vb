@@ -470,6 +470,7 @@ Partial Friend NotInheritable Class MainForm
         ' before ApplySchedule runs.
         AppSettings.Instance().DefinitionUpdates = CInt(DefinitionUpdatesComboBox.SelectedItem)
         AppSettings.Instance().Save()
+        ApplySchedule()
     End Sub
 
     Private Sub GetComboBox25_SelectedIndexChanged(ByVal sender As Object, ByVal e As EventArgs)
@@ -486,12 +487,14 @@ Partial Friend NotInheritable Class MainForm
         End If
         AppSettings.Instance().CompleteSystemScanPeriod = CStr(GetComboBox25.SelectedItem)
         AppSettings.Instance().Save()
+        ApplySchedule()
     End Sub
 
     Private Sub GetComboBox24_SelectedIndexChanged(ByVal sender As Object, ByVal e As EventArgs)
         ' Throws NullReferenceException if the event fires with no item selected.
         AppSettings.Instance().CompleteSystemScanTime = GetComboBox24.SelectedItem.ToString()
         AppSettings.Instance().Save()
+        ApplySchedule()
     End Sub
 
     Private Sub onScheduledEvent(ByVal sender As Object, ByVal e As Schedule.ScheduledEventArgs)
