@@ -12,6 +12,8 @@ Public Class MainFormTests
             Application.DoEvents()
         End While
         form.Close()
+        form.MainIcon.Visible = False
+        form.Dispose()
         Dim nre = New NullReferenceException().Message
         For Each entry In BELRITEC.AntiVirus.AppContext.Instance.Entries.ToArray()
             Dim text = String.Join(" | ", entry)
