@@ -123,6 +123,9 @@ Partial Class MainForm
         Me.GroupBox4 = New System.Windows.Forms.GroupBox
         Me.Button10 = New System.Windows.Forms.Button
         Me.Button11 = New System.Windows.Forms.Button
+        Me.Button16 = New System.Windows.Forms.Button
+        Me.Button17 = New System.Windows.Forms.Button
+        Me.Button18 = New System.Windows.Forms.Button
         Me.Label41 = New System.Windows.Forms.Label
         Me.GroupBox5 = New System.Windows.Forms.GroupBox
         Me.Button12 = New System.Windows.Forms.Button
@@ -898,12 +901,14 @@ Partial Class MainForm
         Me.TabPage11.Controls.Add(Me.chkEnableProcessMon)
         Me.TabPage11.Controls.Add(Me.ConserveMemoryCheckBox)
         Me.TabPage11.Controls.Add(Me.Button9)
-        Me.TabPage11.Controls.Add(Me.Label39)
+        Me.TabPage21.Controls.Add(Me.Label39)
         Me.TabPage11.Controls.Add(Me.Label40)
         Me.TabPage11.Controls.Add(Me.GroupBox4)
         Me.TabPage11.Controls.Add(Me.Label41)
         Me.TabPage11.Controls.Add(Me.GroupBox5)
         Me.TabPage11.Controls.Add(Me.Label42)
+        Me.TabPage11.Controls.Add(Me.Button17)
+        Me.TabPage11.Controls.Add(Me.Button18)
         resources.ApplyResources(Me.TabPage11, "TabPage11")
         Me.TabPage11.Name = "TabPage11"
         Me.TabPage11.UseVisualStyleBackColor = True
@@ -1004,6 +1009,7 @@ Partial Class MainForm
         '
         Me.GroupBox4.Controls.Add(Me.Button10)
         Me.GroupBox4.Controls.Add(Me.Button11)
+        Me.GroupBox4.Controls.Add(Me.Button16)
         resources.ApplyResources(Me.GroupBox4, "GroupBox4")
         Me.GroupBox4.Name = "GroupBox4"
         Me.GroupBox4.TabStop = False
@@ -1019,6 +1025,24 @@ Partial Class MainForm
         resources.ApplyResources(Me.Button11, "Button11")
         Me.Button11.Name = "Button11"
         Me.Button11.UseVisualStyleBackColor = True
+        '
+        'Button16
+        '
+        resources.ApplyResources(Me.Button16, "Button16")
+        Me.Button16.Name = "Button16"
+        Me.Button16.UseVisualStyleBackColor = True
+        '
+        'Button17
+        '
+        resources.ApplyResources(Me.Button17, "Button17")
+        Me.Button17.Name = "Button17"
+        Me.Button17.UseVisualStyleBackColor = True
+        '
+        'Button18
+        '
+        resources.ApplyResources(Me.Button18, "Button18")
+        Me.Button18.Name = "Button18"
+        Me.Button18.UseVisualStyleBackColor = True
         '
         'Label41
         '

@@ -175,7 +175,7 @@ Partial Friend Class MainForm
     ''' files to be scanned to the list
     ''' </summary>
     ''' <remarks></remarks>
-    Private Sub cScanner_OnQueueFilter(ByRef Sender As Object, ByRef e As System.IO.FileSystemEventArgs)
+    Private Sub cScanner_OnQueueFilter(ByRef Sender As Object, ByRef e As System.IO.FileSystemEventArgs) Handles Engine.OnQueueFilter
         Dim lstItem As ListViewItem
         Try
             ' The list is wiped, not trimmed, once it passes 500. At the 501st entry it clears,

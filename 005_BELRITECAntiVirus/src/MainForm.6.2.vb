@@ -432,7 +432,7 @@ Partial Friend Class MainForm
 	
 	
 	
-	Private Sub FileQueueUpdate(filename As String, crudType As FileQueueUpdateEvent)
+	Private Sub FileQueueUpdate(filename As String, crudType As FileQueueUpdateEvent) Handles Engine.FileQueueUpdate
 		Try
 			lblFilesScanned.Text = "File Queue Count - " & vars.FilesScanned
 			
@@ -529,7 +529,7 @@ Partial Friend Class MainForm
 
 	End Sub
 	
-	Private Sub btnListScanFileQue_Click(sender As Object, e As EventArgs)
+	Private Sub btnListScanFileQue_Click(sender As Object, e As EventArgs) Handles Button15.Click
 		
 		lvwScanFileQueue.Items.Clear()
 		
@@ -541,11 +541,11 @@ Partial Friend Class MainForm
 		
 	End Sub
 	
-	Private Sub ListExceptionsBtn_Click(sender As Object, e As EventArgs)
+	Private Sub ListExceptionsBtn_Click(sender As Object, e As EventArgs) Handles Button38.Click
 		
 		lvwErrors.Items.Clear()
 
-		For Each Exz As Exception In vars.Exceptions
+		For Each Exz As Exception In vars.Exceptions.ToArray()
 			
 			lvwErrors.Items.Add(Exz.Message)
 			

@@ -35,7 +35,7 @@ Partial Friend NotInheritable Class MainForm
         Me.FooterLabel.Visible = True
     End Sub
 
-    Private Sub onPauseButtonClick(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub onPauseButtonClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button2.Click
         pauseProtection()
     End Sub
 
@@ -65,7 +65,7 @@ Partial Friend NotInheritable Class MainForm
 
     End Sub
 
-    Private Sub onResumeButtonClick(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub onResumeButtonClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button7.Click
         resumeProtection()
     End Sub
 
@@ -105,15 +105,15 @@ Partial Friend NotInheritable Class MainForm
         End Try
     End Sub
 
-    Private Sub onPauseMenuClick(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub onPauseMenuClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles StopToolStripMenuItem.Click
         pauseProtection()
     End Sub
 
-    Private Sub onResumeMenuClick(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub onResumeMenuClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ResumeToolStripMenuItem.Click
         resumeProtection()
     End Sub
 
-    Private Sub onStopDriveMonitorClick(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub onStopDriveMonitorClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button13.Click
 
         Try
             ScanEngine.StopDriveMonitoring()
@@ -132,7 +132,7 @@ Partial Friend NotInheritable Class MainForm
 
     End Sub
 
-    Private Sub onStartDriveMonitorClick(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub onStartDriveMonitorClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button12.Click
 
         Try
             ScanEngine.StartDriveMonitoring()
@@ -151,7 +151,7 @@ Partial Friend NotInheritable Class MainForm
 
     End Sub
 
-    Private Sub onExcludeFilterChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub onExcludeFilterChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TextBox1.TextChanged
 
         ' Every text change writes the filter and saves settings immediately.
         ScanEngine.ExcludeFileFilter = Me.txtExcludeFiles.Text

@@ -361,7 +361,7 @@ Partial Friend NotInheritable Class MainForm
 
 #Region "AV Engine Management"
 
-    Private Sub OnStopEngineClick(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub OnStopEngineClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles Button11.Click
         Try
             ScanEngine.StopEngine()
         Catch ex As Exception
@@ -374,7 +374,7 @@ Partial Friend NotInheritable Class MainForm
         End Try
     End Sub
 
-    Private Sub OnStartEngineClick(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub OnStartEngineClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles Button10.Click
         Try
             ScanEngine.StartEngine()
         Catch ex As Exception
@@ -521,11 +521,11 @@ Partial Friend NotInheritable Class MainForm
         HelpLinkLabel.Cursor = Cursors.Hand
     End Sub
 
-    Private Sub OnStopSentinelClick(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub OnStopSentinelClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles Button18.Click
         ScanEngine.StopINetSentinel()
     End Sub
 
-    Private Sub OnStartSentinelClick(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub OnStartSentinelClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles Button17.Click
         ScanEngine.StartINetSentinel()
     End Sub
 

@@ -94,6 +94,8 @@ Partial Class MainForm
         ApplyButton = Button23 : CloseButton = Button23 : OkButton = Button23 : ViewButton = Button23 : nudLimitCPU = TrackBar2
         chkPreFilterFiles = CheckBox5 : PreFilterCheckBox = CheckBox5 : BrandPictureBox = rulerProfilePicture : btScan = LoadSudoButton
         chkDefaultConserveMemory = ConserveMemoryCheckBox : tmrInactivity = timerEmpty
+        ImportButton = Button12 : PauseButton = Button13 : ClearButton = Button2 : ResumeButton = Button7 : HelpMenuItem2 = StopToolStripMenuItem
+        aboutMenuItem = ResumeToolStripMenuItem : lblFilesScanned = Label9 : lblItemCount = Label39 : lstQueueCount = Label39
     End Sub
 
     ' Marking a detection as a threat copies it to the quarantine list.

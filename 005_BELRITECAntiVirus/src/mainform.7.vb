@@ -326,7 +326,7 @@ Partial Friend NotInheritable Class MainForm
     ''' Restarts the computer.
     ''' </summary>
     ''' <remarks></remarks>
-    Private Sub Reboot(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub Reboot(ByVal sender As Object, ByVal e As EventArgs) Handles Button16.Click
         Try
             Twister.Reboot()
         Catch ex As Exception
