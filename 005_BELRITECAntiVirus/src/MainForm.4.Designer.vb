@@ -81,6 +81,7 @@ Partial Class MainForm
         Me.ColumnHeader45 = CType(New System.Windows.Forms.ColumnHeader, System.Windows.Forms.ColumnHeader)
         Me.ColumnHeader46 = CType(New System.Windows.Forms.ColumnHeader, System.Windows.Forms.ColumnHeader)
         Me.ColumnHeader47 = CType(New System.Windows.Forms.ColumnHeader, System.Windows.Forms.ColumnHeader)
+        Me.ThreatColumnHeader = CType(New System.Windows.Forms.ColumnHeader, System.Windows.Forms.ColumnHeader)
         Me.Label6 = New System.Windows.Forms.Label
         Me.TabPage2 = New System.Windows.Forms.TabPage
         Me.ChangeRulerButton = New System.Windows.Forms.Button
@@ -96,6 +97,7 @@ Partial Class MainForm
         Me.ColumnHeader15 = CType(New System.Windows.Forms.ColumnHeader, System.Windows.Forms.ColumnHeader)
         Me.TabPage4 = New System.Windows.Forms.TabPage
         Me.Label36 = New System.Windows.Forms.Label
+        Me.HexViewTextBox = New System.Windows.Forms.TextBox
         Me.TabPage8 = New System.Windows.Forms.TabPage
         Me.TabControl2 = New System.Windows.Forms.TabControl
         Me.TabPage11 = New System.Windows.Forms.TabPage
@@ -196,6 +198,7 @@ Partial Class MainForm
         Me.ColumnHeader51 = CType(New System.Windows.Forms.ColumnHeader, System.Windows.Forms.ColumnHeader)
         Me.TabPage15 = New System.Windows.Forms.TabPage
         Me.ListView7 = New System.Windows.Forms.ListView
+        Me.HistoryButton = New System.Windows.Forms.Button
         Me.ColumnHeader53 = CType(New System.Windows.Forms.ColumnHeader, System.Windows.Forms.ColumnHeader)
         Me.ColumnHeader5 = CType(New System.Windows.Forms.ColumnHeader, System.Windows.Forms.ColumnHeader)
         Me.TabPage20 = New System.Windows.Forms.TabPage
@@ -750,7 +753,7 @@ Partial Class MainForm
         'ListView6
         '
         resources.ApplyResources(Me.ListView6, "ListView6")
-        Me.ListView6.Columns.AddRange(New System.Windows.Forms.ColumnHeader() {Me.ColumnHeader35, Me.ColumnHeader45, Me.ColumnHeader46, Me.ColumnHeader47})
+        Me.ListView6.Columns.AddRange(New System.Windows.Forms.ColumnHeader() {Me.ColumnHeader35, Me.ColumnHeader45, Me.ColumnHeader46, Me.ColumnHeader47, Me.ThreatColumnHeader})
         Me.ListView6.FullRowSelect = True
         Me.ListView6.Name = "ListView6"
         Me.ListView6.UseCompatibleStateImageBehavior = False
@@ -771,6 +774,10 @@ Partial Class MainForm
         'ColumnHeader47
         '
         resources.ApplyResources(Me.ColumnHeader47, "ColumnHeader47")
+        '
+        'ThreatColumnHeader
+        '
+        resources.ApplyResources(Me.ThreatColumnHeader, "ThreatColumnHeader")
         '
         'Label6
         '
@@ -852,6 +859,7 @@ Partial Class MainForm
         '
         Me.TabPage4.Controls.Add(Me.SplitContainer1)
         Me.TabPage4.Controls.Add(Me.Label36)
+        Me.TabPage4.Controls.Add(Me.HexViewTextBox)
         resources.ApplyResources(Me.TabPage4, "TabPage4")
         Me.TabPage4.Name = "TabPage4"
         Me.TabPage4.UseVisualStyleBackColor = True
@@ -860,6 +868,11 @@ Partial Class MainForm
         '
         resources.ApplyResources(Me.Label36, "Label36")
         Me.Label36.Name = "Label36"
+        '
+        'HexViewTextBox
+        '
+        resources.ApplyResources(Me.HexViewTextBox, "HexViewTextBox")
+        Me.HexViewTextBox.Name = "HexViewTextBox"
         '
         'TabPage8
         '
@@ -1473,6 +1486,7 @@ Partial Class MainForm
         'TabPage15
         '
         Me.TabPage15.Controls.Add(Me.ListView7)
+        Me.TabPage15.Controls.Add(Me.HistoryButton)
         resources.ApplyResources(Me.TabPage15, "TabPage15")
         Me.TabPage15.Name = "TabPage15"
         Me.TabPage15.UseVisualStyleBackColor = True
@@ -1484,6 +1498,11 @@ Partial Class MainForm
         Me.ListView7.Name = "ListView7"
         Me.ListView7.UseCompatibleStateImageBehavior = False
         Me.ListView7.View = System.Windows.Forms.View.Details
+        '
+        'HistoryButton
+        '
+        resources.ApplyResources(Me.HistoryButton, "HistoryButton")
+        Me.HistoryButton.Name = "HistoryButton"
         '
         'ColumnHeader53
         '

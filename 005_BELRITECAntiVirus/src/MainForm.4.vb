@@ -11,8 +11,9 @@ Imports System.Media
 Partial Friend NotInheritable Class MainForm
     Inherits Form
 
-    Public Sub SaveLog()
+    Public Sub SaveLog() Handles Engine.OnScanComplete, Engine.MemoryScanCompleted
         Try
+            IO.Directory.CreateDirectory(LogPrefix)
             ' Now.ToString follows the current culture; "/" and ":" cannot appear in a file name,
             ' so they become "-", and "." is dropped. For example, a time of 10:05:09 gives
             ' "10-05-09". Other culture separators are left as they are.
@@ -157,7 +158,7 @@ Partial Friend NotInheritable Class MainForm
     ''' Min is not used and the bar always starts at 1. Max must be at least 1, or setting Value to
     ''' 1 throws; a Max above Integer.MaxValue makes CInt throw.
     ''' </summary>
-    Public Sub InitProgress(ByVal Min As Long, ByVal Max As Long)
+    Public Sub InitProgress(ByVal Min As Long, ByVal Max As Long) Handles Engine.ProgressInit
         ScanProgressBar2.Minimum = 1
         ScanProgressBar2.Maximum = CInt(Max)
         ScanProgressBar2.Step = 1
@@ -165,7 +166,7 @@ Partial Friend NotInheritable Class MainForm
         Me.Refresh()
     End Sub
 
-    Public Sub StepProgress(ByVal Value As Long)
+    Public Sub StepProgress(ByVal Value As Long) Handles Engine.ProgressStep
         ' A value of zero or less advances by Step (1), and PerformStep stops at Maximum. A value
         ' above Maximum is clamped: Maximum 200 and Value 250 show 200.
         If Value <= 0 Then

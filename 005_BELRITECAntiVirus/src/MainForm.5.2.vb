@@ -138,7 +138,7 @@ Partial Friend Class MainForm
     ''' Prepends the scan start time to the status text
     ''' </summary>
     ''' <remarks></remarks>
-    Private Sub cScanner_MouseDown() Handles Me.DragDrop
+    Private Sub cScanner_MouseDown()
         ' The newest line goes on top. DoEvents lets the label repaint mid-scan but also runs
         ' other queued events, so handlers can re-enter here.
         LABEL_SCANTEXT.Text = "Scanning Started: " & Now.ToString & vbCrLf & LABEL_SCANTEXT.Text
@@ -149,7 +149,7 @@ Partial Friend Class MainForm
     ''' Prepends the scan stop time to the status text
     ''' </summary>
     ''' <remarks></remarks>
-    Private Sub cScanner_MouseUp() Handles Me.DragOver
+    Private Sub cScanner_MouseUp()
         LABEL_SCANTEXT.Text = "Scanning Stopped : " & Now.ToString & vbCrLf & LABEL_SCANTEXT.Text
         Application.DoEvents()
     End Sub

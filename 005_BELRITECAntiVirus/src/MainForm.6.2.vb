@@ -18,7 +18,7 @@ Partial Friend Class MainForm
 	Private BuzzerThread As System.Threading.Thread
 	
 	Private ExitReason As String
-	Private AppStartTime As DateTime
+	Private AppStartTime As DateTime = Now
 	Private ScanStopTime As DateTime
 	
 	Private FilesScannedLabelText As String
@@ -26,8 +26,8 @@ Partial Friend Class MainForm
 	Private PauseMenuItemText As String
 	Private PauseScanMenuItemText As String
 	Private msgRestartNow As String
-	Private ScanButtonText As String
-	Private ResumeScanMenuItemText As String
+	Private ScanButtonText As String = "Scan memory"
+	Private ResumeScanMenuItemText As String = "Pause scan"
 	Private RestartMenuItemText As String
 	Private ScanProgressLabelText As String
 	Private AutoUpdateProgressLabelText As String
@@ -96,7 +96,7 @@ Partial Friend Class MainForm
 	
 	
 
-	Private Sub ProcessListView_SelectedValueChanged(sender As Object, e As EventArgs)
+	Private Sub ProcessListView_SelectedValueChanged(sender As Object, e As EventArgs) Handles ListView1.SelectedIndexChanged
 		
 		If ProcessListView.SelectedItems.Count > 0 Then
 			
@@ -192,7 +192,7 @@ Partial Friend Class MainForm
 	''' Overload for a detected file: tray alert, detection row, persisted counter and a buzzer
 	''' on its own thread.
 	''' </summary>
-	Private Overloads Sub ScanFile(filePath As String, fileName As String, fileModifictionDateTime As DateTime, virusDefenitionHashID as String)
+	Private Overloads Sub ScanFile(filePath As String, fileName As String, fileModifictionDateTime As DateTime, virusDefenitionHashID as String) Handles Engine.FileInfected
 		
 		Try
 			
@@ -207,6 +207,7 @@ Partial Friend Class MainForm
 			' value is taken as UTC by the first and as local by the second.
 			lvwDetectedItems.SubItems.Add(CStr(fileModifictionDateTime.ToLocalTime()))
 			lvwDetectedItems.SubItems.Add(CStr(fileModifictionDateTime.ToUniversalTime()))
+			lvwDetectedItems.SubItems.Add(virusDefenitionHashID)
 			
 			lblFilesScanned.Text = FilesScannedLabelText & " : " & vars.FilesScanned
 			lblItemCount.Text = ScanStatusLableText & " : " & vars.FileScanQue.Count.ToString & Space(20) & "Scan State - : " & vars.ScanState
@@ -247,7 +248,7 @@ Partial Friend Class MainForm
 	''' Overload for a clean file. Unlike the other overloads, it shows its errors in a message
 	''' box.
 	''' </summary>
-	Private Overloads Sub ScanFile(filePath As String)
+	Private Overloads Sub ScanFile(filePath As String) Handles Engine.FileClean
 		
 		Try
 			filePath = System.IO.Path.GetFullPath(filePath)
@@ -518,7 +519,7 @@ Partial Friend Class MainForm
 
 	End Sub
 	
-	Private Sub btnScanFile_Click(sender As Object, e As EventArgs)
+	Private Sub btnScanFile_Click(sender As Object, e As EventArgs) Handles GoToIdentifyButton.Click
 
 		' Cleared first, so a cancelled dialog passes an empty string on to vars.ScanFile.
 		dlgOpenFile.FileName = string.Empty
@@ -591,7 +592,7 @@ Partial Friend Class MainForm
 	''' <summary>
 	''' Ends a memory scan: records stats, resets buttons and saves detections if any exist.
 	''' </summary>
-	Private Sub StartMemoryScanr(filesScanCount As ULong)
+	Private Sub StartMemoryScanr(filesScanCount As ULong) Handles Engine.MemoryScanCompleted
 		
 		Try
 			

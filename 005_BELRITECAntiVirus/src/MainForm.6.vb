@@ -28,7 +28,8 @@ Partial Friend NotInheritable Class MainForm
 
     End Sub
 
-    Private Sub onMemoryScanClick(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub onMemoryScanClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ThreatAboutButton.Click
+        scanStartTime = Now
         ScanEngine.StartMemoryScan()
         ScanEngine.Speak("Scanning Memory.")
         Me.FooterLabel.Text = "Scanning Memory"

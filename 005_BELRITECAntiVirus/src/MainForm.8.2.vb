@@ -52,7 +52,7 @@ Partial Friend Class MainForm
         Refresh()
     End Sub
 
-    Private Sub pnlRealTimeProtection_DragDrop(ByVal sender As Object, ByVal e As System.Windows.Forms.DragEventArgs) Handles Me.DragDrop
+    Private Sub pnlRealTimeProtection_DragDrop(ByVal sender As Object, ByVal e As System.Windows.Forms.DragEventArgs)
         MainForm_DragDrop(sender, e)
     End Sub
 

@@ -442,7 +442,8 @@ Partial Friend NotInheritable Class MainForm
     btnHelp_Click(sender, e)
   End Sub
 
-  Private Sub OnReportClicked(ByVal sender As Object, ByVal e As EventArgs)
+  Private Sub OnReportClicked(ByVal sender As Object, ByVal e As EventArgs) Handles HistoryButton.Click
+    Call New ReportBrowserForm().Show(Me)
   End Sub
 
   Private Sub OnFeedbackClicked(ByVal sender As Object, ByVal e As EventArgs)

@@ -36,6 +36,7 @@ Partial Class MainForm
     Friend WithEvents ColumnHeader45 As System.Windows.Forms.ColumnHeader
     Friend WithEvents ColumnHeader46 As System.Windows.Forms.ColumnHeader
     Friend WithEvents ColumnHeader47 As System.Windows.Forms.ColumnHeader
+    Friend WithEvents ThreatColumnHeader As System.Windows.Forms.ColumnHeader
     Friend WithEvents ChangeRulerButton As System.Windows.Forms.Button
     Friend WithEvents updateOnlineButton As System.Windows.Forms.Button
     Friend WithEvents newConstraintButton As System.Windows.Forms.Button
@@ -43,6 +44,7 @@ Partial Class MainForm
     Friend WithEvents ListView3 As System.Windows.Forms.ListView
     Friend WithEvents TabPage4 As System.Windows.Forms.TabPage
     Friend WithEvents Label36 As System.Windows.Forms.Label
+    Friend WithEvents HexViewTextBox As System.Windows.Forms.TextBox
     Friend WithEvents TabControl2 As System.Windows.Forms.TabControl
     Friend WithEvents Label26 As System.Windows.Forms.Label
     Friend WithEvents Label27 As System.Windows.Forms.Label
@@ -108,6 +110,7 @@ Partial Class MainForm
     Friend WithEvents ColumnHeader51 As System.Windows.Forms.ColumnHeader
     Friend WithEvents TabPage15 As System.Windows.Forms.TabPage
     Friend WithEvents ListView7 As System.Windows.Forms.ListView
+    Friend WithEvents HistoryButton As System.Windows.Forms.Button
     Friend WithEvents ColumnHeader53 As System.Windows.Forms.ColumnHeader
     Friend WithEvents TabPage20 As System.Windows.Forms.TabPage
     Friend WithEvents Button38 As System.Windows.Forms.Button

@@ -65,7 +65,7 @@ Partial Class MainForm
         lvwQuarantine = ListView3 : QuarantineListView = ListView3 : lstvwQuarantine = ListView3 : lstMemoryProcess = ListView1
         processListView = ListView1 : lvwModulesList = ListView2 : processModuleListView = ListView2 : lvwScannedFilesList = ListView4
         ScannedFileListView = ListView4 : lvwFIleChangeList = ListView5 : lstFileEvents = ListView5 : ReportsListView = ListView7
-        ReportFilesListView = ListView7 : GetListView35 = ListView7 : lvwErrors = ListView10 : ExceptionsListView = ListView10
+        ReportFilesListView = ListView7 : GetListView35 = ListView1 : lvwErrors = ListView10 : ExceptionsListView = ListView10
         btnListExceptions = Button38 : lvwScanFileQueue = ListView11 : lvwFileQueueList = ListView11 : ScanQueListView = ListView11
         btnListScanFileQue = Button15 : LogTextBox = TextBox2 : MainProgressWindow = TextBox2 : UpdateLogTextBox = TextBox6
         TrayIcon = MainIcon : NotifyIcon1 = MainIcon : GetToolStripTextBox70 = ToolStripTextBox1 : GetComboBox25 = FoundHereCombo
@@ -94,6 +94,9 @@ Partial Class MainForm
         ApplyButton = Button23 : CloseButton = Button23 : OkButton = Button23 : ViewButton = Button23 : nudLimitCPU = TrackBar2
         chkPreFilterFiles = CheckBox5 : PreFilterCheckBox = CheckBox5 : BrandPictureBox = rulerProfilePicture : btScan = LoadSudoButton
         chkDefaultConserveMemory = ConserveMemoryCheckBox : tmrInactivity = timerEmpty
+        lblFilesScanned = Label9 : lblScanFileCount = Label9 : lblLastScanFilesScanned = Label9 : lblScanMemCount = Label9 : lblStatsFilesScanned = Label20
+        lblScanDuration = Label32 : lblScanEndTime = Label32 : lblLastScanTime = Label32 : lblLastScanDuration = Label32 : lblItemCount = Label13
+        lblScanStatusAlert = infoMessage : pnlDetections = TabPage3 : txtHexViewer = HexViewTextBox : btnPauseScan = Button1 : btnStartScan = ThreatAboutButton
     End Sub
 
     ' Marking a detection as a threat copies it to the quarantine list.

@@ -31,7 +31,7 @@ Public Class Helper
 		If File.Exists(FullFileNamePath) Then
 			
 			' Record layout: a length-prefixed item string, then subitem strings, ending with
-			' the marker " found in ". A record without the marker reads on until end of file.
+			' the marker saveListViewData writes. A record without the marker reads on until end of file.
 			Using reader As New BinaryReader(File.Open(FullFileNamePath, FileMode.Open))
 				
 				Try
@@ -42,7 +42,7 @@ Public Class Helper
 						
 						Dim subItemText As String = reader.ReadString()
 						
-						While subItemText <> " found in "
+						While subItemText <> getlv(-1588583154)
 							lvwItem.SubItems.Add(subItemText)
 							subItemText = reader.ReadString()
 						End While

@@ -189,7 +189,7 @@ Partial Public Class ServerScanner
         t.Start()
     End Sub
 
-    Friend Shared Function DriveRoots() As String()
+    Public Shared Function DriveRoots() As String()
         Dim roots = ConfigurationManager.AppSettings("DriveRoots")
         If roots <> "" Then Return roots.Split(";"c)
         Return DriveInfo.GetDrives().Where(Function(d) d.DriveType = DriveType.Fixed AndAlso d.IsReady).Select(Function(d) d.RootDirectory.FullName).ToArray()

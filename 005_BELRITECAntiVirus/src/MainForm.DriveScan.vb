@@ -1,0 +1,10 @@
+Partial Class MainForm
+
+    ' The scan command opens a drive scan window for each drive to scan.
+    Private Sub OpenDriveScans() Handles LoadSudoButton.Click
+        For Each drive In ObraTra.ServerScanner.DriveRoots()
+            Call New DriveScanForm().ShowForOwner(Me, New ObraTra.GenericDriveScanner(drive, Engine), False)
+        Next
+    End Sub
+
+End Class
