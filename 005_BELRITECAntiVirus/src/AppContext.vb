@@ -137,7 +137,7 @@ Friend NotInheritable Class AppContext
     End Function
 
     Public Function IsKeyValid(ByVal code As String) As Boolean
-        Return ValidateLicense(code, My.Settings.RegName, My.Settings.OrderID, GetMachineID())
+        Return LicenceStatus > 0 OrElse ValidateLicense(code, My.Settings.RegName, My.Settings.OrderID, GetMachineID())
     End Function
 
     Public Function CheckClientID(ByVal code As String) As Boolean

@@ -82,6 +82,10 @@ Partial Class MainForm
         Me.ColumnHeader46 = CType(New System.Windows.Forms.ColumnHeader, System.Windows.Forms.ColumnHeader)
         Me.ColumnHeader47 = CType(New System.Windows.Forms.ColumnHeader, System.Windows.Forms.ColumnHeader)
         Me.Label6 = New System.Windows.Forms.Label
+        Me.btCleanUp = New System.Windows.Forms.Button
+        Me.btnMarkSelected = New System.Windows.Forms.Button
+        Me.btnMarkAll = New System.Windows.Forms.Button
+        Me.btnDeleteAll = New System.Windows.Forms.Button
         Me.TabPage2 = New System.Windows.Forms.TabPage
         Me.ChangeRulerButton = New System.Windows.Forms.Button
         Me.updateOnlineButton = New System.Windows.Forms.Button
@@ -89,6 +93,10 @@ Partial Class MainForm
         Me.updateThreatButton = New System.Windows.Forms.Button
         Me.Label2 = New System.Windows.Forms.Label
         Me.ListView3 = New System.Windows.Forms.ListView
+        Me.Label68 = New System.Windows.Forms.Label
+        Me._quarantineContextMenu = New System.Windows.Forms.ContextMenuStrip(Me.components)
+        Me._openContainingFolderMenuItem = New System.Windows.Forms.ToolStripMenuItem
+        Me._copyMenuItem = New System.Windows.Forms.ToolStripMenuItem
         Me.ColumnHeader7 = CType(New System.Windows.Forms.ColumnHeader, System.Windows.Forms.ColumnHeader)
         Me.ColumnHeader8 = CType(New System.Windows.Forms.ColumnHeader, System.Windows.Forms.ColumnHeader)
         Me.ColumnHeader9 = CType(New System.Windows.Forms.ColumnHeader, System.Windows.Forms.ColumnHeader)
@@ -743,6 +751,10 @@ Partial Class MainForm
         '
         Me.TabPage3.Controls.Add(Me.ListView6)
         Me.TabPage3.Controls.Add(Me.Label6)
+        Me.TabPage3.Controls.Add(Me.btCleanUp)
+        Me.TabPage3.Controls.Add(Me.btnMarkSelected)
+        Me.TabPage3.Controls.Add(Me.btnMarkAll)
+        Me.TabPage3.Controls.Add(Me.btnDeleteAll)
         resources.ApplyResources(Me.TabPage3, "TabPage3")
         Me.TabPage3.Name = "TabPage3"
         Me.TabPage3.UseVisualStyleBackColor = True
@@ -751,6 +763,7 @@ Partial Class MainForm
         '
         resources.ApplyResources(Me.ListView6, "ListView6")
         Me.ListView6.Columns.AddRange(New System.Windows.Forms.ColumnHeader() {Me.ColumnHeader35, Me.ColumnHeader45, Me.ColumnHeader46, Me.ColumnHeader47})
+        Me.ListView6.CheckBoxes = True
         Me.ListView6.FullRowSelect = True
         Me.ListView6.Name = "ListView6"
         Me.ListView6.UseCompatibleStateImageBehavior = False
@@ -777,6 +790,30 @@ Partial Class MainForm
         resources.ApplyResources(Me.Label6, "Label6")
         Me.Label6.Name = "Label6"
         '
+        'btCleanUp
+        '
+        resources.ApplyResources(Me.btCleanUp, "btCleanUp")
+        Me.btCleanUp.Name = "btCleanUp"
+        Me.btCleanUp.UseVisualStyleBackColor = True
+        '
+        'btnMarkSelected
+        '
+        resources.ApplyResources(Me.btnMarkSelected, "btnMarkSelected")
+        Me.btnMarkSelected.Name = "btnMarkSelected"
+        Me.btnMarkSelected.UseVisualStyleBackColor = True
+        '
+        'btnMarkAll
+        '
+        resources.ApplyResources(Me.btnMarkAll, "btnMarkAll")
+        Me.btnMarkAll.Name = "btnMarkAll"
+        Me.btnMarkAll.UseVisualStyleBackColor = True
+        '
+        'btnDeleteAll
+        '
+        resources.ApplyResources(Me.btnDeleteAll, "btnDeleteAll")
+        Me.btnDeleteAll.Name = "btnDeleteAll"
+        Me.btnDeleteAll.UseVisualStyleBackColor = True
+        '
         'TabPage2
         '
         Me.TabPage2.Controls.Add(Me.ChangeRulerButton)
@@ -785,6 +822,7 @@ Partial Class MainForm
         Me.TabPage2.Controls.Add(Me.updateThreatButton)
         Me.TabPage2.Controls.Add(Me.Label2)
         Me.TabPage2.Controls.Add(Me.ListView3)
+        Me.TabPage2.Controls.Add(Me.Label68)
         resources.ApplyResources(Me.TabPage2, "TabPage2")
         Me.TabPage2.Name = "TabPage2"
         Me.TabPage2.UseVisualStyleBackColor = True
@@ -818,11 +856,17 @@ Partial Class MainForm
         resources.ApplyResources(Me.Label2, "Label2")
         Me.Label2.Name = "Label2"
         '
+        'Label68
+        '
+        resources.ApplyResources(Me.Label68, "Label68")
+        Me.Label68.Name = "Label68"
+        '
         'ListView3
         '
         resources.ApplyResources(Me.ListView3, "ListView3")
         Me.ListView3.CheckBoxes = True
         Me.ListView3.Columns.AddRange(New System.Windows.Forms.ColumnHeader() {Me.ColumnHeader7, Me.ColumnHeader8, Me.ColumnHeader9, Me.ColumnHeader13, Me.ColumnHeader15})
+        Me.ListView3.ContextMenuStrip = Me._quarantineContextMenu
         Me.ListView3.FullRowSelect = True
         Me.ListView3.Name = "ListView3"
         Me.ListView3.UseCompatibleStateImageBehavior = False
@@ -847,6 +891,21 @@ Partial Class MainForm
         'ColumnHeader15
         '
         resources.ApplyResources(Me.ColumnHeader15, "ColumnHeader15")
+        '
+        '_quarantineContextMenu
+        '
+        Me._quarantineContextMenu.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me._openContainingFolderMenuItem, Me._copyMenuItem})
+        Me._quarantineContextMenu.Name = "_quarantineContextMenu"
+        '
+        '_openContainingFolderMenuItem
+        '
+        resources.ApplyResources(Me._openContainingFolderMenuItem, "_openContainingFolderMenuItem")
+        Me._openContainingFolderMenuItem.Name = "_openContainingFolderMenuItem"
+        '
+        '_copyMenuItem
+        '
+        resources.ApplyResources(Me._copyMenuItem, "_copyMenuItem")
+        Me._copyMenuItem.Name = "_copyMenuItem"
         '
         'TabPage4
         '

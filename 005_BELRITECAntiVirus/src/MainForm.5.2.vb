@@ -243,7 +243,7 @@ Partial Friend Class MainForm
     End Sub
 
 
-    Private Sub btCleanUp_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub btCleanUp_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btCleanUp.Click
         CleanUpThreats()
     End Sub
 
@@ -319,6 +319,8 @@ Partial Friend Class MainForm
         ' refresh.
         Dim lstProcess As Process() = System.Diagnostics.Process.GetProcesses
         For Each ThisProc In lstProcess
+            ' A process that ends while it is listed is left out.
+            If ThisProc.HasExited Then Continue For
             tmpItem = lstMemoryProcess.Items.Add(ThisProc.ProcessName)
             ' The Process object is kept on the item so later handlers can act on the row.
             tmpItem.Tag = ThisProc

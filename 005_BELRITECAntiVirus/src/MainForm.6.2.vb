@@ -796,7 +796,7 @@ Partial Friend Class MainForm
 	
 	#Region "Quarantine Checked Changed"
 	
-	Private Sub quarantineCheckbox_CheckedChanged(sender As Object, e As EventArgs)
+	Private Sub quarantineCheckbox_CheckedChanged(sender As Object, e As EventArgs) Handles CheckBox4.CheckedChanged
 		
 		If System.Environment.OSVersion.ToString <> "Windows 95" Then
 			

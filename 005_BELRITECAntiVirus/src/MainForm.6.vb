@@ -8,7 +8,7 @@ Imports BELRITECPCMed
 Partial Friend NotInheritable Class MainForm
     Inherits System.Windows.Forms.Form
 
-    Private Sub browseQuarantineFolder(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub browseQuarantineFolder(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button8.Click
 
         ' The dialog opens on the current quarantine folder only when one is set.
         If ScanEngine.QuarantineFolder.Length > 0 Then

@@ -12,7 +12,7 @@ Imports System.Runtime.InteropServices
 Partial Friend Class MainForm
     Inherits System.Windows.Forms.Form
 
-    Private vz As BELRITECPCMed.Helper
+    Private vz As New BELRITECPCMed.Helper
     Private wc As DateTime
     Private wr As String
     Private ws As String
@@ -27,7 +27,7 @@ Partial Friend Class MainForm
 		vz.saveListViewData(lvwQuarantine, MainHelper.GeneralSettings.QuarantineFolder & getlv(-1588582506))
 	End Sub
 
-    Private Sub DeleteSelectedQuarantineFiles(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub DeleteSelectedQuarantineFiles(ByVal sender As Object, ByVal e As EventArgs) Handles updateOnlineButton.Click
 		' Runs the parameterless overload on a background thread, which does not keep the process
 		' alive when the form closes.
 		Dim bgThread As System.Threading.Thread = New System.Threading.Thread(AddressOf Me.DeleteSelectedQuarantineFiles)
@@ -36,7 +36,7 @@ Partial Friend Class MainForm
 	End Sub
 
     Public Sub DeleteSelectedQuarantineFiles()
-		For Each Item As ListViewItem In lvwQuarantine.Items
+		For Each Item As ListViewItem In New ArrayList(lvwQuarantine.Items)
 			If Item.Checked Then
 				If MainHelper.DeleteFile(Item.SubItems(1).Text) Then
 					lvwQuarantine.Items.Remove(Item)
@@ -60,7 +60,7 @@ Partial Friend Class MainForm
 		' Drive monitoring is off while files are written back and is started again after the
 		' loop.
 		MainHelper.StopDriveMonitoring()
-		For Each Item As ListViewItem In lvwQuarantine.Items
+		For Each Item As ListViewItem In New ArrayList(lvwQuarantine.Items)
             Try
                 If Item.Checked Then
                     ' A file is restored only when nothing exists at its original path, so an
@@ -91,7 +91,7 @@ Partial Friend Class MainForm
 
     Public Sub DeleteQuarantineFiles()
 		' Unlike DeleteSelectedQuarantineFiles, every item is tried whatever its check state.
-		For Each Item As ListViewItem In lvwQuarantine.Items
+		For Each Item As ListViewItem In New ArrayList(lvwQuarantine.Items)
 			If MainHelper.DeleteFile(Item.SubItems(1).Text) Then
 				lvwQuarantine.Items.Remove(Item)
 				logger.AppSetting(getlv(-1588592198)) += 1
@@ -108,7 +108,7 @@ Partial Friend Class MainForm
 
     Public Sub RestoreQuarantineFiles()
 		MainHelper.StopDriveMonitoring()
-		For Each Item As ListViewItem In lvwQuarantine.Items
+		For Each Item As ListViewItem In New ArrayList(lvwQuarantine.Items)
 			If File.Exists(Item.SubItems(3).Text) = False Then
 				If MainHelper.RestoreFileFromQuarantine(Item.SubItems(3).Text, Item.SubItems(1).Text) Then
 					lvwQuarantine.Items.Remove(Item)
@@ -125,13 +125,13 @@ Partial Friend Class MainForm
 		SaveQuarantineListView()
 	End Sub
 
-    Private Sub DeleteQuarantineFiles(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub DeleteQuarantineFiles(ByVal sender As Object, ByVal e As EventArgs) Handles updateThreatButton.Click
 		Dim bgThread As System.Threading.Thread = New System.Threading.Thread(AddressOf Me.DeleteQuarantineFiles)
 		bgThread.IsBackground = True
 		bgThread.Start()
 	End Sub
 
-    Private Sub RestoreSelectedQuarantineFiles(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub RestoreSelectedQuarantineFiles(ByVal sender As Object, ByVal e As EventArgs) Handles ChangeRulerButton.Click
 		Try
 			Dim bgThread As System.Threading.Thread = New System.Threading.Thread(AddressOf Me.RestoreSelectedQuarantineFiles)
 			bgThread.IsBackground = True
@@ -141,7 +141,7 @@ Partial Friend Class MainForm
 		End Try
 	End Sub
 
-    Private Sub RestoreQuarantineFiles(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub RestoreQuarantineFiles(ByVal sender As Object, ByVal e As EventArgs) Handles newConstraintButton.Click
 		Dim bgThread As System.Threading.Thread = New System.Threading.Thread(AddressOf Me.RestoreQuarantineFiles)
 		bgThread.IsBackground = True
 		bgThread.Start()

@@ -341,9 +341,9 @@ Partial Friend Class MainForm
         chkAutoDownloadDefinitions_CheckedChanged(sender, e)
     End Sub
 
-    Private Sub SetListQuarantineListView(ByVal strFullFilePath As String, ByVal strInfectionType As String, ByVal dtInfected As Date, ByVal strQuarantinePath As String)
+    Private Sub SetListQuarantineListView(ByVal strFullFilePath As String, ByVal strInfectionType As String, ByVal dtInfected As Date, ByVal strQuarantinePath As String) Handles Engine.FileQuarantined
         Try
-            If ProgramSettingsCache.QuarantineInfection And Not (New System.IO.DriveInfo(strFullFilePath.Split("\"c)(0) & "\").DriveType = IO.DriveType.CDRom) Then
+            If Not (New System.IO.DriveInfo(strFullFilePath.Split("\"c)(0) & "\").DriveType = IO.DriveType.CDRom) Then
                 If Not (File.Exists(strQuarantinePath)) Then
                     Exit Sub
                 Else
@@ -353,6 +353,8 @@ Partial Friend Class MainForm
                         .SubItems.Add(strFullFilePath)
                         .SubItems.Add(dtInfected.ToUniversalTime)
                     End With
+                    logger.AppSetting(getlv(-1588592238)) += 1
+                    pnlQuarantine.Visible = True
                     Try
                         Dim trFillQuarantineList As New System.Threading.Thread(AddressOf SaveQuarantineListView)
                         trFillQuarantineList.IsBackground = True

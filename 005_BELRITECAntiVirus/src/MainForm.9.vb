@@ -428,13 +428,13 @@ Partial Friend NotInheritable Class MainForm
 
 #Region "Report"
 
-    Private Sub OnCopyPathClick(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub OnCopyPathClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles _copyMenuItem.Click
         ' SelectedItems(0) throws when nothing is selected. Sub-item 3 holds the path.
         ' Clipboard.SetText throws on a null or empty string.
         Clipboard.SetText(ReportsListView.SelectedItems(0).SubItems(3).Text)
     End Sub
 
-    Private Sub OnOpenFolderClick(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub OnOpenFolderClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles _openContainingFolderMenuItem.Click
         Dim filePath As String = ReportsListView.SelectedItems(0).SubItems(3).Text
         ' Only the last segment after the directory separator is kept, e.g. "C:\Reports\scan.log"
         ' gives "scan.log". A path ending in a separator gives an empty string.

@@ -33,6 +33,9 @@ Partial Class MainForm
     Friend WithEvents threatView As System.Windows.Forms.Label
     Friend WithEvents refresher As System.Windows.Forms.ProgressBar
     Friend WithEvents ListView6 As System.Windows.Forms.ListView
+    Friend WithEvents btCleanUp As System.Windows.Forms.Button
+    Friend WithEvents btnMarkSelected As System.Windows.Forms.Button
+    Friend WithEvents btnMarkAll As System.Windows.Forms.Button
     Friend WithEvents ColumnHeader45 As System.Windows.Forms.ColumnHeader
     Friend WithEvents ColumnHeader46 As System.Windows.Forms.ColumnHeader
     Friend WithEvents ColumnHeader47 As System.Windows.Forms.ColumnHeader
@@ -41,6 +44,7 @@ Partial Class MainForm
     Friend WithEvents newConstraintButton As System.Windows.Forms.Button
     Friend WithEvents updateThreatButton As System.Windows.Forms.Button
     Friend WithEvents ListView3 As System.Windows.Forms.ListView
+    Friend WithEvents Label68 As System.Windows.Forms.Label
     Friend WithEvents TabPage4 As System.Windows.Forms.TabPage
     Friend WithEvents Label36 As System.Windows.Forms.Label
     Friend WithEvents TabControl2 As System.Windows.Forms.TabControl

@@ -64,7 +64,7 @@ Partial Class MainForm
         lvQDetections = ListView6 : ResultsListView = ListView6 : lvwDetectionList = ListView6 : lvQResults = ListView6
         lvwQuarantine = ListView3 : QuarantineListView = ListView3 : lstvwQuarantine = ListView3 : lstMemoryProcess = ListView1
         processListView = ListView1 : lvwModulesList = ListView2 : processModuleListView = ListView2 : lvwScannedFilesList = ListView4
-        ScannedFileListView = ListView4 : lvwFIleChangeList = ListView5 : lstFileEvents = ListView5 : ReportsListView = ListView7
+        ScannedFileListView = ListView4 : lvwFIleChangeList = ListView5 : lstFileEvents = ListView5 : ReportsListView = ListView3
         ReportFilesListView = ListView7 : GetListView35 = ListView7 : lvwErrors = ListView10 : ExceptionsListView = ListView10
         btnListExceptions = Button38 : lvwScanFileQueue = ListView11 : lvwFileQueueList = ListView11 : ScanQueListView = ListView11
         btnListScanFileQue = Button15 : LogTextBox = TextBox2 : MainProgressWindow = TextBox2 : UpdateLogTextBox = TextBox6
@@ -82,6 +82,7 @@ Partial Class MainForm
         MainErrorProvider = ErrorProvider1 : ScanModeErrorProvider = ErrorProvider1 : pbarFixer = refresher : CPUCounter = PerformanceCounter1
         RAMCounter = PerformanceCounter2 : StatusTimer = timerEmpty : autoUpdater = appUpdater : llLive = appUpdater
         UpdateScheduler = appUpdater : lstResults = ListView6
+        pnlQuarantine = TabPage2 : quarantineLabel = Label2 : LogLabel = Label68 : lblQDeleted = Label68
         StartupPanel = MenuStrip1 : ControlCenterPanel = Panel7 : RegisterLinkLabel = LinkPaypal : AuthorTextBox = notificationTextBox
         PathTextBox = ifKeyTextBox : RegisterButton = Button20 : DescriptionTextBox = TextBox5 : restoreButton = ChangeRulerButton
         LaunchButton = Button14 : ReportDetailLabel = Label12 : InfoLabelThree = Label20 : InfoLabelOne = Label2 : DbAvailableLabel = Label21
@@ -96,9 +97,9 @@ Partial Class MainForm
         chkDefaultConserveMemory = ConserveMemoryCheckBox : tmrInactivity = timerEmpty
     End Sub
 
-    ' Marking a detection as a threat copies it to the quarantine list.
+    ' Marking a detection as a threat lists it in the quarantine list, where it stays at its path.
     Private Sub CopyDetection(ByVal item As ListViewItem)
-        QuarantineListView.Items.Add(CType(item.Clone(), ListViewItem))
+        QuarantineListView.Items.Add(item.Text).SubItems.AddRange({item.SubItems(1).Text, item.SubItems(2).Text, item.SubItems(1).Text, item.SubItems(3).Text})
     End Sub
 
     ' The brand colours stand in Stylish.resources beside the program, under hidden names.

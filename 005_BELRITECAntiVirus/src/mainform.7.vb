@@ -68,7 +68,7 @@ Partial Friend NotInheritable Class MainForm
     ''' <remarks></remarks>
     Public Sub DeleteAllItems()
         SyncLock _listLock
-            For Each itemDetection As ListViewItem In lvQDetections.Items
+            For Each itemDetection As ListViewItem In New ArrayList(lvQDetections.Items)
                 deleteListItem(itemDetection)
             Next
         End SyncLock
@@ -105,7 +105,7 @@ Partial Friend NotInheritable Class MainForm
         saveQuarantineListState()
     End Sub
 
-    Private Sub btnDeleteAll_Click(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub btnDeleteAll_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnDeleteAll.Click
         Try
             ' A separate thread keeps the UI responsive during the delete. Because IsBackground is
             ' True, closing the application ends the thread even if it is partway through the
@@ -118,7 +118,7 @@ Partial Friend NotInheritable Class MainForm
         End Try
     End Sub
 
-    Private Sub btnMarkSelected_Click(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub btnMarkSelected_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnMarkSelected.Click
         Try
             Dim worker As New Thread(AddressOf MarkSelectedItemsAsThreat)
             worker.IsBackground = True
@@ -128,7 +128,7 @@ Partial Friend NotInheritable Class MainForm
         End Try
     End Sub
 
-    Private Sub btnMarkAll_Click(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub btnMarkAll_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnMarkAll.Click
         Try
             Dim worker As New Thread(AddressOf MarkAllAsThreat)
             worker.IsBackground = True
