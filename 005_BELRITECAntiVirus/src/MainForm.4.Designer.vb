@@ -152,11 +152,14 @@ Partial Class MainForm
         Me.Label33 = New System.Windows.Forms.Label
         Me.TextBox12 = New System.Windows.Forms.TextBox
         Me.Button19 = New System.Windows.Forms.Button
+        Me.Button39 = New System.Windows.Forms.Button
         Me.ProgressBar2 = New System.Windows.Forms.ProgressBar
         Me.Group19 = New System.Windows.Forms.GroupBox
         Me.Label35 = New System.Windows.Forms.Label
         Me.SystemTempTextBox = New System.Windows.Forms.TextBox
         Me.Button21 = New System.Windows.Forms.Button
+        Me.Button40 = New System.Windows.Forms.Button
+        Me.LinkLabel2 = New System.Windows.Forms.LinkLabel
         Me.ProgressBar1 = New System.Windows.Forms.ProgressBar
         Me.TabPage5 = New System.Windows.Forms.TabPage
         Me.TabPage6 = New System.Windows.Forms.TabPage
@@ -1150,6 +1153,7 @@ Partial Class MainForm
         Me.TabPage7.Controls.Add(Me.NumericUpDown1)
         Me.TabPage7.Controls.Add(Me.GroupBox2)
         Me.TabPage7.Controls.Add(Me.Group19)
+        Me.TabPage7.Controls.Add(Me.LinkLabel2)
         resources.ApplyResources(Me.TabPage7, "TabPage7")
         Me.TabPage7.Name = "TabPage7"
         Me.TabPage7.UseVisualStyleBackColor = True
@@ -1200,6 +1204,7 @@ Partial Class MainForm
         Me.GroupBox2.Controls.Add(Me.Label33)
         Me.GroupBox2.Controls.Add(Me.TextBox12)
         Me.GroupBox2.Controls.Add(Me.Button19)
+        Me.GroupBox2.Controls.Add(Me.Button39)
         Me.GroupBox2.Controls.Add(Me.ProgressBar2)
         Me.GroupBox2.Name = "GroupBox2"
         Me.GroupBox2.TabStop = False
@@ -1220,6 +1225,12 @@ Partial Class MainForm
         Me.Button19.Name = "Button19"
         Me.Button19.UseVisualStyleBackColor = True
         '
+        'Button39
+        '
+        resources.ApplyResources(Me.Button39, "Button39")
+        Me.Button39.Name = "Button39"
+        Me.Button39.UseVisualStyleBackColor = True
+        '
         'ProgressBar2
         '
         resources.ApplyResources(Me.ProgressBar2, "ProgressBar2")
@@ -1233,6 +1244,7 @@ Partial Class MainForm
         Me.Group19.Controls.Add(Me.Label35)
         Me.Group19.Controls.Add(Me.SystemTempTextBox)
         Me.Group19.Controls.Add(Me.Button21)
+        Me.Group19.Controls.Add(Me.Button40)
         Me.Group19.Controls.Add(Me.ProgressBar1)
         Me.Group19.Name = "Group19"
         Me.Group19.TabStop = False
@@ -1252,6 +1264,18 @@ Partial Class MainForm
         resources.ApplyResources(Me.Button21, "Button21")
         Me.Button21.Name = "Button21"
         Me.Button21.UseVisualStyleBackColor = True
+        '
+        'Button40
+        '
+        resources.ApplyResources(Me.Button40, "Button40")
+        Me.Button40.Name = "Button40"
+        Me.Button40.UseVisualStyleBackColor = True
+        '
+        'LinkLabel2
+        '
+        resources.ApplyResources(Me.LinkLabel2, "LinkLabel2")
+        Me.LinkLabel2.Name = "LinkLabel2"
+        Me.LinkLabel2.TabStop = True
         '
         'ProgressBar1
         '

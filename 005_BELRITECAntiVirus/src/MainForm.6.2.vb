@@ -721,7 +721,7 @@ Partial Friend Class MainForm
 	
 	#Region "Check for updates"
 	
-	Private Sub LinkLabel2_LinkClicked(sender As Object, e As LinkLabelLinkClickedEventArgs)
+	Private Sub LinkLabel2_LinkClicked(sender As Object, e As LinkLabelLinkClickedEventArgs) Handles LinkLabel2.LinkClicked
 		
 		
 		CheckForUpdates()

@@ -430,7 +430,7 @@ Partial Friend NotInheritable Class MainForm
         Console.WriteLine(EncodedStrings.DecodeString(-393485764))
     End Sub
 
-    Private Sub onDailyUpdateClick(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub onDailyUpdateClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button21.Click
         Try
 
             'reset the progress counter
@@ -453,7 +453,7 @@ Partial Friend NotInheritable Class MainForm
         End Try
     End Sub
 
-    Private Sub onMainUpdateClick(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub onMainUpdateClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button19.Click
         Try
             'reset the progress counter
             pgStats.Value = 0
@@ -476,7 +476,7 @@ Partial Friend NotInheritable Class MainForm
 
     End Sub
 
-    Private Sub onRefreshRequested(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub onRefreshRequested(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles AddFromSudocacheToolStripMenuItem.Click
         ' BeginInvoke queues the refresh on the UI thread without blocking the sender.
         Me.BeginInvoke(Me._refreshDelegate)
     End Sub

@@ -406,17 +406,18 @@ Partial Friend Class MainForm
 		wy = LogTrafficToolStripMenuItem.Checked
 	End Sub
 
-    Private Sub NewUpdateMessage(ByVal txt As String)
-		' Receiving a message enables the update button again after nStart disabled it.
+    Private Sub NewUpdateMessage(ByVal txt As String) Handles Engine.MessageLogged
+		' Receiving a message enables the update button again after nStart disabled it. The box
+		' shows the newest message only, as a growing text slows every later one.
 		btnDBUpdate.Enabled = True
-		tbxMD5DLProg.Text = txt & getlv(-1588583154) & tbxMD5DLProg.Text
+		tbxMD5DLProg.Text = txt
 	End Sub
 
     Private Sub nStart()
 		btnDBUpdate.Enabled = False
 	End Sub
 
-    Private Sub secondDownloadEvent(ByVal sender As Object, ByVal e As BELRITECPCMed.DownloadEventArgs)
+    Private Sub secondDownloadEvent(ByVal sender As Object, ByVal e As BELRITECPCMed.DownloadEventArgs) Handles Engine.MainDownloadProgress
 		' PercentDone must lie within the bar's range, or setting Value throws.
 		pbMainDBDownload.Value = e.PercentDone
 		lblMainDBDowloadProgressBarStatus.Text = e.PercentDone.ToString & getlv(-1588580025) & e.TotalFileSize.ToString & getlv(-1588580021)
@@ -442,7 +443,7 @@ Partial Friend Class MainForm
 		Application.DoEvents()
 	End Sub
 
-    Private Sub DownloadFinished(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub DownloadFinished(ByVal sender As Object, ByVal e As EventArgs) Handles Engine.DownloadCompleted
 		btnDBUpdate.Enabled = True
 		' The balloon shows only while the window is hidden.
 		If Me.Visible = False Then NotifyIcon1.ShowBalloonTip(10, Application.ProductName.ToString & getlv(-1588579793), getlv(-1588579815), ToolTipIcon.Info)

@@ -302,7 +302,7 @@ Partial Friend Class MainForm
         btnSetFileCheckExclusions_SelectedIndexChanged(sender, e)
     End Sub
 
-    Private Sub chkAutoDownloadDefinitions_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub chkAutoDownloadDefinitions_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles CheckBox2.CheckedChanged
         If chkAutoRetryUntilDownloadedSuccessfully.Checked Then
             If (Environment.OSVersion.ToString <> "Microsoft Windows NT 6.0.6002 Service Pack 2") Then
                 TraceLog.Instance.WriteXml("DownloadAttempts", -1)
@@ -324,7 +324,7 @@ Partial Friend Class MainForm
         nUpDwnChkBxAutoDownloadAttempts.Enabled = Not (chkAutoRetryUntilDownloadedSuccessfully.Checked)
     End Sub
 
-    Private Sub nUpDwnChkBxAutoDownloadAttempts_ValueChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub nUpDwnChkBxAutoDownloadAttempts_ValueChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles NumericUpDown1.ValueChanged
         If nUpDwnChkBxAutoDownloadAttempts.Value >= 0 Then
             EncryptSettings.DefaultSettings.DownloadAttempts = nUpDwnChkBxAutoDownloadAttempts.Value
             EncryptSettings.DefaultSettings.Save()

@@ -452,10 +452,11 @@ Partial Friend NotInheritable Class MainForm
     onCheckUpdateClick(sender, e)
   End Sub
 
-  Private Sub OnScanDateChanged(ByVal sender As Object, ByVal e As EventArgs)
+  Private Sub OnScanDateChanged(ByVal sender As Object, ByVal e As EventArgs) Handles DateTimePicker1.ValueChanged
 
     AppSettings.Current().CompleteSystemScanStartingFrom = CDate(GetDateTimePicker28.Value.ToShortDateString)
     AppSettings.Current().Save()
+    ApplySchedule()
 
   End Sub
 

@@ -55,7 +55,7 @@ Partial Friend NotInheritable Class MainForm
 
 #Region "Update database"
 
-    Private Sub OnBytecodeUpdateClick(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub OnBytecodeUpdateClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles Button39.Click
         Try
             ' Reset fields
             ScanProgressBar.Value = 0
@@ -131,7 +131,7 @@ Partial Friend NotInheritable Class MainForm
         End Try
     End Sub
 
-    Private Sub OnDownloadProgress(ByVal sender As Object, ByVal e As DownloadEventArgs)
+    Private Sub OnDownloadProgress(ByVal sender As Object, ByVal e As DownloadEventArgs) Handles Engine.BytecodeDownloadProgress
         Try
             ' Make the progress controls visible
             InfoPictureBox.Visible = True
@@ -232,7 +232,7 @@ Partial Friend NotInheritable Class MainForm
         End Try
     End Sub
 
-    Private Sub OnWebDownloadProgress(ByVal sender As Object, ByVal e As DownloadEventArgs)
+    Private Sub OnWebDownloadProgress(ByVal sender As Object, ByVal e As DownloadEventArgs) Handles Engine.DailyDownloadProgress, Engine.WebSafeDownloadProgress
         Try
             ' Make the progress controls visible
             WarningPictureBox.Visible = True
@@ -326,7 +326,7 @@ Partial Friend NotInheritable Class MainForm
 
 #Region "Update"
 
-    Private Sub OnWebSafeUpdateClick(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub OnWebSafeUpdateClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles Button40.Click
         Try
             ' Reset fields
             pgUpdateLast.Value = 0

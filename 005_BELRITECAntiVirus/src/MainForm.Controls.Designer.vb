@@ -82,6 +82,9 @@ Partial Class MainForm
     Friend WithEvents Label35 As System.Windows.Forms.Label
     Friend WithEvents SystemTempTextBox As System.Windows.Forms.TextBox
     Friend WithEvents Button21 As System.Windows.Forms.Button
+    Friend WithEvents Button39 As System.Windows.Forms.Button
+    Friend WithEvents Button40 As System.Windows.Forms.Button
+    Friend WithEvents LinkLabel2 As System.Windows.Forms.LinkLabel
     Friend WithEvents ProgressBar1 As System.Windows.Forms.ProgressBar
     Friend WithEvents TabPage5 As System.Windows.Forms.TabPage
     Friend WithEvents Button14 As System.Windows.Forms.Button

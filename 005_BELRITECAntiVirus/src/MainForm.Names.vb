@@ -77,6 +77,9 @@ Partial Class MainForm
         chkReattemptOnFailureToDownload = CheckBox1 : chkCheckandDownloadContinuously = CheckBox2 : chkAutoRetryUntilDownloadedSuccessfully = CheckBox2
         chkLegacyDefinitionUpdate = CheckBox3 : chkVerifyAutoDownload = CheckBox3 : nudAttemptDownloads = NumericUpDown1
         nUpDwnChkBxAutoDownloadAttempts = NumericUpDown1 : pbMainDBDownload = ProgressBar2 : btnDBUpdate = Button19
+        pgStats = ProgressBar2 : lblUpDone2 = Label33 : lblMainDBDowloadProgressBarStatus = Label33 : NewToolStripTextBox1 = ToolStripTextBox1
+        ScanProgressBar = ProgressBar2 : StatusLabel = Label33 : UpdateButton = Button39 : WebUpdateButton = Button40 : btnUpdateLast = Button21
+        lblUpdateDone3 = Label35 : TitleLabel2 = Label35 : SearchTextBox = SystemTempTextBox : DefinitionUpdatesComboBox = ComboBox2 : GetLabel29 = Label29
         tbxMD5DLProg = TextBox12 : pgUpdateLast = ProgressBar1 : btnDailyUpdate = Button21 : frmSelectLocationDialog = FolderBrowserDialog1
         FolderDialog = FolderBrowserDialog1 : dlgOpenFile = OpenFileDialog1 : SourceFileChooser = OpenFileDialog1
         MainErrorProvider = ErrorProvider1 : ScanModeErrorProvider = ErrorProvider1 : pbarFixer = refresher : CPUCounter = PerformanceCounter1

@@ -465,7 +465,7 @@ Partial Friend NotInheritable Class MainForm
         System.Diagnostics.Process.Start(EncodedStrings.DecodeString(-393484149))
     End Sub
 
-    Private Sub DefinitionUpdatesComboBox_SelectedIndexChanged(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub DefinitionUpdatesComboBox_SelectedIndexChanged(ByVal sender As Object, ByVal e As EventArgs) Handles ComboBox2.SelectedIndexChanged
         ' CInt throws if the selected item cannot be converted to an integer. The setting is saved
         ' before ApplySchedule runs.
         AppSettings.Instance().DefinitionUpdates = CInt(DefinitionUpdatesComboBox.SelectedItem)
@@ -473,7 +473,7 @@ Partial Friend NotInheritable Class MainForm
         ApplySchedule()
     End Sub
 
-    Private Sub GetComboBox25_SelectedIndexChanged(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub GetComboBox25_SelectedIndexChanged(ByVal sender As Object, ByVal e As EventArgs) Handles FoundHereCombo.SelectedIndexChanged
         ' The date picker and its label are shown for only one period choice.
         If GetComboBox25.SelectedItem = EncodedStrings.DecodeString(-393484490) Then
             GetDateTimePicker28.Visible = True
@@ -490,18 +490,19 @@ Partial Friend NotInheritable Class MainForm
         ApplySchedule()
     End Sub
 
-    Private Sub GetComboBox24_SelectedIndexChanged(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub GetComboBox24_SelectedIndexChanged(ByVal sender As Object, ByVal e As EventArgs) Handles ComboBox5.SelectedIndexChanged
         ' Throws NullReferenceException if the event fires with no item selected.
         AppSettings.Instance().CompleteSystemScanTime = GetComboBox24.SelectedItem.ToString()
         AppSettings.Instance().Save()
         ApplySchedule()
     End Sub
 
-    Private Sub onScheduledEvent(ByVal sender As Object, ByVal e As Schedule.ScheduledEventArgs)
+    Private Sub onScheduledEvent(ByVal sender As Object, ByVal e As Schedule.ScheduledEventArgs) Handles seScheduleTimer.Elapsed, seUpdateTimer.Elapsed
         Twister.NewMessage(EncodedStrings.DecodeString(-393484212) & CStr(e.EventTime) & EncodedStrings.DecodeString(-393484225) & e.ToString())
+        If sender Is seScheduleTimer Then Twister.StartScan() Else onRefreshRequested(sender, e)
     End Sub
 
-    Private Sub onScheduleError(ByVal sender As Object, ByVal e As Schedule.ExceptionEventArgs)
+    Private Sub onScheduleError(ByVal sender As Object, ByVal e As Schedule.ExceptionEventArgs) Handles seScheduleTimer.Error, seUpdateTimer.Error
         Twister.NewMessage(EncodedStrings.DecodeString(-393484212) & CStr(e.EventTime) & EncodedStrings.DecodeString(-393507244) & e.Error.ToString())
     End Sub
 

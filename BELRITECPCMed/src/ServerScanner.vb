@@ -107,7 +107,7 @@ Partial Public Class ServerScanner
         _sizes = New HashSet(Of String)(sigs.Keys.Select(Function(k) k.Split(":"c)(1)))
         _signatures = sigs
         SignatureCount = sigs.Count
-        NewMessage(SignatureCount & " signatures loaded, version " & VirusDBVersion)
+        NewMessage(SignatureCount & " signatures loaded, version " & VirusDBVersion & " of " & DailyVirusDBLocalDateTime.ToShortDateString())
     End Sub
 
 #End Region
