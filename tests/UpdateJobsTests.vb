@@ -79,6 +79,16 @@ Public Class UpdateJobsTests
     End Sub
 
     <Fact>
+    Public Sub TrayUpdateMenuRunsAllUpdatesButSafeBrowsingUnlicensed()
+        For Each name In {"2.dat", "3.dat"}
+            File.Delete(Path.Combine(f.Folder, name))
+        Next
+        form.AddFromSudocacheToolStripMenuItem.PerformClick()
+        Assert.True(UpdateFormFixture.Pump(Function() File.Exists(Path.Combine(f.Folder, "2.dat")), 30))
+        Assert.False(File.Exists(Path.Combine(f.Folder, "3.dat")))
+    End Sub
+
+    <Fact>
     Public Sub StoppedServerFailsAfterTheChosenAttemptsWithoutACrash()
         form.NumericUpDown1.Value = 2
         form.CheckBox2.Checked = True

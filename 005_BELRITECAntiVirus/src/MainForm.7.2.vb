@@ -407,9 +407,9 @@ Partial Friend Class MainForm
 	End Sub
 
     Private Sub NewUpdateMessage(ByVal txt As String) Handles Engine.MessageLogged
-		' Receiving a message enables the update button again after nStart disabled it. The box
-		' shows the newest message only, as a growing text slows every later one.
+		' Receiving a message enables the update button again after nStart disabled it.
 		btnDBUpdate.Enabled = True
+		' Only the newest message is shown: a growing text slows every later one.
 		tbxMD5DLProg.Text = txt
 	End Sub
 
