@@ -34,6 +34,7 @@ Public Class UpdateFormFixture
     Public Sub Dispose() Implements IDisposable.Dispose
         Form.MainIcon.Visible = False
         Form.Dispose()
+        Directory.Delete(Folder, True)
     End Sub
 End Class
 
