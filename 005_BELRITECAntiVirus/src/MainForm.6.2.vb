@@ -102,6 +102,7 @@ Partial Friend Class MainForm
 			
 			ListProcessModules(ProcessListView.SelectedItems.Item(0).Text)
 			
+			Try
 			Dim bytesRead as Integer			
 			
 			Dim ProcessMemReader as new ProcessMemoryReader
@@ -126,6 +127,10 @@ Partial Friend Class MainForm
 			Next
 			
 			txtHexViewer.Text = hexData.ToString
+			Catch ex As Exception
+				' A process that has ended, or has no memory of its own, shows why.
+				txtHexViewer.Text = ex.Message
+			End Try
 			
 		End If
 		

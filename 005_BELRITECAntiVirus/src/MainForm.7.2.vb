@@ -12,7 +12,7 @@ Imports System.Runtime.InteropServices
 Partial Friend Class MainForm
     Inherits System.Windows.Forms.Form
 
-    Private vz As BELRITECPCMed.Helper
+    Private vz As New BELRITECPCMed.Helper
     Private wc As DateTime
     Private wr As String
     Private ws As String
