@@ -106,6 +106,9 @@ Partial Class MainForm
         Me.TrackBar1 = New System.Windows.Forms.TrackBar
         Me.Label27 = New System.Windows.Forms.Label
         Me.TrackBar2 = New System.Windows.Forms.TrackBar
+        Me.ScanModeProgressBar = New System.Windows.Forms.ProgressBar
+        Me.DriveModeProgressBar = New System.Windows.Forms.ProgressBar
+        Me.DriveModeLabel = New System.Windows.Forms.Label
         Me.TextBox1 = New System.Windows.Forms.TextBox
         Me.Button8 = New System.Windows.Forms.Button
         Me.Label38 = New System.Windows.Forms.Label
@@ -897,6 +900,9 @@ Partial Class MainForm
         Me.TabPage11.Controls.Add(Me.TrackBar1)
         Me.TabPage11.Controls.Add(Me.Label27)
         Me.TabPage11.Controls.Add(Me.TrackBar2)
+        Me.TabPage11.Controls.Add(Me.ScanModeProgressBar)
+        Me.TabPage11.Controls.Add(Me.DriveModeProgressBar)
+        Me.TabPage11.Controls.Add(Me.DriveModeLabel)
         Me.TabPage11.Controls.Add(Me.TextBox1)
         Me.TabPage11.Controls.Add(Me.Button8)
         Me.TabPage11.Controls.Add(Me.Label38)
@@ -948,6 +954,21 @@ Partial Class MainForm
         resources.ApplyResources(Me.TrackBar2, "TrackBar2")
         Me.TrackBar2.Maximum = 100
         Me.TrackBar2.Name = "TrackBar2"
+        '
+        'ScanModeProgressBar
+        '
+        resources.ApplyResources(Me.ScanModeProgressBar, "ScanModeProgressBar")
+        Me.ScanModeProgressBar.Name = "ScanModeProgressBar"
+        '
+        'DriveModeProgressBar
+        '
+        resources.ApplyResources(Me.DriveModeProgressBar, "DriveModeProgressBar")
+        Me.DriveModeProgressBar.Name = "DriveModeProgressBar"
+        '
+        'DriveModeLabel
+        '
+        resources.ApplyResources(Me.DriveModeLabel, "DriveModeLabel")
+        Me.DriveModeLabel.Name = "DriveModeLabel"
         Me.TrackBar2.TickFrequency = 2
         '
         'TextBox1
@@ -1725,7 +1746,7 @@ Partial Class MainForm
         '
         'MenuStrip2
         '
-        Me.MenuStrip2.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.ToolStripMenuItem2})
+        Me.MenuStrip2.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.ToolStripMenuItem2, Me.UpdateToolStripMenuItem})
         resources.ApplyResources(Me.MenuStrip2, "MenuStrip2")
         Me.MenuStrip2.Name = "MenuStrip2"
         '

@@ -532,7 +532,7 @@ Partial Friend NotInheritable Class MainForm
 #End Region
 
 #Region "Right Click ScanBox Protected Mode"
-    Private Sub OnDemandOffChecked(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub OnDemandOffChecked(ByVal sender As Object, ByVal e As System.EventArgs) Handles StopToolStripMenuItem1.CheckedChanged
         ' The mode is only changed when the item becomes checked, so an uncheck event leaves the
         ' current mode alone.
         If Menu_ON_DEMAND_OPTION_STD.Checked Then
@@ -541,7 +541,7 @@ Partial Friend NotInheritable Class MainForm
         End If
     End Sub
 
-    Private Sub OnDemandFullChecked(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub OnDemandFullChecked(ByVal sender As Object, ByVal e As System.EventArgs) Handles ResumeToolStripMenuItem1.CheckedChanged
         If Menu_ON_DEMAND_OPTION_PRO.Checked Then
             ' The mode is applied even when the current level is lower. The error provider only
             ' warns and does not block or revert the choice. This relies on ScanState values being
@@ -553,7 +553,7 @@ Partial Friend NotInheritable Class MainForm
         End If
     End Sub
 
-    Private Sub OnDemandCustomChecked(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub OnDemandCustomChecked(ByVal sender As Object, ByVal e As System.EventArgs) Handles CleanToolStripMenuItem1.CheckedChanged
         If Memu_ON_DEMAND_OPTION_MAX.Checked Then
             ScanEngine.OnDemandScanMode = OnDemandScanModeType.Maximum
             ' This is the same rule as the Protected case: the mode is set first, and the warning

@@ -49,6 +49,9 @@ Partial Class MainForm
     Friend WithEvents Label26 As System.Windows.Forms.Label
     Friend WithEvents Label27 As System.Windows.Forms.Label
     Friend WithEvents TrackBar2 As System.Windows.Forms.TrackBar
+    Friend WithEvents ScanModeProgressBar As System.Windows.Forms.ProgressBar
+    Friend WithEvents DriveModeProgressBar As System.Windows.Forms.ProgressBar
+    Friend WithEvents DriveModeLabel As System.Windows.Forms.Label
     Friend WithEvents Button8 As System.Windows.Forms.Button
     Friend WithEvents Label38 As System.Windows.Forms.Label
     Friend WithEvents CheckBox4 As System.Windows.Forms.CheckBox

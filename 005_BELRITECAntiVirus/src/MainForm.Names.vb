@@ -97,6 +97,8 @@ Partial Class MainForm
         lblFilesScanned = Label9 : lblScanFileCount = Label9 : lblLastScanFilesScanned = Label9 : lblScanMemCount = Label9 : lblStatsFilesScanned = Label20
         lblScanDuration = Label32 : lblScanEndTime = Label32 : lblLastScanTime = Label32 : lblLastScanDuration = Label32 : lblItemCount = Label13
         lblScanStatusAlert = infoMessage : pnlDetections = TabPage3 : txtHexViewer = HexViewTextBox : btnPauseScan = Button1 : btnStartScan = ThreatAboutButton
+        Menu_ON_DEMAND_OPTION_STD = StopToolStripMenuItem1 : Menu_ON_DEMAND_OPTION_PRO = ResumeToolStripMenuItem1 : Memu_ON_DEMAND_OPTION_MAX = CleanToolStripMenuItem1
+        ProgressBarMain = ScanModeProgressBar : DriveScanProgressBar = DriveModeProgressBar : lblDrivePercent = DriveModeLabel
     End Sub
 
     ' Marking a detection as a threat copies it to the quarantine list.

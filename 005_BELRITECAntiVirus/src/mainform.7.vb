@@ -412,7 +412,7 @@ Partial Friend NotInheritable Class MainForm
         OpenMenuItem.Visible = True
     End Sub
 
-    Private Sub carefulSystemAnalysisMode(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub carefulSystemAnalysisMode(ByVal sender As Object, ByVal e As EventArgs) Handles SearchToolStripMenuItem.Click
         Twister.ScanMode = ScanMode.CAREFUL_MODE
         ' ProgressBar.Value throws ArgumentOutOfRangeException outside Minimum..Maximum. ScanJuice
         ' must not exceed Maximum and must leave the result at or above Minimum. With Maximum 100
@@ -424,7 +424,7 @@ Partial Friend NotInheritable Class MainForm
         Twister.Speak(EncodedStrings.DecodeString(-393482390))
     End Sub
 
-    Private Sub thoroughSystemAnalysisMode(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub thoroughSystemAnalysisMode(ByVal sender As Object, ByVal e As EventArgs) Handles ConfigureToolStripMenuItem1.Click
         Twister.ScanMode = ScanMode.THOROUGH_MODE
         ProgressBarMain.Value = ProgressBarMain.Maximum - Twister.ScanJuice
         DriveScanProgressBar.Value = DriveScanProgressBar.Maximum - Twister.DriveScanJuice
@@ -432,7 +432,7 @@ Partial Friend NotInheritable Class MainForm
         Twister.Speak(EncodedStrings.DecodeString(-393482422))
     End Sub
 
-    Private Sub normalSystemAnalysisMode(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub normalSystemAnalysisMode(ByVal sender As Object, ByVal e As EventArgs) Handles AddConstraintToolStripMenuItem1.Click
         Twister.ScanMode = ScanMode.NORMAL_MODE
         ProgressBarMain.Value = ProgressBarMain.Maximum - Twister.ScanJuice
         DriveScanProgressBar.Value = DriveScanProgressBar.Maximum - Twister.DriveScanJuice
@@ -440,7 +440,7 @@ Partial Friend NotInheritable Class MainForm
         Twister.Speak(EncodedStrings.DecodeString(-393482461))
     End Sub
 
-    Private Sub quickSystemAnalysisMode(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub quickSystemAnalysisMode(ByVal sender As Object, ByVal e As EventArgs) Handles ConstraintsToolStripMenuItem.Click
         Twister.ScanMode = ScanMode.QUICK_MODE
         ProgressBarMain.Value = ProgressBarMain.Maximum - Twister.ScanJuice
         DriveScanProgressBar.Value = DriveScanProgressBar.Maximum - Twister.DriveScanJuice
@@ -448,7 +448,7 @@ Partial Friend NotInheritable Class MainForm
         Twister.Speak(EncodedStrings.DecodeString(-393482468))
     End Sub
 
-    Private Sub passiveSystemAnalysisMode(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub passiveSystemAnalysisMode(ByVal sender As Object, ByVal e As EventArgs) Handles NotificationToolStripMenuItem.Click
         Twister.ScanMode = ScanMode.PASSIVE_MODE
         ProgressBarMain.Value = ProgressBarMain.Maximum - Twister.ScanJuice
         DriveScanProgressBar.Value = DriveScanProgressBar.Maximum - Twister.DriveScanJuice
