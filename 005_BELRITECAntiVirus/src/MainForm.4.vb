@@ -198,6 +198,8 @@ Partial Friend NotInheritable Class MainForm
         TheProcessList = Process.GetProcesses
         Dim a_item As ListViewItem
         For Each TheProcess As Process In TheProcessList
+            ' A process that ends while the list is made is left out.
+            If TheProcess.HasExited Then Continue For
             a_item = GetListView35.Items.Add(TheProcess.ProcessName)
             ' Tag keeps the Process object so later handlers can act on the listed process. The
             ' sub-items must stay in the same order as the list's columns.

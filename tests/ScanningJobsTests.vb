@@ -1,0 +1,160 @@
+Imports System.IO
+Imports System.Windows.Forms
+Imports BELRITEC.AntiVirus
+Imports Xunit
+
+''' <summary>One main window, made and shown as the program does, for the scanning jobs.</summary>
+Public Class ScanningWindow
+    Implements IDisposable
+    Friend ReadOnly Form As New MainForm()
+
+    Public Sub New()
+        Form.Show()
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        Form.MainIcon.Visible = False
+        Form.Dispose()
+    End Sub
+End Class
+
+Public Class ScanningJobsTests
+    Implements IClassFixture(Of ScanningWindow)
+    Private ReadOnly w As MainForm
+
+    Public Sub New(window As ScanningWindow)
+        w = window.Form
+    End Sub
+
+    Public Shared Function PumpUntil(done As Func(Of Boolean), Optional seconds As Integer = 30) As Boolean
+        Dim until = Now.AddSeconds(seconds)
+        While Not done() AndAlso Now < until
+            Application.DoEvents()
+            Threading.Thread.Sleep(20)
+        End While
+        Return done()
+    End Function
+
+    Private Function Detected(path As String) As Integer
+        Return w.ListView6.Items.Cast(Of ListViewItem).Count(Function(i) i.SubItems(1).Text = path)
+    End Function
+
+    <Fact>
+    Public Sub ChosenFileIsListedWithItsThreatAndCancelIsHarmless()
+        Dim dir = EngineTests.TestFolder(), eicar = Path.Combine(dir, "eicar.com"), clean = Path.Combine(dir, "clean.txt")
+        ' What the scan-file button hands the engine after the dialog: the chosen name, or "" on Cancel.
+        w.Engine.ScanFile(eicar)
+        w.Engine.ScanFile(clean)
+        w.Engine.ScanFile("")
+        Dim row = w.ListView6.Items.Cast(Of ListViewItem).Single(Function(i) i.SubItems(1).Text = eicar)
+        Assert.Equal("eicar.com EICAR-Test-File", row.Text & " " & row.SubItems(4).Text)
+        Assert.True(w.ListView4.Items.Cast(Of ListViewItem).Any(Function(i) i.Text = clean))
+        Assert.Equal(" : " & w.Engine.FilesScanned, w.Label9.Text)
+        Assert.EndsWith(clean, w.infoMessage.Text)
+    End Sub
+
+    <Fact>
+    Public Sub DroppedFilesAreEachScannedOnce()
+        Dim dir = EngineTests.TestFolder(), eicar = Path.Combine(dir, "eicar.com")
+        Dim data As New DataObject(DataFormats.FileDrop, New String() {Path.Combine(dir, "clean.txt"), eicar})
+        GetType(Control).GetMethod("OnDragDrop", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(w, {New DragEventArgs(data, 0, 0, 0, DragDropEffects.All, DragDropEffects.Move)})
+        Assert.Equal(1, Detected(eicar))
+    End Sub
+
+    <Fact>
+    Public Sub ScanCommandOpensDriveScanWindowsAndOkClosesOnCompletion()
+        w.TabControl1.SelectedTab = w.TabPage1
+        w.LoadSudoButton.PerformClick()
+        Dim opened = Application.OpenForms.OfType(Of DriveScanForm)().ToList()
+        Assert.NotEmpty(opened)
+        opened.ForEach(Sub(f) f.Cancel_Button.PerformClick())
+
+        Dim dir = EngineTests.TestFolder(), scanForm As New DriveScanForm()
+        scanForm.ShowForOwner(w, New BELRITECPCMed.GenericDriveScanner(dir, w.Engine), False)
+        scanForm.OK_Button.PerformClick()
+        Assert.True(PumpUntil(Function() Not scanForm.Visible))
+        Assert.Equal(DialogResult.OK, scanForm.DialogResult)
+        Assert.Equal(1, Detected(Path.Combine(dir, "eicar.com")))
+    End Sub
+
+    <Fact>
+    Public Sub DriveScanPausesResumesAndStops()
+        Dim dir = EngineTests.TestFolder(), scanForm As New DriveScanForm(), juice = w.Engine.DriveScanJuice
+        w.Engine.DriveScanJuice = 2000
+        Try
+            scanForm.ShowForOwner(w, New BELRITECPCMed.GenericDriveScanner(dir, w.Engine), False)
+            scanForm.ScanButton.PerformClick()
+            scanForm.PauseResumeButton.PerformClick()
+            Assert.Equal("Resume", scanForm.PauseResumeButton.Text)
+            scanForm.PauseResumeButton.PerformClick()
+            Assert.Equal("Pause", scanForm.PauseResumeButton.Text)
+            scanForm.ScanButton.PerformClick()
+            Assert.True(PumpUntil(Function() scanForm.ScanButton.Text = "Scan"))
+            Assert.True(scanForm.OK_Button.Enabled)
+        Finally
+            w.Engine.DriveScanJuice = juice
+            scanForm.Close()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub ProcessListShowsModulesAndMemoryAndMemoryScanFinishes()
+        Dim mine = Function() w.ListView1.Items.Cast(Of ListViewItem).FirstOrDefault(Function(i) CType(i.Tag, Process).Id = Process.GetCurrentProcess().Id)
+        w.TabControl1.SelectedTab = w.TabPage4
+        w.RefreshProcessList()
+        Dim me_ = mine()
+        me_.Selected = True
+        Assert.True(PumpUntil(Function() w.HexViewTextBox.Text <> ""))
+        Assert.Equal(2048, w.HexViewTextBox.Text.Length)
+        Assert.NotEmpty(w.ListView2.Items)
+        ' An ended process shows why its memory can't be read.
+        Dim ended = Process.Start("true")
+        ended.WaitForExit()
+        me_.Selected = False
+        w.ListView1.Items.Add("true").Tag = ended
+        w.ListView1.Items(w.ListView1.Items.Count - 1).Selected = True
+        Assert.NotEqual(2048, w.HexViewTextBox.Text.Length)
+
+        w.TabControl1.SelectedTab = w.TabPage1
+        w.ThreatAboutButton.PerformClick()
+        Assert.True(PumpUntil(Function() "Cancel Scan".Equals(w.ThreatAboutButton.Tag), 120))
+        Assert.Equal("Scan memory", w.ThreatAboutButton.Text)
+    End Sub
+
+    <Fact>
+    Public Sub ScanModeMenusSetTheEngineAndTheBarsShowIt()
+        w.ConstraintsToolStripMenuItem.PerformClick()
+        Assert.Equal(BELRITECPCMed.ScanMode.QUICK_MODE, w.Engine.ScanMode)
+        Assert.Equal(100, w.ScanModeProgressBar.Value)
+        w.SearchToolStripMenuItem.PerformClick()
+        Assert.Equal("80 20", w.DriveModeProgressBar.Value & " " & w.DriveModeLabel.Text)
+        w.ResumeToolStripMenuItem1.PerformClick()
+        Assert.Equal(BELRITECPCMed.OnDemandScanModeType.Protected, w.Engine.OnDemandScanMode)
+        ' Unchecking leaves the mode as it was.
+        w.ResumeToolStripMenuItem1.PerformClick()
+        Assert.Equal(BELRITECPCMed.OnDemandScanModeType.Protected, w.Engine.OnDemandScanMode)
+    End Sub
+
+    <Fact>
+    Public Sub ProgressBarFollowsTheEngineAndClampsAtItsEnd()
+        w.Engine.SetProgressBar(0, 10)
+        w.Engine.UpdateProgress(4)
+        Assert.Equal("10 4", w.refresher.Maximum & " " & w.refresher.Value)
+        w.Engine.UpdateProgress(25)
+        Assert.Equal(10, w.refresher.Value)
+    End Sub
+
+    <Fact>
+    Public Sub FinishedScanSavesHistoryThatTheReportBrowserShows()
+        Dim dir = EngineTests.TestFolder()
+        w.Engine.ScanFile(dir)
+        Dim history = New DirectoryInfo(AppContext.Instance.awy).GetFiles().OrderBy(Function(f) f.LastWriteTime).Last()
+        w.TabControl1.SelectedTab = w.TabPage15
+        w.HistoryButton.PerformClick()
+        Dim browser = Application.OpenForms.OfType(Of ReportBrowserForm)().Last()
+        browser.FileNameListView.Items.Cast(Of ListViewItem).Single(Function(i) i.Tag.ToString() = history.FullName).Selected = True
+        Assert.Equal(w.ListView6.Items.Count, browser.ReportListView.Items.Count)
+        Assert.Equal("EICAR-Test-File", browser.ReportListView.Items(browser.ReportListView.Items.Count - 1).SubItems(4).Text)
+        browser.Close()
+    End Sub
+End Class
