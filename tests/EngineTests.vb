@@ -63,8 +63,9 @@ Public Class EngineTests
         saved.Items.Add("second")
         helper.saveListViewData(saved, file)
         helper.loadListViewData(loaded, file)
-        ' The save ends each item with a hidden marker, so the rows come back in order up to it.
-        Assert.StartsWith("EICAR|q\1.quarantine|now|", String.Join("|", loaded.Items(0).SubItems.Cast(Of ListViewItem.ListViewSubItem).Select(Function(s) s.Text)))
+        ' The load stops each item at the marker the save writes, so the rows come back as saved.
+        Assert.Equal("EICAR|q\1.quarantine|now", String.Join("|", loaded.Items(0).SubItems.Cast(Of ListViewItem.ListViewSubItem).Select(Function(s) s.Text)))
+        Assert.Equal("second", loaded.Items(1).Text)
     End Sub
 
     <Fact>
