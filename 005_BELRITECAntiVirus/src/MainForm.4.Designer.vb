@@ -114,6 +114,9 @@ Partial Class MainForm
         Me.TrackBar1 = New System.Windows.Forms.TrackBar
         Me.Label27 = New System.Windows.Forms.Label
         Me.TrackBar2 = New System.Windows.Forms.TrackBar
+        Me.ScanModeProgressBar = New System.Windows.Forms.ProgressBar
+        Me.DriveModeProgressBar = New System.Windows.Forms.ProgressBar
+        Me.DriveModeLabel = New System.Windows.Forms.Label
         Me.TextBox1 = New System.Windows.Forms.TextBox
         Me.Button8 = New System.Windows.Forms.Button
         Me.Label38 = New System.Windows.Forms.Label
@@ -962,6 +965,9 @@ Partial Class MainForm
         Me.TabPage11.Controls.Add(Me.TrackBar1)
         Me.TabPage11.Controls.Add(Me.Label27)
         Me.TabPage11.Controls.Add(Me.TrackBar2)
+        Me.TabPage11.Controls.Add(Me.ScanModeProgressBar)
+        Me.TabPage11.Controls.Add(Me.DriveModeProgressBar)
+        Me.TabPage11.Controls.Add(Me.DriveModeLabel)
         Me.TabPage11.Controls.Add(Me.TextBox1)
         Me.TabPage11.Controls.Add(Me.Button8)
         Me.TabPage11.Controls.Add(Me.Label38)
@@ -1015,6 +1021,21 @@ Partial Class MainForm
         resources.ApplyResources(Me.TrackBar2, "TrackBar2")
         Me.TrackBar2.Maximum = 100
         Me.TrackBar2.Name = "TrackBar2"
+        '
+        'ScanModeProgressBar
+        '
+        resources.ApplyResources(Me.ScanModeProgressBar, "ScanModeProgressBar")
+        Me.ScanModeProgressBar.Name = "ScanModeProgressBar"
+        '
+        'DriveModeProgressBar
+        '
+        resources.ApplyResources(Me.DriveModeProgressBar, "DriveModeProgressBar")
+        Me.DriveModeProgressBar.Name = "DriveModeProgressBar"
+        '
+        'DriveModeLabel
+        '
+        resources.ApplyResources(Me.DriveModeLabel, "DriveModeLabel")
+        Me.DriveModeLabel.Name = "DriveModeLabel"
         Me.TrackBar2.TickFrequency = 2
         '
         'TextBox1
@@ -1832,7 +1853,7 @@ Partial Class MainForm
         '
         'MenuStrip2
         '
-        Me.MenuStrip2.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.ToolStripMenuItem2})
+        Me.MenuStrip2.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.ToolStripMenuItem2, Me.UpdateToolStripMenuItem})
         resources.ApplyResources(Me.MenuStrip2, "MenuStrip2")
         Me.MenuStrip2.Name = "MenuStrip2"
         '
