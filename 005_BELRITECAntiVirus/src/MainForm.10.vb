@@ -1,8 +1,9 @@
 Partial Class MainForm
     Inherits System.Windows.Forms.Form
 
-    Private Sub PreFilterCheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub PreFilterCheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles CheckBox5.CheckedChanged
         ScannerControl.PreFilterFiles = PreFilterCheckBox.Checked
+        ApplySettings()
     End Sub
 
     ''' <summary>
@@ -16,7 +17,7 @@ Partial Class MainForm
         ProgressPercentLabel.BeginInvoke(SpeakCompletedHandler, New Object() {SpeechPrefix & EncodedStrings.DecodeString(-393479660) & BuildDriveList()})
     End Sub
 
-    Private Sub ConserveMemoryCheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub ConserveMemoryCheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles _conserveMemoryCheckBox.CheckedChanged
         ScannerControl.ConserveMemory = ConserveMemoryCheckBox.Checked
         ' "And" does not short-circuit, so avq() is called even when the box is unchecked.
         ' Unchecking raises CheckedChanged again, and if this handler is attached that pass writes

@@ -276,6 +276,15 @@ Partial Class MainForm
         Me.rulerCutThreatWorker = New System.ComponentModel.BackgroundWorker
         Me.timerEmpty = New System.Windows.Forms.Timer(Me.components)
         Me.appUpdater = New BELRITEC.AppUpdater.AppUpdater(Me.components)
+        Me.LanguageComboBox = New System.Windows.Forms.ComboBox
+        Me.LanguageLabel = New System.Windows.Forms.Label
+        Me.StartupToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem
+        Me.mnuTool = New System.Windows.Forms.ToolStripMenuItem
+        Me.DiagnosticsToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem
+        Me.ClearLogToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem
+        Me.ConsoleToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem
+        Me.mnuHelp = New System.Windows.Forms.ToolStripMenuItem
+        Me.mnuAbout = New System.Windows.Forms.ToolStripMenuItem
         Me.SplitContainer1.Panel1.SuspendLayout()
         Me.SplitContainer1.Panel2.SuspendLayout()
         Me.SplitContainer1.SuspendLayout()
@@ -903,6 +912,8 @@ Partial Class MainForm
         Me.TabPage11.Controls.Add(Me.GroupBox4)
         Me.TabPage11.Controls.Add(Me.Label41)
         Me.TabPage11.Controls.Add(Me.GroupBox5)
+        Me.TabPage11.Controls.Add(Me.LanguageLabel)
+        Me.TabPage11.Controls.Add(Me.LanguageComboBox)
         Me.TabPage11.Controls.Add(Me.Label42)
         resources.ApplyResources(Me.TabPage11, "TabPage11")
         Me.TabPage11.Name = "TabPage11"
@@ -921,7 +932,7 @@ Partial Class MainForm
         'TrackBar1
         '
         resources.ApplyResources(Me.TrackBar1, "TrackBar1")
-        Me.TrackBar1.Maximum = 2000
+        Me.TrackBar1.Maximum = 50
         Me.TrackBar1.Name = "TrackBar1"
         Me.TrackBar1.TickFrequency = 20
         '
@@ -1706,13 +1717,13 @@ Partial Class MainForm
         '
         'MenuStrip2
         '
-        Me.MenuStrip2.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.ToolStripMenuItem2})
+        Me.MenuStrip2.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.ToolStripMenuItem2, Me.mnuTool, Me.mnuHelp})
         resources.ApplyResources(Me.MenuStrip2, "MenuStrip2")
         Me.MenuStrip2.Name = "MenuStrip2"
         '
         'ToolStripMenuItem2
         '
-        Me.ToolStripMenuItem2.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.StopSignToolStripMenuItem})
+        Me.ToolStripMenuItem2.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.StartupToolStripMenuItem, Me.StopSignToolStripMenuItem})
         Me.ToolStripMenuItem2.Name = "ToolStripMenuItem2"
         resources.ApplyResources(Me.ToolStripMenuItem2, "ToolStripMenuItem2")
         '
@@ -1720,6 +1731,56 @@ Partial Class MainForm
         '
         Me.StopSignToolStripMenuItem.Name = "StopSignToolStripMenuItem"
         resources.ApplyResources(Me.StopSignToolStripMenuItem, "StopSignToolStripMenuItem")
+        '
+        'StartupToolStripMenuItem
+        '
+        Me.StartupToolStripMenuItem.CheckOnClick = True
+        Me.StartupToolStripMenuItem.Name = "StartupToolStripMenuItem"
+        resources.ApplyResources(Me.StartupToolStripMenuItem, "StartupToolStripMenuItem")
+        '
+        'mnuTool
+        '
+        Me.mnuTool.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.DiagnosticsToolStripMenuItem, Me.ClearLogToolStripMenuItem, Me.ConsoleToolStripMenuItem})
+        Me.mnuTool.Name = "mnuTool"
+        resources.ApplyResources(Me.mnuTool, "mnuTool")
+        '
+        'DiagnosticsToolStripMenuItem
+        '
+        Me.DiagnosticsToolStripMenuItem.Name = "DiagnosticsToolStripMenuItem"
+        resources.ApplyResources(Me.DiagnosticsToolStripMenuItem, "DiagnosticsToolStripMenuItem")
+        '
+        'ClearLogToolStripMenuItem
+        '
+        Me.ClearLogToolStripMenuItem.Name = "ClearLogToolStripMenuItem"
+        resources.ApplyResources(Me.ClearLogToolStripMenuItem, "ClearLogToolStripMenuItem")
+        '
+        'ConsoleToolStripMenuItem
+        '
+        Me.ConsoleToolStripMenuItem.Name = "ConsoleToolStripMenuItem"
+        resources.ApplyResources(Me.ConsoleToolStripMenuItem, "ConsoleToolStripMenuItem")
+        '
+        'mnuHelp
+        '
+        Me.mnuHelp.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.mnuAbout})
+        Me.mnuHelp.Name = "mnuHelp"
+        resources.ApplyResources(Me.mnuHelp, "mnuHelp")
+        '
+        'mnuAbout
+        '
+        Me.mnuAbout.Name = "mnuAbout"
+        resources.ApplyResources(Me.mnuAbout, "mnuAbout")
+        '
+        'LanguageComboBox
+        '
+        Me.LanguageComboBox.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
+        Me.LanguageComboBox.Items.AddRange(New Object() {resources.GetString("LanguageComboBox.Items"), resources.GetString("LanguageComboBox.Items1"), resources.GetString("LanguageComboBox.Items2")})
+        resources.ApplyResources(Me.LanguageComboBox, "LanguageComboBox")
+        Me.LanguageComboBox.Name = "LanguageComboBox"
+        '
+        'LanguageLabel
+        '
+        resources.ApplyResources(Me.LanguageLabel, "LanguageLabel")
+        Me.LanguageLabel.Name = "LanguageLabel"
         '
         'Label66
         '

@@ -242,7 +242,8 @@ Partial Friend NotInheritable Class MainForm
 
             ' Any close the user did not start is cancelled. This includes the close raised by
             ' Application.Exit in OnSessionEnding, whose reason is ApplicationExitCall.
-            If Not e.CloseReason = CloseReason.UserClosing Then
+            ' The Exit command sets ExitReason first, so the close it raises goes on.
+            If Not e.CloseReason = CloseReason.UserClosing AndAlso ExitReason Is Nothing Then
                 e.Cancel = True
                 Exit Sub
             End If
@@ -279,6 +280,7 @@ Partial Friend NotInheritable Class MainForm
 
     Private Sub LoadSettings()
         Try
+            SetConfig()
             TraceLog.LogMessage(("LoadMainAfterWizardIfReqired"))
             GetTextBox20.Text = shc.QuarantineFolder
             txtExclude.Text = shc.ExcludeFileFilter

@@ -316,7 +316,7 @@ Partial Friend Class MainForm
 	#Region "Tray Icon Menu And Icon Event Handlers"
 	
 	
-	Private Sub MenuItemHide_Click(sender As Object, e As EventArgs)
+	Private Sub MenuItemHide_Click(sender As Object, e As EventArgs) Handles ToolStripMenuItem5.Click
 
 		menuItemHide.Visible = False
 		
@@ -329,7 +329,7 @@ Partial Friend Class MainForm
 		
 	End Sub
 	
-	Private Sub MenuItemShow_Click(sender As Object, e As EventArgs)
+	Private Sub MenuItemShow_Click(sender As Object, e As EventArgs) Handles ToolStripMenuItem1.Click
 
 		menuItemHide.Visible = True
 		
@@ -345,7 +345,7 @@ Partial Friend Class MainForm
 
 	End Sub
 	
-	Private Sub MenuItemExit_Click(sender As Object, e As EventArgs)
+	Private Sub MenuItemExit_Click(sender As Object, e As EventArgs) Handles StopSignToolStripMenuItem.Click
 
 		ExitApplication()
 		
@@ -662,7 +662,7 @@ Partial Friend Class MainForm
 	
 	
 	
-	Private Sub cboLanguage_SelectedIndexChanged(sender As Object, e As EventArgs)
+	Private Sub cboLanguage_SelectedIndexChanged(sender As Object, e As EventArgs) Handles LanguageComboBox.SelectedIndexChanged
 		
 		
 		Select Case cboLanguage.SelectedIndex

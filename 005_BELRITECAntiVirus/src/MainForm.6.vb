@@ -426,7 +426,7 @@ Partial Friend NotInheritable Class MainForm
 
     End Sub
 
-    Private Sub onWriteConsoleClick(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub onWriteConsoleClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ConsoleToolStripMenuItem.Click
         Console.WriteLine(EncodedStrings.DecodeString(-393485764))
     End Sub
 

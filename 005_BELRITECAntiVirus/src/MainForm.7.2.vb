@@ -195,7 +195,7 @@ Partial Friend Class MainForm
 		StartScanningToolStripMenuItem.Visible = False
 	End Sub
 
-    Private Sub OpenOptions(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub OpenOptions(ByVal sender As Object, ByVal e As EventArgs) Handles Button20.Click, Button14.Click, LinkPaypal.LinkClicked
 		Try
 			My.Forms.RegistrationForm.Show(Me)
 		Catch ex As Exception
@@ -227,7 +227,7 @@ Partial Friend Class MainForm
 		MainProgressWindow.Text = getlv(-1588580201) & Now.ToString & getlv(-1588583154) & MainProgressWindow.Text
 	End Sub
 
-    Private Sub RunAtStartupToolStripMenuItem_Click(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub RunAtStartupToolStripMenuItem_Click(ByVal sender As Object, ByVal e As EventArgs) Handles StartupToolStripMenuItem.Click
 		logger.AppSetting(getlv(-1588580104)) = RunAtStartupToolStripMenuItem.Checked
 		' The menu state is stored first; then the startup registry value is written with the
 		' executable path, or deleted.
@@ -274,7 +274,8 @@ Partial Friend Class MainForm
 		F.ShowDialog(Me)
 	End Sub
 
-    Private Sub HelpAbout(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub HelpAbout(ByVal sender As Object, ByVal e As EventArgs) Handles mnuAbout.Click
+        My.Forms.AboutBox.Show(Me)
     End Sub
 
     Private Sub ShowContextMenu(ByVal sender As Object, ByVal e As EventArgs)

@@ -324,7 +324,7 @@ Partial Friend Class MainForm
         nUpDwnChkBxAutoDownloadAttempts.Enabled = Not (chkAutoRetryUntilDownloadedSuccessfully.Checked)
     End Sub
 
-    Private Sub nUpDwnChkBxAutoDownloadAttempts_ValueChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub nUpDwnChkBxAutoDownloadAttempts_ValueChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles NumericUpDown1.ValueChanged
         If nUpDwnChkBxAutoDownloadAttempts.Value >= 0 Then
             EncryptSettings.DefaultSettings.DownloadAttempts = nUpDwnChkBxAutoDownloadAttempts.Value
             EncryptSettings.DefaultSettings.Save()
@@ -333,8 +333,9 @@ Partial Friend Class MainForm
         End If
     End Sub
 
-    Private Sub chkVerifyAutoDownload_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub chkVerifyAutoDownload_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CheckBox3.CheckedChanged
         EncryptSettings.DefaultSettings.VerifyDefinitionsOnDownload = chkVerifyAutoDownload.Checked
+        EncryptSettings.DefaultSettings.Save()
     End Sub
 
     Private Sub chkAutoDownloadDefinitions_CheckedChanged_1(ByVal sender As Object, ByVal e As System.EventArgs)

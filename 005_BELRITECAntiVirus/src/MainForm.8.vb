@@ -152,7 +152,7 @@ Partial Friend NotInheritable Class MainForm
     Application.DoEvents()
   End Sub
 
-  Private Sub OnDriveJuiceChanged(ByVal sender As Object, ByVal e As EventArgs)
+  Private Sub OnDriveJuiceChanged(ByVal sender As Object, ByVal e As EventArgs) Handles TrackBar2.ValueChanged
     DS.DriveScanJuice = DS.DriveScanJuiceMin - DriveScanJuiceTrackBar.Value
     DriveScanJuiceLabel.Text = CStr(DS.DriveScanJuice)
     AppSettings.Current().DriveScanJuice = DS.DriveScanJuice
@@ -261,7 +261,7 @@ Partial Friend NotInheritable Class MainForm
     End Try
   End Sub
 
-  Public Sub OpenSupportPage()
+  Public Sub OpenSupportPage() Handles LinkSend.LinkClicked
     Try
       System.Diagnostics.Process.Start(_engineVersion)
     Catch ex As Exception
@@ -344,7 +344,7 @@ Partial Friend NotInheritable Class MainForm
     btScan_Click()
   End Sub
 
-  Private Sub OnScanJuiceChanged(ByVal sender As Object, ByVal e As EventArgs)
+  Private Sub OnScanJuiceChanged(ByVal sender As Object, ByVal e As EventArgs) Handles trackBar1.ValueChanged
     DS.ScanJuice = DS.ScanJuiceMin - ScanJuiceTrackBar.Value * 2
     ScanJuiceLabel.Text = CStr(DS.ScanJuice)
     AppSettings.Current().ScanJuice = DS.ScanJuice
@@ -459,7 +459,7 @@ Partial Friend NotInheritable Class MainForm
 
   End Sub
 
-  Private Sub OnOpenWebsiteClicked(ByVal sender As Object, ByVal e As EventArgs)
+  Private Sub OnOpenWebsiteClicked(ByVal sender As Object, ByVal e As EventArgs) Handles LinkWebsite.LinkClicked
     Try
       System.Diagnostics.Process.Start(EncodedStrings.DecodeString(-393483503))
     Catch ex As Exception

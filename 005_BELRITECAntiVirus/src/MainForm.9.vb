@@ -399,7 +399,7 @@ Partial Friend NotInheritable Class MainForm
         Application.DoEvents()
     End Sub
 
-    Private Sub OnClearLogClick(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub OnClearLogClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles ClearLogToolStripMenuItem.Click
         LogTextBox.Text = String.Empty
     End Sub
 
@@ -508,7 +508,7 @@ Partial Friend NotInheritable Class MainForm
         End Try
     End Sub
 
-    Private Sub OnLinkClicked(ByVal sender As Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs)
+    Private Sub OnLinkClicked(ByVal sender As Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles LinkLabel4.LinkClicked
         OpenHelpLink()
     End Sub
 

@@ -175,5 +175,11 @@ Partial Class MainForm
     Friend WithEvents rulerCutThreatWorker As System.ComponentModel.BackgroundWorker
     Friend WithEvents timerEmpty As System.Windows.Forms.Timer
     Friend WithEvents appUpdater As BELRITEC.AppUpdater.AppUpdater
+    Friend WithEvents LanguageComboBox As System.Windows.Forms.ComboBox
+    Friend WithEvents LanguageLabel As System.Windows.Forms.Label
+    Friend WithEvents StartupToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents DiagnosticsToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ClearLogToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ConsoleToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
 
 End Class

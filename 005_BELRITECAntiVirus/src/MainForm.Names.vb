@@ -77,6 +77,10 @@ Partial Class MainForm
         chkReattemptOnFailureToDownload = CheckBox1 : chkCheckandDownloadContinuously = CheckBox2 : chkAutoRetryUntilDownloadedSuccessfully = CheckBox2
         chkLegacyDefinitionUpdate = CheckBox3 : chkVerifyAutoDownload = CheckBox3 : nudAttemptDownloads = NumericUpDown1
         nUpDwnChkBxAutoDownloadAttempts = NumericUpDown1 : pbMainDBDownload = ProgressBar2 : btnDBUpdate = Button19
+        ScanJuiceLabel = Label39 : DriveScanJuiceLabel = Label40 : menuItemHide = ToolStripMenuItem5 : menuItemShow = ToolStripMenuItem1
+        cboLanguage = LanguageComboBox : RunAtStartupToolStripMenuItem = StartupToolStripMenuItem : _conserveMemoryCheckBox = ConserveMemoryCheckBox
+        _scanOnlyUnsignedFilesCheckBox = chkOnlyScanUnsignedFiles : _prioritiseOnAccessCheckBox = chkPrioritiseOnAccess : _enableTalkToMeCheckBox = chkEnableVoice
+        _enableDirectInjectionCheckBox = chkDirectInjection : _enableFastScanCheckBox = chkFastScan : _enableProcessMonitoringCheckBox = chkEnableProcessMon
         tbxMD5DLProg = TextBox12 : pgUpdateLast = ProgressBar1 : btnDailyUpdate = Button21 : frmSelectLocationDialog = FolderBrowserDialog1
         FolderDialog = FolderBrowserDialog1 : dlgOpenFile = OpenFileDialog1 : SourceFileChooser = OpenFileDialog1
         MainErrorProvider = ErrorProvider1 : ScanModeErrorProvider = ErrorProvider1 : pbarFixer = refresher : CPUCounter = PerformanceCounter1

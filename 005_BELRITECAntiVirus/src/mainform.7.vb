@@ -255,7 +255,7 @@ Partial Friend NotInheritable Class MainForm
     ''' Creates an SHA512 of the program executable.
     ''' </summary>
     ''' <remarks></remarks>
-    Private Sub btnDiagnostics_Click(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub btnDiagnostics_Click(ByVal sender As Object, ByVal e As EventArgs) Handles DiagnosticsToolStripMenuItem.Click
         ' Now.ToString() follows the current culture, so this file name differs between user
         ' locales before the replacements are applied.
         LogFileName = LogPrefix & EncodedStrings.DecodeString(-393509683) & Now.ToString().Replace(EncodedStrings.DecodeString(-393479511), EncodedStrings.DecodeString(-393479535)).Replace(EncodedStrings.DecodeString(-393479527), EncodedStrings.DecodeString(-393479535)).Replace(EncodedStrings.DecodeString(-393510363), String.Empty) & EncodedStrings.DecodeString(-393479551)
