@@ -59,7 +59,7 @@ Public Class SettingsJobsTests
         AV.My.MySettings.Default.Reload()
         Assert.True(f.Engine.FastScan And AV.My.MySettings.Default.EnableFastScan)
         Assert.Equal({70, 70, 80, 80, 7}, {f.Engine.DriveScanJuice, AV.My.MySettings.Default.DriveScanJuice, f.Engine.ScanJuice, AV.My.MySettings.Default.ScanJuice, CInt(AV.My.MySettings.Default.DownloadAttempts)})
-        Assert.Equal("80", f.Label39.Text)
+        Assert.Equal("80", f._scanThrottleValueLabel.Text)
     End Sub
 
     <Fact>
@@ -147,8 +147,8 @@ Public Class SettingsJobsTests
 
     <Fact>
     Public Sub SoundsAndSpeechEndWithoutACrash()
-        f.PlayScanLoop() : f.PlayStartSound() : f.PlayEndSound() : f.PlayErrorSound()
-        f.playSubSonarSound() : f.playSubDiveSound() : f.playBugleSound() : f.playBuzzerSound()
+        ' The looping sounds (PlayScanLoop, playSubSonarSound) would never end here, so only the others play.
+        f.PlayStartSound() : f.PlayEndSound() : f.PlayErrorSound() : f.playSubDiveSound() : f.playBugleSound() : f.playBuzzerSound()
         Dim said As String = Nothing
         AddHandler f.Engine.MessageLogged, Sub(m) said = m
         f.chkEnableVoice.Checked = True

@@ -278,6 +278,8 @@ Partial Class MainForm
         Me.appUpdater = New BELRITEC.AppUpdater.AppUpdater(Me.components)
         Me.LanguageComboBox = New System.Windows.Forms.ComboBox
         Me.LanguageLabel = New System.Windows.Forms.Label
+        Me._scanThrottleValueLabel = New System.Windows.Forms.Label
+        Me._driveThrottleValueLabel = New System.Windows.Forms.Label
         Me.StartupToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem
         Me.mnuTool = New System.Windows.Forms.ToolStripMenuItem
         Me.DiagnosticsToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem
@@ -912,8 +914,6 @@ Partial Class MainForm
         Me.TabPage11.Controls.Add(Me.GroupBox4)
         Me.TabPage11.Controls.Add(Me.Label41)
         Me.TabPage11.Controls.Add(Me.GroupBox5)
-        Me.TabPage11.Controls.Add(Me.LanguageLabel)
-        Me.TabPage11.Controls.Add(Me.LanguageComboBox)
         Me.TabPage11.Controls.Add(Me.Label42)
         resources.ApplyResources(Me.TabPage11, "TabPage11")
         Me.TabPage11.Name = "TabPage11"
@@ -1717,7 +1717,7 @@ Partial Class MainForm
         '
         'MenuStrip2
         '
-        Me.MenuStrip2.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.ToolStripMenuItem2, Me.mnuTool, Me.mnuHelp})
+        Me.MenuStrip2.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.ToolStripMenuItem2})
         resources.ApplyResources(Me.MenuStrip2, "MenuStrip2")
         Me.MenuStrip2.Name = "MenuStrip2"
         '
@@ -1737,6 +1737,7 @@ Partial Class MainForm
         Me.StartupToolStripMenuItem.CheckOnClick = True
         Me.StartupToolStripMenuItem.Name = "StartupToolStripMenuItem"
         resources.ApplyResources(Me.StartupToolStripMenuItem, "StartupToolStripMenuItem")
+        Me.MenuStrip2.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.mnuTool, Me.mnuHelp})
         '
         'mnuTool
         '
@@ -1769,6 +1770,10 @@ Partial Class MainForm
         '
         Me.mnuAbout.Name = "mnuAbout"
         resources.ApplyResources(Me.mnuAbout, "mnuAbout")
+        Me.TabPage11.Controls.Add(Me._scanThrottleValueLabel)
+        Me.TabPage11.Controls.Add(Me._driveThrottleValueLabel)
+        Me.TabPage11.Controls.Add(Me.LanguageLabel)
+        Me.TabPage11.Controls.Add(Me.LanguageComboBox)
         '
         'LanguageComboBox
         '
@@ -1781,6 +1786,16 @@ Partial Class MainForm
         '
         resources.ApplyResources(Me.LanguageLabel, "LanguageLabel")
         Me.LanguageLabel.Name = "LanguageLabel"
+        '
+        '_scanThrottleValueLabel
+        '
+        resources.ApplyResources(Me._scanThrottleValueLabel, "_scanThrottleValueLabel")
+        Me._scanThrottleValueLabel.Name = "_scanThrottleValueLabel"
+        '
+        '_driveThrottleValueLabel
+        '
+        resources.ApplyResources(Me._driveThrottleValueLabel, "_driveThrottleValueLabel")
+        Me._driveThrottleValueLabel.Name = "_driveThrottleValueLabel"
         '
         'Label66
         '

@@ -77,10 +77,6 @@ Partial Class MainForm
         chkReattemptOnFailureToDownload = CheckBox1 : chkCheckandDownloadContinuously = CheckBox2 : chkAutoRetryUntilDownloadedSuccessfully = CheckBox2
         chkLegacyDefinitionUpdate = CheckBox3 : chkVerifyAutoDownload = CheckBox3 : nudAttemptDownloads = NumericUpDown1
         nUpDwnChkBxAutoDownloadAttempts = NumericUpDown1 : pbMainDBDownload = ProgressBar2 : btnDBUpdate = Button19
-        ScanJuiceLabel = Label39 : DriveScanJuiceLabel = Label40 : menuItemHide = ToolStripMenuItem5 : menuItemShow = ToolStripMenuItem1
-        cboLanguage = LanguageComboBox : RunAtStartupToolStripMenuItem = StartupToolStripMenuItem : _conserveMemoryCheckBox = ConserveMemoryCheckBox
-        _scanOnlyUnsignedFilesCheckBox = chkOnlyScanUnsignedFiles : _prioritiseOnAccessCheckBox = chkPrioritiseOnAccess : _enableTalkToMeCheckBox = chkEnableVoice
-        _enableDirectInjectionCheckBox = chkDirectInjection : _enableFastScanCheckBox = chkFastScan : _enableProcessMonitoringCheckBox = chkEnableProcessMon
         tbxMD5DLProg = TextBox12 : pgUpdateLast = ProgressBar1 : btnDailyUpdate = Button21 : frmSelectLocationDialog = FolderBrowserDialog1
         FolderDialog = FolderBrowserDialog1 : dlgOpenFile = OpenFileDialog1 : SourceFileChooser = OpenFileDialog1
         MainErrorProvider = ErrorProvider1 : ScanModeErrorProvider = ErrorProvider1 : pbarFixer = refresher : CPUCounter = PerformanceCounter1
@@ -92,6 +88,10 @@ Partial Class MainForm
         ComputerNameLabel = PcCountLabel : FormTitleLabel = PcCountDateLabel : VersionLabel2 = Label17 : HostInfoLabel = Label45
         FooterLabel = infoMessage : ScanProgressBar2 = refresher : ShieldPictureBox = PictureBox3 : InfoPictureBox = PictureBox1
         WarningPictureBox = PictureBox2 : ClosePictureBox = floatingContainerPicture : MinimizePictureBox = rulerProfilePicture
+        ScanJuiceLabel = _scanThrottleValueLabel : DriveScanJuiceLabel = _driveThrottleValueLabel : menuItemHide = ToolStripMenuItem5 : menuItemShow = ToolStripMenuItem1
+        cboLanguage = LanguageComboBox : RunAtStartupToolStripMenuItem = StartupToolStripMenuItem : _conserveMemoryCheckBox = ConserveMemoryCheckBox
+        _scanOnlyUnsignedFilesCheckBox = chkOnlyScanUnsignedFiles : _prioritiseOnAccessCheckBox = chkPrioritiseOnAccess : _enableTalkToMeCheckBox = chkEnableVoice
+        _enableDirectInjectionCheckBox = chkDirectInjection : _enableFastScanCheckBox = chkFastScan : _enableProcessMonitoringCheckBox = chkEnableProcessMon
         ProxyPictureBox = rulerProfilePicture : SizeLabel2 = threatView : TimeLabel2 = Label36 : CountLabel = Label43 : PathLabel = Label42
         ProxyLabel = Label37 : FolderLabel = Label66 : HeaderLabel = Label67 : ProxyStatusLabel = Label41 : ThirdLinkLabel = bottomCredits
         FifthLinkLabel = bottomCredits : GetMenuItem72 = ToolStripMenuItem3 : GetMenuItem33 = ToolStripMenuItem4 : PreviousButton = Button23
