@@ -296,6 +296,17 @@ Partial Class MainForm
         Me.rulerCutThreatWorker = New System.ComponentModel.BackgroundWorker
         Me.timerEmpty = New System.Windows.Forms.Timer(Me.components)
         Me.appUpdater = New BELRITEC.AppUpdater.AppUpdater(Me.components)
+        Me.LanguageComboBox = New System.Windows.Forms.ComboBox
+        Me.LanguageLabel = New System.Windows.Forms.Label
+        Me._scanThrottleValueLabel = New System.Windows.Forms.Label
+        Me._driveThrottleValueLabel = New System.Windows.Forms.Label
+        Me.StartupToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem
+        Me.mnuTool = New System.Windows.Forms.ToolStripMenuItem
+        Me.DiagnosticsToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem
+        Me.ClearLogToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem
+        Me.ConsoleToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem
+        Me.mnuHelp = New System.Windows.Forms.ToolStripMenuItem
+        Me.mnuAbout = New System.Windows.Forms.ToolStripMenuItem
         Me.SplitContainer1.Panel1.SuspendLayout()
         Me.SplitContainer1.Panel2.SuspendLayout()
         Me.SplitContainer1.SuspendLayout()
@@ -1007,7 +1018,7 @@ Partial Class MainForm
         'TrackBar1
         '
         resources.ApplyResources(Me.TrackBar1, "TrackBar1")
-        Me.TrackBar1.Maximum = 2000
+        Me.TrackBar1.Maximum = 50
         Me.TrackBar1.Name = "TrackBar1"
         Me.TrackBar1.TickFrequency = 20
         '
@@ -1859,7 +1870,7 @@ Partial Class MainForm
         '
         'ToolStripMenuItem2
         '
-        Me.ToolStripMenuItem2.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.StopSignToolStripMenuItem})
+        Me.ToolStripMenuItem2.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.StartupToolStripMenuItem, Me.StopSignToolStripMenuItem})
         Me.ToolStripMenuItem2.Name = "ToolStripMenuItem2"
         resources.ApplyResources(Me.ToolStripMenuItem2, "ToolStripMenuItem2")
         '
@@ -1867,6 +1878,71 @@ Partial Class MainForm
         '
         Me.StopSignToolStripMenuItem.Name = "StopSignToolStripMenuItem"
         resources.ApplyResources(Me.StopSignToolStripMenuItem, "StopSignToolStripMenuItem")
+        '
+        'StartupToolStripMenuItem
+        '
+        Me.StartupToolStripMenuItem.CheckOnClick = True
+        Me.StartupToolStripMenuItem.Name = "StartupToolStripMenuItem"
+        resources.ApplyResources(Me.StartupToolStripMenuItem, "StartupToolStripMenuItem")
+        Me.MenuStrip2.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.mnuTool, Me.mnuHelp})
+        '
+        'mnuTool
+        '
+        Me.mnuTool.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.DiagnosticsToolStripMenuItem, Me.ClearLogToolStripMenuItem, Me.ConsoleToolStripMenuItem})
+        Me.mnuTool.Name = "mnuTool"
+        resources.ApplyResources(Me.mnuTool, "mnuTool")
+        '
+        'DiagnosticsToolStripMenuItem
+        '
+        Me.DiagnosticsToolStripMenuItem.Name = "DiagnosticsToolStripMenuItem"
+        resources.ApplyResources(Me.DiagnosticsToolStripMenuItem, "DiagnosticsToolStripMenuItem")
+        '
+        'ClearLogToolStripMenuItem
+        '
+        Me.ClearLogToolStripMenuItem.Name = "ClearLogToolStripMenuItem"
+        resources.ApplyResources(Me.ClearLogToolStripMenuItem, "ClearLogToolStripMenuItem")
+        '
+        'ConsoleToolStripMenuItem
+        '
+        Me.ConsoleToolStripMenuItem.Name = "ConsoleToolStripMenuItem"
+        resources.ApplyResources(Me.ConsoleToolStripMenuItem, "ConsoleToolStripMenuItem")
+        '
+        'mnuHelp
+        '
+        Me.mnuHelp.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.mnuAbout})
+        Me.mnuHelp.Name = "mnuHelp"
+        resources.ApplyResources(Me.mnuHelp, "mnuHelp")
+        '
+        'mnuAbout
+        '
+        Me.mnuAbout.Name = "mnuAbout"
+        resources.ApplyResources(Me.mnuAbout, "mnuAbout")
+        Me.TabPage11.Controls.Add(Me._scanThrottleValueLabel)
+        Me.TabPage11.Controls.Add(Me._driveThrottleValueLabel)
+        Me.TabPage11.Controls.Add(Me.LanguageLabel)
+        Me.TabPage11.Controls.Add(Me.LanguageComboBox)
+        '
+        'LanguageComboBox
+        '
+        Me.LanguageComboBox.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
+        Me.LanguageComboBox.Items.AddRange(New Object() {resources.GetString("LanguageComboBox.Items"), resources.GetString("LanguageComboBox.Items1"), resources.GetString("LanguageComboBox.Items2")})
+        resources.ApplyResources(Me.LanguageComboBox, "LanguageComboBox")
+        Me.LanguageComboBox.Name = "LanguageComboBox"
+        '
+        'LanguageLabel
+        '
+        resources.ApplyResources(Me.LanguageLabel, "LanguageLabel")
+        Me.LanguageLabel.Name = "LanguageLabel"
+        '
+        '_scanThrottleValueLabel
+        '
+        resources.ApplyResources(Me._scanThrottleValueLabel, "_scanThrottleValueLabel")
+        Me._scanThrottleValueLabel.Name = "_scanThrottleValueLabel"
+        '
+        '_driveThrottleValueLabel
+        '
+        resources.ApplyResources(Me._driveThrottleValueLabel, "_driveThrottleValueLabel")
+        Me._driveThrottleValueLabel.Name = "_driveThrottleValueLabel"
         '
         'Label66
         '

@@ -333,8 +333,9 @@ Partial Friend Class MainForm
         End If
     End Sub
 
-    Private Sub chkVerifyAutoDownload_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub chkVerifyAutoDownload_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CheckBox3.CheckedChanged
         EncryptSettings.DefaultSettings.VerifyDefinitionsOnDownload = chkVerifyAutoDownload.Checked
+        EncryptSettings.DefaultSettings.Save()
     End Sub
 
     Private Sub chkAutoDownloadDefinitions_CheckedChanged_1(ByVal sender As Object, ByVal e As System.EventArgs)

@@ -92,6 +92,10 @@ Partial Class MainForm
         ComputerNameLabel = PcCountLabel : FormTitleLabel = PcCountDateLabel : VersionLabel2 = Label17 : HostInfoLabel = Label45
         FooterLabel = infoMessage : ScanProgressBar2 = refresher : ShieldPictureBox = PictureBox3 : InfoPictureBox = PictureBox1
         WarningPictureBox = PictureBox2 : ClosePictureBox = floatingContainerPicture : MinimizePictureBox = rulerProfilePicture
+        ScanJuiceLabel = _scanThrottleValueLabel : DriveScanJuiceLabel = _driveThrottleValueLabel : menuItemHide = ToolStripMenuItem5 : menuItemShow = ToolStripMenuItem1
+        cboLanguage = LanguageComboBox : RunAtStartupToolStripMenuItem = StartupToolStripMenuItem : _conserveMemoryCheckBox = ConserveMemoryCheckBox
+        _scanOnlyUnsignedFilesCheckBox = chkOnlyScanUnsignedFiles : _prioritiseOnAccessCheckBox = chkPrioritiseOnAccess : _enableTalkToMeCheckBox = chkEnableVoice
+        _enableDirectInjectionCheckBox = chkDirectInjection : _enableFastScanCheckBox = chkFastScan : _enableProcessMonitoringCheckBox = chkEnableProcessMon
         ProxyPictureBox = rulerProfilePicture : SizeLabel2 = threatView : TimeLabel2 = Label36 : CountLabel = Label43 : PathLabel = Label42
         ProxyLabel = Label37 : FolderLabel = Label66 : HeaderLabel = Label67 : ProxyStatusLabel = Label41 : ThirdLinkLabel = bottomCredits
         FifthLinkLabel = bottomCredits : GetMenuItem72 = ToolStripMenuItem3 : GetMenuItem33 = ToolStripMenuItem4 : PreviousButton = Button23
