@@ -154,6 +154,7 @@ Public Class QuarantineJobsTests
 
     <Fact>
     Public Sub MarkCheckedAndAllCopyDetectionsToQuarantineListAndDeleteAllRemovesThem()
+        Form.ListView6.Items.Clear()
         Dim files = {Infected(), Infected()}
         For Each file In files
             Form.ListView6.Items.Add(Path.GetFileName(file)).SubItems.AddRange({file, Now.ToString(), Now.ToUniversalTime().ToString()})

@@ -91,6 +91,7 @@ Public Class ScanningJobsTests
             ' A second Scan click stops the running scan.
             scanForm.ScanButton.PerformClick()
             Assert.True(scanForm.OK_Button.Enabled)
+            Assert.True(PumpUntil(Function() w.Engine.OnDemandDrivesBeingScannedList.Count = 0))
         Finally
             w.Engine.DriveScanJuice = juice
             scanForm.Close()

@@ -198,6 +198,7 @@ Partial Friend Class MainForm
 	''' on its own thread.
 	''' </summary>
 	Private Overloads Sub ScanFile(filePath As String, fileName As String, fileModifictionDateTime As DateTime, virusDefenitionHashID as String) Handles Engine.FileInfected
+		If InvokeRequired Then Invoke(New MethodInvoker(Sub() ScanFile(filePath, fileName, fileModifictionDateTime, virusDefenitionHashID))) : Return
 		
 		Try
 			
@@ -444,7 +445,7 @@ Partial Friend Class MainForm
 			
 			lblFilesScanned.Text = FilesScannedLabelText & " : " & vars.FilesScanned
 			
-			lblItemCount.Text = "Item Count : " & vars.FileScanQue.Count.ToString
+			lstQueueCount.Text = "Item Count : " & vars.FileScanQue.Count.ToString
 			
 			lblItemCount.Text = ScanStatusLableText & " : " & vars.FileScanQue.Count.ToString
 			
