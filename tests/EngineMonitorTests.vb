@@ -59,7 +59,7 @@ Public Class EngineMonitorTests
         Assert.Null(engine.ScanFile(sample))
         AddHandler engine.DailyDownloadProgress, Sub(s, e) percent = e.PercentDone
         engine.doDailyDBUpdate()
-        Assert.Equal(100, percent)
+        Assert.True(WaitFor(Function() percent = 100 AndAlso engine.ScanFile(sample) IsNot Nothing))
         Assert.Equal("Update-Test-Signature", engine.ScanFile(sample))
     End Sub
 
@@ -69,6 +69,7 @@ Public Class EngineMonitorTests
         engine.DownloadAttempts = 2
         Dim before = engine.Exceptions.Count
         engine.doMainDBUpdate()
+        Assert.True(WaitFor(Function() engine.Exceptions.Count - before = 2))
         Assert.Equal(2, engine.Exceptions.Skip(before).OfType(Of WebException)().Count())
         Assert.False(File.Exists(Path.Combine(engine.DefinitionsFolder, "0.dat")))
     End Sub
@@ -79,8 +80,10 @@ Public Class EngineMonitorTests
         Dim db = Path.Combine(engine.DefinitionsFolder, "0.dat"), old = "#VERSION 1 2024-01-01T00:00:00" & vbLf
         File.WriteAllText(db, old)
         File.WriteAllText(Path.Combine(server, "0.dat"), old & "44d88612fea8a8f3")
+        Dim failed = False
+        AddHandler engine.MessageLogged, Sub(m) failed = failed OrElse m.Contains("failed verification")
         engine.doMainDBUpdate()
-        Assert.False(engine.VerifyDownloadedDB("0.dat"))
+        Assert.True(WaitFor(Function() failed))
         Assert.Equal(old, File.ReadAllText(db))
     End Sub
 End Class

@@ -5,7 +5,9 @@ Public Class MainFormTests
     ' The window is made as the program makes it, shown (its Load runs the startup) and closed.
     <Fact>
     Public Sub MainFormStartsAndClosesWithNoNullReference()
-        Dim form = BELRITEC.AntiVirus.My.MyProject.Forms.MainForm
+        Dim form = BELRITEC.AntiVirus.My.MyProject.Forms.MainForm, before = BELRITEC.AntiVirus.AppContext.Instance.Entries.Count
+        ' The test host has no update server setting, and no 0.dat where the start looks, so the start's update goes to a closed port.
+        form.Engine.UpdateServerUrl = "http://127.0.0.1:1/"
         form.Show()
         Dim until = Now.AddSeconds(8)
         While Now < until
@@ -15,7 +17,7 @@ Public Class MainFormTests
         form.MainIcon.Visible = False
         form.Dispose()
         Dim nre = New NullReferenceException().Message
-        For Each entry In BELRITEC.AntiVirus.AppContext.Instance.Entries.ToArray()
+        For Each entry In BELRITEC.AntiVirus.AppContext.Instance.Entries.ToArray().Skip(before)
             Dim text = String.Join(" | ", entry)
             Assert.False(text.Contains(nre) OrElse text.Contains("NullReferenceException"), text)
         Next

@@ -54,6 +54,15 @@ Public Class ScanningJobsTests
     End Sub
 
     <Fact>
+    Public Sub EngineEventsFromAScanThreadReachTheWindowOnItsThread()
+        Dim dir = EngineTests.TestFolder(), clean = Path.Combine(dir, "clean.txt"), onWindowThread As Boolean? = Nothing
+        AddHandler w.Engine.FileClean, Sub(p) If p = clean Then onWindowThread = Not w.InvokeRequired
+        w.Engine.ScanPath(dir)
+        Assert.True(PumpUntil(Function() w.ListView4.Items.Cast(Of ListViewItem).Any(Function(i) i.Text = clean)))
+        Assert.True(onWindowThread)
+    End Sub
+
+    <Fact>
     Public Sub DroppedFilesAreEachScannedOnce()
         Dim dir = EngineTests.TestFolder(), eicar = Path.Combine(dir, "eicar.com")
         Dim data As New DataObject(DataFormats.FileDrop, New String() {Path.Combine(dir, "clean.txt"), eicar})

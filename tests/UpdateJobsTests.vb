@@ -55,7 +55,9 @@ Public Class UpdateJobsTests
         File.Delete(Path.Combine(f.Folder, "1.dat"))
         form.Engine.LoadDefinitions()
         Assert.Null(form.Engine.ScanFile(sample))
+        form.TextBox12.Clear()
         form.Button21.PerformClick()
+        Assert.True(UpdateFormFixture.Pump(Function() form.TextBox12.Text.Contains("version 2 of"), 10))
         Assert.Equal(100, form.ProgressBar1.Value)
         Assert.StartsWith("100", form.Label35.Text)
         Assert.True(form.TextBox12.Text.Contains("version 2 of"), form.TextBox12.Text)
@@ -68,14 +70,10 @@ Public Class UpdateJobsTests
             File.Delete(Path.Combine(f.Folder, name))
         Next
         ' Each click starts its bar again from 0.
-        form.Button19.PerformClick()
-        Assert.Equal(100, form.ProgressBar2.Value)
-        form.Button39.PerformClick()
-        Assert.Equal(100, form.ProgressBar2.Value)
-        form.Button40.PerformClick()
-        Assert.Equal(100, form.ProgressBar1.Value)
-        For Each name In {"0.dat", "2.dat", "3.dat"}
-            Assert.True(File.Exists(Path.Combine(f.Folder, name)), name)
+        For Each job In {Tuple.Create(form.Button19, form.ProgressBar2, "0.dat"), Tuple.Create(form.Button39, form.ProgressBar2, "2.dat"), Tuple.Create(form.Button40, form.ProgressBar1, "3.dat")}
+            job.Item1.PerformClick()
+            Assert.Equal(0, job.Item2.Value)
+            Assert.True(UpdateFormFixture.Pump(Function() job.Item2.Value = 100 AndAlso File.Exists(Path.Combine(f.Folder, job.Item3)), 10), job.Item3)
         Next
     End Sub
 
@@ -99,10 +97,10 @@ Public Class UpdateJobsTests
         form.Engine.UpdateServerUrl = "http://127.0.0.1:1/"
         Try
             form.Button21.PerformClick()
+            Assert.True(UpdateFormFixture.Pump(Function() form.TextBox12.Text.Contains("failed after 2 attempts"), 10), form.TextBox12.Text)
         Finally
             form.Engine.UpdateServerUrl = "http://127.0.0.1:8765/"
         End Try
-        Assert.True(form.TextBox12.Text.Contains("failed after 2 attempts"), form.TextBox12.Text)
     End Sub
 
     <Fact>

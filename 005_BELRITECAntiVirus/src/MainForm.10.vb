@@ -62,6 +62,7 @@ Partial Class MainForm
     End Sub
 
     Private Sub OnFormShown(ByVal state As Object)
+        If OnWindowThread(Sub() OnFormShown(state)) Then Return
         LoadSettings()
     End Sub
 

@@ -192,6 +192,7 @@ Partial Friend NotInheritable Class MainForm
     End Sub
 
     Public Sub RefreshProcessList()
+        If OnWindowThread(AddressOf RefreshProcessList) Then Return
 
         GetListView35.Items.Clear()
         Dim TheProcessList() As Process

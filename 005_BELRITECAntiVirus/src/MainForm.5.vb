@@ -101,8 +101,8 @@ Partial Friend NotInheritable Class MainForm
 
                 RefreshProcessListAsync()
                 Me.Hide()
-                ' OnFormShown runs on a pool thread at the same time as the rest of this method,
-                ' so it cannot rely on any later step having finished.
+                ' OnFormShown is queued on a pool thread and hands its work back to the window's
+                ' thread, where it runs after this method.
                 ThreadPool.QueueUserWorkItem(AddressOf OnFormShown)
 
                 ' BeginInvoke only queues the callback. It runs on the UI thread when the message

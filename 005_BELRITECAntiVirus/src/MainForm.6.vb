@@ -619,6 +619,7 @@ Partial Friend NotInheritable Class MainForm
     ''' still being removed.
     ''' </summary>
     Public Sub deleteCheckedItems()
+        If OnWindowThread(AddressOf deleteCheckedItems) Then Return
         Dim QList As ListViewItem
 
         Try
@@ -668,6 +669,7 @@ Partial Friend NotInheritable Class MainForm
     <HandleProcessCorruptedStateExceptions()>
     <PrePrepareMethod()>
     Friend Sub hideStatusPanel()
+        If OnWindowThread(AddressOf hideStatusPanel) Then Return
         ' PrepareConstrainedRegions has to sit directly before the Try for the runtime to prepare
         ' the catch block ahead of time.
         System.Runtime.CompilerServices.RuntimeHelpers.PrepareConstrainedRegions()

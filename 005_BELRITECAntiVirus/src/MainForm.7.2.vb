@@ -36,6 +36,7 @@ Partial Friend Class MainForm
 	End Sub
 
     Public Sub DeleteSelectedQuarantineFiles()
+		If OnWindowThread(AddressOf DeleteSelectedQuarantineFiles) Then Return
 		For Each Item As ListViewItem In New ArrayList(lvwQuarantine.Items)
 			If Item.Checked Then
 				If MainHelper.DeleteFile(Item.SubItems(1).Text) Then
@@ -57,6 +58,7 @@ Partial Friend Class MainForm
 	End Sub
 
     Public Sub RestoreSelectedQuarantineFiles()
+		If OnWindowThread(AddressOf RestoreSelectedQuarantineFiles) Then Return
 		' Drive monitoring is off while files are written back and is started again after the
 		' loop.
 		MainHelper.StopDriveMonitoring()
@@ -90,6 +92,7 @@ Partial Friend Class MainForm
     End Sub
 
     Public Sub DeleteQuarantineFiles()
+		If OnWindowThread(AddressOf DeleteQuarantineFiles) Then Return
 		' Unlike DeleteSelectedQuarantineFiles, every item is tried whatever its check state.
 		For Each Item As ListViewItem In New ArrayList(lvwQuarantine.Items)
 			If MainHelper.DeleteFile(Item.SubItems(1).Text) Then
@@ -107,6 +110,7 @@ Partial Friend Class MainForm
 	End Sub
 
     Public Sub RestoreQuarantineFiles()
+		If OnWindowThread(AddressOf RestoreQuarantineFiles) Then Return
 		MainHelper.StopDriveMonitoring()
 		For Each Item As ListViewItem In New ArrayList(lvwQuarantine.Items)
 			If File.Exists(Item.SubItems(3).Text) = False Then

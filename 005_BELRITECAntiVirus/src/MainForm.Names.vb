@@ -26,12 +26,12 @@ Partial Class MainForm
     Friend SeventhLinkLabel, FirstLinkLabel, FourthLinkLabel, RegisterLinkLabel As System.Windows.Forms.LinkLabel
     Friend lvwQuarantine, ResultsListView, lvQResults, lvQDetections, GetListView35, lstFileEvents, lstMemoryProcess, lvwModulesList As System.Windows.Forms.ListView
     Friend lvwFIleChangeList, lvwDetectionList, lvwScannedFilesList, lvwScanFileQueue, lvwErrors, ReportsListView, ReportFilesListView, lvwFileQueueList As System.Windows.Forms.ListView
-    Friend lstvwQuarantine, lstResults As System.Windows.Forms.ListView
+    Friend lstvwQuarantine, lstResults, pnlQuarantine, pnlDetections As System.Windows.Forms.ListView
     Friend TrayIcon, NotifyIcon1 As System.Windows.Forms.NotifyIcon
     Friend nUpDwnChkBxAutoDownloadAttempts, nudAttemptDownloads As System.Windows.Forms.NumericUpDown
     Friend dlgOpenFile, SourceFileChooser As System.Windows.Forms.OpenFileDialog
-    Friend scanProgressPanel, pnlQuarantine, pnlCabinet, ScanPanel, DriveScanPanel, DriveOptionsPanel, ThemePanel, StartupPanel As System.Windows.Forms.Panel
-    Friend ControlCenterPanel, pnlDetections, ResultsGroup As System.Windows.Forms.Panel
+    Friend scanProgressPanel, pnlCabinet, ScanPanel, DriveScanPanel, DriveOptionsPanel, ThemePanel, StartupPanel As System.Windows.Forms.Panel
+    Friend ControlCenterPanel, ResultsGroup As System.Windows.Forms.Panel
     Friend InfoPictureBox, MinimizePictureBox, ClosePictureBox, WarningPictureBox, ShieldPictureBox, BrandPictureBox, pbEndpoint_Backup_Status, ProxyPictureBox As System.Windows.Forms.PictureBox
     Friend LogoPictureBox As System.Windows.Forms.PictureBox
     Friend ScanProgressBar2, MarqueeProgressBar, ProgressBarMain, DriveScanProgressBar, PROGRESSBAR_1, pbDBDownload, ScanProgressBar, pbarFixer As System.Windows.Forms.ProgressBar
@@ -85,7 +85,7 @@ Partial Class MainForm
         MainErrorProvider = ErrorProvider1 : ScanModeErrorProvider = ErrorProvider1 : pbarFixer = refresher : CPUCounter = PerformanceCounter1
         RAMCounter = PerformanceCounter2 : StatusTimer = timerEmpty : autoUpdater = appUpdater : llLive = appUpdater
         UpdateScheduler = appUpdater : lstResults = ListView6
-        pnlQuarantine = TabPage2 : quarantineLabel = Label2 : LogLabel = Label68 : lblQDeleted = Label68
+        pnlQuarantine = ListView3 : quarantineLabel = Label2 : LogLabel = Label68 : lblQDeleted = Label68
         StartupPanel = MenuStrip1 : ControlCenterPanel = Panel7 : RegisterLinkLabel = LinkPaypal : AuthorTextBox = notificationTextBox
         PathTextBox = ifKeyTextBox : RegisterButton = Button20 : DescriptionTextBox = TextBox5 : restoreButton = ChangeRulerButton
         LaunchButton = Button14 : ReportDetailLabel = Label12 : InfoLabelThree = Label20 : InfoLabelOne = Label2 : DbAvailableLabel = Label21
@@ -106,9 +106,10 @@ Partial Class MainForm
         aboutMenuItem = ResumeToolStripMenuItem : lstQueueCount = Label39
         lblFilesScanned = Label9 : lblScanFileCount = Label9 : lblLastScanFilesScanned = Label9 : lblScanMemCount = Label9 : lblStatsFilesScanned = Label20
         lblScanDuration = Label32 : lblScanEndTime = Label32 : lblLastScanTime = Label32 : lblLastScanDuration = Label32 : lblItemCount = Label13
-        lblScanStatusAlert = infoMessage : pnlDetections = TabPage3 : txtHexViewer = HexViewTextBox : btnPauseScan = Button1 : btnStartScan = ThreatAboutButton
+        lblScanStatusAlert = infoMessage : pnlDetections = ListView6 : txtHexViewer = HexViewTextBox : btnPauseScan = Button1 : btnStartScan = ThreatAboutButton
         Menu_ON_DEMAND_OPTION_STD = StopToolStripMenuItem1 : Menu_ON_DEMAND_OPTION_PRO = ResumeToolStripMenuItem1 : Memu_ON_DEMAND_OPTION_MAX = CleanToolStripMenuItem1
         ProgressBarMain = ScanModeProgressBar : DriveScanProgressBar = DriveModeProgressBar : lblDrivePercent = DriveModeLabel
+        InfoLabelFive = Label32
     End Sub
 
     ' Marking a detection as a threat lists it in the quarantine list, where it stays at its path.

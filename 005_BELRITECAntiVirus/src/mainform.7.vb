@@ -17,6 +17,7 @@ Partial Friend NotInheritable Class MainForm
     ''' <remarks></remarks>
     <System.Runtime.ConstrainedExecution.PrePrepareMethod()>
     Public Sub MarkSelectedItemsAsThreat()
+        If OnWindowThread(AddressOf MarkSelectedItemsAsThreat) Then Return
         SyncLock _listLock
             For Each itemDetection As ListViewItem In lvQDetections.Items
                 ' PrepareConstrainedRegions must stay directly before the Try it marks. The Try
@@ -33,8 +34,8 @@ Partial Friend NotInheritable Class MainForm
                 End Try
             Next
         End SyncLock
-        ' This method runs on a worker thread, so the label update is posted to the control's UI
-        ' thread with BeginInvoke. It is posted after the lock is released and does not wait for
+        ' A worker thread starts this method, which goes on on the window's thread; the label
+        ' update is posted with BeginInvoke. It is posted after the lock is released and does not wait for
         ' the label to change.
         InfoLabelOne.BeginInvoke(_detailTextCallback, New Object() {_dialogText & EncodedStrings.DecodeString(-393479660) & AppContext.Services().GetString(EncodedStrings.DecodeString(-393510054))})
         Application.DoEvents()
@@ -67,6 +68,7 @@ Partial Friend NotInheritable Class MainForm
     ''' </summary>
     ''' <remarks></remarks>
     Public Sub DeleteAllItems()
+        If OnWindowThread(AddressOf DeleteAllItems) Then Return
         SyncLock _listLock
             For Each itemDetection As ListViewItem In New ArrayList(lvQDetections.Items)
                 deleteListItem(itemDetection)
@@ -91,6 +93,7 @@ Partial Friend NotInheritable Class MainForm
     ''' </summary>
     ''' <remarks></remarks>
     Public Sub MarkAllAsThreat()
+        If OnWindowThread(AddressOf MarkAllAsThreat) Then Return
         ' There is no per-item Try here, unlike MarkSelectedItemsAsThreat. An exception from
         ' CopyDetection ends the loop, and the label update and save after it are skipped.
         SyncLock _listLock

@@ -39,7 +39,7 @@ Partial Public Class ServerScanner
     Private Sub OnFileEvent(sender As Object, e As FileSystemEventArgs)
         If Not File.Exists(e.FullPath) Then Return
         QueueFile(e.FullPath)
-        RaiseEvent OnQueueFilter(sender, e)
+        Raise(Sub() RaiseEvent OnQueueFilter(sender, e))
     End Sub
 
     ''' <summary>Scans the main-module files of the running processes (those Mono can open) on a thread of its own.</summary>
@@ -60,12 +60,12 @@ Partial Public Class ServerScanner
         SetProgressBar(0, files.Count)
         Dim n As ULong = 0
         For Each f In files
-            RaiseEvent OnItemProgress(f)
+            Raise(Sub() RaiseEvent OnItemProgress(f))
             ScanOneFile(f)
             n += 1UL
             UpdateProgress(n)
         Next
-        RaiseEvent MemoryScanCompleted(n)
+        Raise(Sub() RaiseEvent MemoryScanCompleted(n))
     End Sub
 
     Public Sub StartEngine()

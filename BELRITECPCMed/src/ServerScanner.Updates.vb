@@ -21,19 +21,31 @@ Partial Public Class ServerScanner
     End Property
 
     Public Sub doDailyDBUpdate()
-        UpdateDatabase(Database.Daily)
+        StartUpdate(Database.Daily)
     End Sub
 
     Public Sub doMainDBUpdate()
-        UpdateDatabase(Database.Main)
+        StartUpdate(Database.Main)
     End Sub
 
     Public Sub doBytecodeDBUpdate()
-        UpdateDatabase(Database.Bytecode)
+        StartUpdate(Database.Bytecode)
     End Sub
 
     Public Sub doWebSafeDBUpdate()
-        UpdateDatabase(Database.WebSafe)
+        StartUpdate(Database.WebSafe)
+    End Sub
+
+    Private ReadOnly _updateLock As New Object
+
+    ''' <summary>Updates the database on a thread of its own, one update after another; the progress and completed events tell how it goes.</summary>
+    Private Sub StartUpdate(db As Database)
+        Dim t As New Thread(Sub()
+                                SyncLock _updateLock
+                                    UpdateDatabase(db)
+                                End SyncLock
+                            End Sub) With {.IsBackground = True}
+        t.Start()
     End Sub
 
     ''' <summary>Downloads the database, retrying up to DownloadAttempts times (-1: until it succeeds), then installs and loads it.</summary>
@@ -56,7 +68,7 @@ Partial Public Class ServerScanner
         Loop
         If Not UpdateDBFile(name) Then Return
         Reboot()
-        RaiseEvent DownloadCompleted(Me, EventArgs.Empty)
+        Raise(Sub() RaiseEvent DownloadCompleted(Me, EventArgs.Empty))
     End Sub
 
     Private Sub Download(url As String, target As String, db As Database)
@@ -69,11 +81,13 @@ Partial Public Class ServerScanner
                 output.Write(buffer, 0, n)
                 e.CurrentFileSize += n
                 e.PercentDone = If(e.TotalFileSize > 0, CInt(e.CurrentFileSize * 100 \ e.TotalFileSize), 0)
+                ' Each step gets args of its own: a posted handler reads them later.
+                Dim stepArgs As New DownloadEventArgs With {.TotalFileSize = e.TotalFileSize, .CurrentFileSize = e.CurrentFileSize, .PercentDone = e.PercentDone}
                 Select Case db
-                    Case Database.Daily : RaiseEvent DailyDownloadProgress(Me, e)
-                    Case Database.Main : RaiseEvent MainDownloadProgress(Me, e)
-                    Case Database.Bytecode : RaiseEvent BytecodeDownloadProgress(Me, e)
-                    Case Else : RaiseEvent WebSafeDownloadProgress(Me, e)
+                    Case Database.Daily : Raise(Sub() RaiseEvent DailyDownloadProgress(Me, stepArgs))
+                    Case Database.Main : Raise(Sub() RaiseEvent MainDownloadProgress(Me, stepArgs))
+                    Case Database.Bytecode : Raise(Sub() RaiseEvent BytecodeDownloadProgress(Me, stepArgs))
+                    Case Else : Raise(Sub() RaiseEvent WebSafeDownloadProgress(Me, stepArgs))
                 End Select
             Loop
         End Using

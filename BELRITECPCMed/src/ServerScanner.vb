@@ -55,6 +55,9 @@ Partial Public Class ServerScanner
     Private _queuePaused, _paused, _abort As Boolean
     Private _scanStart, _scanEnd As Date
     Private _scanMode As ScanMode = BELRITECPCMed.ScanMode.NORMAL_MODE
+    ' The thread that made the engine (the window's) and its SynchronizationContext.
+    Private ReadOnly _context As SynchronizationContext = SynchronizationContext.Current
+    Private ReadOnly _contextThread As Thread = Thread.CurrentThread
 
     Public Sub New()
         LoadDefinitions()
@@ -130,11 +133,11 @@ Partial Public Class ServerScanner
             End Using
             Interlocked.Increment(FilesScanned)
             If Not _signatures.TryGetValue(hash & ":" & size, threat) AndAlso Not _signatures.TryGetValue(hash & ":*", threat) Then
-                RaiseEvent FileClean(path)
+                Raise(Sub() RaiseEvent FileClean(path))
                 Return Nothing
             End If
             NewMessage(threat & " found in " & path)
-            RaiseEvent FileInfected(path, name, Now, threat)
+            Raise(Sub() RaiseEvent FileInfected(path, name, Now, threat))
             If QuarantineInfection Then
                 Quarantine(path, threat)
             Else
@@ -221,7 +224,7 @@ Partial Public Class ServerScanner
                 Thread.Sleep(100)
             Loop
             If _abort Then Exit For
-            RaiseEvent OnItemProgress(f)
+            Raise(Sub() RaiseEvent OnItemProgress(f))
             ScanOneFile(f)
             ScanFileCount += 1
             UpdateProgress(ScanFileCount)
@@ -231,7 +234,7 @@ Partial Public Class ServerScanner
         doingScan = False
         If ConserveMemory Then GC.Collect()
         NewMessage(If(_abort, "Scan aborted: ", "Scan completed: ") & ScanFileCount & " files")
-        RaiseEvent OnScanComplete()
+        Raise(Sub() RaiseEvent OnScanComplete())
     End Sub
 
     ''' <summary>The files under a folder; unreadable folders are reported and links not followed.</summary>
@@ -307,7 +310,7 @@ Partial Public Class ServerScanner
             Return
         End If
         FileScanQue.Enqueue(path)
-        RaiseEvent FileQueueUpdate(path, BELRITECPCMed.FileQueueUpdateEvent.Added)
+        Raise(Sub() RaiseEvent FileQueueUpdate(path, BELRITECPCMed.FileQueueUpdateEvent.Added))
         _queueSignal.Set()
     End Sub
 
@@ -323,7 +326,8 @@ Partial Public Class ServerScanner
         Dim path As String = Nothing
         Do While Not _queuePaused AndAlso FileScanQue.TryDequeue(path)
             ScanOneFile(path)
-            RaiseEvent FileQueueUpdate(path, BELRITECPCMed.FileQueueUpdateEvent.Removed)
+            Dim removed = path
+            Raise(Sub() RaiseEvent FileQueueUpdate(removed, BELRITECPCMed.FileQueueUpdateEvent.Removed))
             If Not FastScan Then Thread.Sleep(DriveScanJuice)
         Loop
     End Sub
@@ -353,7 +357,7 @@ Partial Public Class ServerScanner
         Dim target = IO.Path.Combine(QuarantineFolder, Guid.NewGuid().ToString("N") & ".quarantine")
         File.Move(path, target)
         NewMessage(path & " quarantined as " & target)
-        RaiseEvent FileQuarantined(path, threat, Now, target)
+        Raise(Sub() RaiseEvent FileQuarantined(path, threat, Now, target))
     End Sub
 
     ''' <summary>Quarantines the detections left in place.</summary>
@@ -398,9 +402,21 @@ Partial Public Class ServerScanner
 
 #Region "Messages and progress"
 
+    ''' <summary>
+    ''' Raises an event on the thread that made the engine: from the engine's other threads
+    ''' (watchers, scans, updates) it is posted to that thread's SynchronizationContext.
+    ''' </summary>
+    Private Sub Raise(raiseIt As Action)
+        If _context Is Nothing OrElse Thread.CurrentThread Is _contextThread Then
+            raiseIt()
+        Else
+            _context.Post(Sub(state) raiseIt(), Nothing)
+        End If
+    End Sub
+
     Public Sub NewMessage(text As String)
         Trace.WriteLine(Now.ToString("s") & " " & text)
-        RaiseEvent MessageLogged(text)
+        Raise(Sub() RaiseEvent MessageLogged(text))
     End Sub
 
     Friend Sub Report(ex As Exception)
@@ -416,11 +432,11 @@ Partial Public Class ServerScanner
     End Sub
 
     Public Sub SetProgressBar(min As Long, max As Long)
-        RaiseEvent ProgressInit(min, max)
+        Raise(Sub() RaiseEvent ProgressInit(min, max))
     End Sub
 
     Public Sub UpdateProgress(value As Long)
-        RaiseEvent ProgressStep(value)
+        Raise(Sub() RaiseEvent ProgressStep(value))
     End Sub
 
 #End Region
