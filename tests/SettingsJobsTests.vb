@@ -86,9 +86,12 @@ Public Class SettingsJobsTests
     End Sub
 
     <Fact>
-    Public Sub LanguageAppliesTheCultureResources()
-        f.LinkLabel4.Text = "changed"
+    Public Sub LanguageShowsPersianArabicAndEnglishCaptions()
         f.LanguageComboBox.SelectedIndex = 1
+        Assert.Equal("راهنما", f.LinkLabel4.Text)
+        f.LanguageComboBox.SelectedIndex = 2
+        Assert.Equal("مساعدة", f.LinkLabel4.Text)
+        f.LanguageComboBox.SelectedIndex = 0
         Assert.Equal("Help", f.LinkLabel4.Text)
     End Sub
 
