@@ -72,6 +72,40 @@ Public Class ProtectionJobsTests
     End Sub
 
     <Fact>
+    Public Sub MonitorReportsAMissingFolderScansAWriteOnceAndRescansARename()
+        Dim missing = Path.Combine(f.Folder, "missing"), found As New List(Of String), quarantine = form.Engine.QuarantineInfection
+        AddHandler form.Engine.FileInfected, Sub(fp, n, d, t)
+                                                 SyncLock found
+                                                     found.Add(fp)
+                                                 End SyncLock
+                                             End Sub
+        form.Engine.QuarantineInfection = False
+        form.Engine.MonitoredFolders = {missing, f.Folder}
+        Click(form.TabPage8, form.Button12)
+        Dim p = NewFile("written.com"), renamed = Path.Combine(f.Folder, "renamed.com")
+        Assert.True(WaitFor(Function() found.Contains(p)))
+        ' Mono's File.Move links and unlinks; mv renames.
+        Process.Start("mv", p & " " & renamed).WaitForExit()
+        Assert.True(WaitFor(Function() found.Contains(renamed) AndAlso form.ListView5.Items.Cast(Of ListViewItem)().Any(Function(i) i.Text = renamed AndAlso i.SubItems.Count > 3 AndAlso i.SubItems(3).Text = p)))
+        Assert.Equal(1, found.FindAll(Function(x) x = p).Count)
+        Click(form.TabPage20, form.Button38)
+        Assert.True(Listed(form.ListView10, missing))
+        form.Engine.StopDriveMonitoring()
+        form.Engine.MonitoredFolders = {f.Folder}
+        form.Engine.QuarantineInfection = quarantine
+    End Sub
+
+    ' A close the program cancels (one it did not start) leaves the engine running.
+    <Fact>
+    Public Sub CancelledCloseKeepsTheEngine()
+        Dim e As New FormClosingEventArgs(CloseReason.TaskManagerClosing, False)
+        GetType(Form).GetMethod("OnFormClosing", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(form, {e})
+        Assert.True(e.Cancel)
+        Assert.False(form.Engine.isEngineStopped)
+        Assert.Equal("EICAR-Test-File", form.Engine.ScanFile(NewFile("after-close.com")))
+    End Sub
+
+    <Fact>
     Public Sub PausedProtectionHoldsTheQueueUntilResumedFromTheTray()
         form.Engine.StartDriveMonitoring()
         Click(form.TabPage1, form.Button2)
@@ -94,6 +128,13 @@ Public Class ProtectionJobsTests
         Assert.Null(form.Engine.ScanFile(p))
         form.TextBox1.Text = ""
         Assert.Equal("EICAR-Test-File", form.Engine.ScanFile(p))
+        ' A pattern that Like rejects excludes nothing, and its error is listed.
+        form.TextBox1.Text = "[x"
+        Dim threat = form.Engine.ScanFile(NewFile("bad-filter.com"))
+        form.TextBox1.Text = ""
+        Assert.Equal("EICAR-Test-File", threat)
+        Click(form.TabPage20, form.Button38)
+        Assert.True(Listed(form.ListView10, "[x"))
     End Sub
 
     <Fact>
@@ -101,6 +142,12 @@ Public Class ProtectionJobsTests
         Click(form.TabPage8, form.Button11)
         Assert.True(form.Engine.isEngineStopped)
         Assert.Null(form.Engine.ScanFile(NewFile("stopped.com")))
+        ' The memory scan and a drive scan window are refused too.
+        Dim scanned = form.Engine.FilesScanned, drive As New BELRITEC.AntiVirus.DriveScanForm()
+        Click(form.TabPage1, form.ThreatAboutButton)
+        drive.ShowForOwner(form, New BELRITECPCMed.GenericDriveScanner(f.Folder, form.Engine), True)
+        Assert.False(WaitFor(Function() form.Engine.FilesScanned > scanned, 2))
+        drive.Close()
         Click(form.TabPage8, form.Button10)
         Assert.Equal("EICAR-Test-File", form.Engine.ScanFile(Path.Combine(f.Folder, "stopped.com")))
         form.Engine.StopDriveMonitoring()

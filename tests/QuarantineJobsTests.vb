@@ -15,6 +15,8 @@ Public Class QuarantineWindow
         Form = New MainForm()
         Form.Show()
         QuarantineJobsTests.Pump(Function() started() > before)
+        ' The list read at start is the default folder's, which other windows fill; this folder's starts empty.
+        Form.ListView3.Items.Clear()
         Form.Engine.QuarantineFolder = QuarantineJobsTests.NewFolder()
         Form.Engine.MonitoredFolders = {QuarantineJobsTests.NewFolder()}
         Form.Show()

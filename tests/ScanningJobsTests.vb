@@ -106,7 +106,8 @@ Public Class ScanningJobsTests
         me_.Selected = True
         Assert.True(PumpUntil(Function() w.HexViewTextBox.Text <> ""))
         Assert.Equal(2048, w.HexViewTextBox.Text.Length)
-        Assert.NotEmpty(w.ListView2.Items)
+        ' The modules on disk are listed with their paths and hashes (Mono gives no file versions).
+        Assert.True(w.ListView2.Items.Cast(Of ListViewItem).Count(Function(i) i.SubItems.Count > 9) > 1)
         ' An ended process shows why its memory can't be read.
         Dim ended = Process.Start("true")
         ended.WaitForExit()

@@ -8,11 +8,17 @@ Imports Xunit
 Public Class MainFormFixture
     Implements IDisposable
     Friend ReadOnly Form As MainForm
+    ' The quarantine list as the program saves it for its default quarantine folder.
+    Friend Shared ReadOnly QuarantineList As String = IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Quarantine") & BELRITECPCMed.getlv(-1588582506)
 
     Public Sub New()
         AV.My.MySettings.Default.EnableDirectInjection = True
         AV.My.MySettings.Default.ScanJuice = 60
+        AV.My.MySettings.Default.ExcludeFileFilter = "*.skip"
         AV.My.MySettings.Default.Save()
+        Dim saved As New ListView()
+        saved.Items.Add("Kept-Threat").SubItems.AddRange({"q.quarantine", "now", "/kept/file"})
+        Call New BELRITECPCMed.Helper().saveListViewData(saved, QuarantineList)
         Form = New MainForm()
         Form.Show()
         SettingsJobsTests.Pump(Function() AV.AppContext.Instance.Entries.ToArray().Any(Function(e) "LoadMainAfterWizardIfReqired done".Equals(e(0))))
@@ -22,6 +28,7 @@ Public Class MainFormFixture
         Form.MainIcon.Visible = False
         Form.Dispose()
         AV.My.MySettings.Default.Reset()
+        IO.File.Delete(QuarantineList)
     End Sub
 End Class
 
@@ -51,6 +58,10 @@ Public Class SettingsJobsTests
     <Fact>
     Public Sub SettingsLoadAtStartAndAreSavedOnChange()
         Assert.True(f.chkDirectInjection.Checked And f.Engine.DirectInjection)
+        ' The exclude filter and the quarantine list saved before the start are back.
+        Assert.Equal({"*.skip", "*.skip"}, {f.Engine.ExcludeFileFilter, f.TextBox1.Text})
+        Pump(Function() f.ListView3.Items.Count > 0)
+        Assert.Equal("/kept/file", f.ListView3.Items.Cast(Of ListViewItem).Single(Function(i) i.Text = "Kept-Threat").SubItems(3).Text)
         Assert.Equal(20, f.trackBar1.Value)
         f.chkFastScan.Checked = True
         f.TrackBar2.Value = 30

@@ -105,22 +105,27 @@ Public Class UpdateJobsTests
         Assert.True(form.TextBox12.Text.Contains("failed after 2 attempts"), form.TextBox12.Text)
     End Sub
 
+    ' The server's answer is shown, and so is a server that is down.
     <Fact>
-    Public Sub ProgramUpdateLinkShowsTheServersAnswer()
-        Dim caption As String = Nothing
+    Public Sub ProgramUpdateLinkShowsTheServersAnswerOrThatItIsDown()
+        Dim captions As New List(Of String)
         Dim closer As New Timer With {.Interval = 200}
         AddHandler closer.Tick, Sub()
                                     For i = Application.OpenForms.Count - 1 To 0 Step -1
                                         If Application.OpenForms(i).Modal Then
-                                            caption = Application.OpenForms(i).Text
+                                            captions.Add(Application.OpenForms(i).Text)
                                             Application.OpenForms(i).Close()
                                         End If
                                     Next
                                 End Sub
         closer.Start()
-        GetType(LinkLabel).GetMethod("OnLinkClicked", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(form.LinkLabel2, {New LinkLabelLinkClickedEventArgs(form.LinkLabel2.Links(0))})
+        For Each url In {form.Engine.UpdateServerUrl, "http://127.0.0.1:1/"}
+            form.appUpdater.UpdateUrl = url
+            GetType(LinkLabel).GetMethod("OnLinkClicked", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(form.LinkLabel2, {New LinkLabelLinkClickedEventArgs(form.LinkLabel2.Links(0))})
+        Next
         closer.Stop()
-        Assert.Equal("Update", caption)
+        form.appUpdater.UpdateUrl = form.Engine.UpdateServerUrl
+        Assert.Equal({"Update", "Update"}, captions)
     End Sub
 
     <Fact>

@@ -255,6 +255,8 @@ Partial Friend NotInheritable Class MainForm
             seScheduleTimer = Nothing
             ' The window is hidden first so it disappears while the scanner shuts down.
             Hide()
+            ' The tray icon and its menu go with the window: left to their finalizers, they crash or hang the exit.
+            TrayIcon.Visible = False : TrayIcon.ContextMenuStrip.Dispose() : TrayIcon.Dispose()
             AppContext.Instance.StatusMessage = "Closing Form"
             shc.ShutDown()
 
@@ -262,7 +264,7 @@ Partial Friend NotInheritable Class MainForm
             AppContext.Instance.LogEvent(ex.Message, EncodedStrings.DecodeString(-393505632), EventLogEntryType.Information, EncodedStrings.DecodeString(-393505657))
         Finally
             Try
-                If shc IsNot Nothing Then
+                If shc IsNot Nothing AndAlso Not e.Cancel Then
                     shc.ShutDown()
                 End If
             Catch ex As Exception

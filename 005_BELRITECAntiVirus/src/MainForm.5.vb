@@ -111,8 +111,8 @@ Partial Friend NotInheritable Class MainForm
                 Try
                     ' A missing quarantine file leaves the list empty without logging. A load
                     ' failure is logged as Error, unlike the other steps here.
-                    If File.Exists(Me.ScanEngine.QuarantineFolder & "\quarantine.xml") Then
-                        _appHelper.loadListViewData(Me.QuarantineListView, Me.ScanEngine.QuarantineFolder & "\quarantine.xml")
+                    If File.Exists(Me.ScanEngine.QuarantineFolder & getlv(-1588582506)) Then
+                        _appHelper.loadListViewData(Me.QuarantineListView, Me.ScanEngine.QuarantineFolder & getlv(-1588582506))
                     End If
                 Catch ex As Exception
                     AppContext.GetCurrent().WriteEntry(ex.Message, "", EventLogEntryType.Error, "")

@@ -56,15 +56,15 @@ Partial Friend Class MainForm
 				' Only modules whose file exists on disk get detail columns. Others show just
 				' the module name.
 				If File.Exists(myProcessModule.FileName.ToString) Then
-					item.SubItems.Add(myProcessModule.FileVersionInfo.FileVersion.ToString)
+					item.SubItems.Add(myProcessModule.FileVersionInfo.FileVersion & "")
 					item.SubItems.Add(myProcessModule.ModuleMemorySize.ToString)
 					
 					item.SubItems.Add(myProcessModule.FileName.ToString)
 					Dim fileinfo As FileInfo = New FileInfo(myProcessModule.FileName.ToString)
 					item.SubItems.Add(fileinfo.LastWriteTime.ToShortDateString())
-					item.SubItems.Add(myProcessModule.FileVersionInfo.FileDescription.ToString)
-					item.SubItems.Add(myProcessModule.FileVersionInfo.ProductName.ToString)
-					item.SubItems.Add(myProcessModule.FileVersionInfo.ProductVersion.ToString)
+					item.SubItems.Add(myProcessModule.FileVersionInfo.FileDescription & "")
+					item.SubItems.Add(myProcessModule.FileVersionInfo.ProductName & "")
+					item.SubItems.Add(myProcessModule.FileVersionInfo.ProductVersion & "")
 					
 					Dim helper As New Helper
 					' Each of the three hashes reads the whole module file again, so every
@@ -162,7 +162,7 @@ Partial Friend Class MainForm
 	End Sub
 	
 	
-	Private Sub mon_Renamed(ByRef sender As Object, ByRef e As System.IO.RenamedEventArgs)
+	Private Sub mon_Renamed(ByRef sender As Object, ByRef e As System.IO.RenamedEventArgs) Handles Engine.Renamed
 		
 		Try
 			Dim lvwItem As ListViewItem = lvwFIleChangeList.Items.Add(e.FullPath)

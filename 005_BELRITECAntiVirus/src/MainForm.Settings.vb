@@ -7,6 +7,7 @@ Partial Class MainForm
     Private Sub SetConfig()
         With My.Settings
             Engine.QuarantineInfection = .QuarantineInfectedFile
+            Engine.ExcludeFileFilter = .ExcludeFileFilter
             Engine.PreFilterFiles = .FilterFilesOnScan
             Engine.OnlyScanUnsignedFiles = .OnlyScanUnsignedFiles
             Engine.PrioritiseOnAccess = .PrioritiseOnAccess

@@ -41,10 +41,16 @@ Public Class AppUpdater
 
     ''' <summary>
     ''' True when the server offers a newer version; with ShowDefaultUI the answer is shown too,
-    ''' unless quiet (the poller) and nothing newer is offered.
+    ''' unless quiet (the poller) and nothing newer is offered. An unreachable server is shown the same way.
     ''' </summary>
     Public Function CheckForUpdates(Optional ByVal quiet As Boolean = False) As Boolean
-        Dim offered = New Version(Downloader.GetText(UpdateUrl.TrimEnd("/"c) & "/version.txt").Trim())
+        Dim offered As Version
+        Try
+            offered = New Version(Downloader.GetText(UpdateUrl.TrimEnd("/"c) & "/version.txt").Trim())
+        Catch ex As WebException
+            If ShowDefaultUI AndAlso Not quiet Then MessageBox.Show("The update server could not be reached: " & ex.Message, "Update")
+            Return False
+        End Try
         Dim newer = offered > CurrentVersion()
         If ShowDefaultUI AndAlso (newer OrElse Not quiet) Then
             MessageBox.Show(If(newer, "Version " & offered.ToString() & " is available.", "This is the latest version."), "Update")
@@ -87,7 +93,7 @@ Public Class UpdatePoller
         Try
             _owner.CheckForUpdates(True)
         Catch ex As Exception
-            ' Server unreachable or stopped: nothing to report; the next poll tries again.
+            ' A stopped downloader or a bad answer: nothing to report; the next poll tries again.
         End Try
     End Sub
 End Class

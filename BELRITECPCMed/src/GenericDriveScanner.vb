@@ -21,6 +21,7 @@ Public Class GenericDriveScanner
     End Sub
 
     Public Sub Scan()
+        If _engine.Refused() Then Return
         ' The end events go to the caller's thread (the window's) where it has one.
         _context = SynchronizationContext.Current
         _stop = False

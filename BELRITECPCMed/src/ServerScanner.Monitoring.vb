@@ -5,6 +5,7 @@ Imports System.Threading
 ''' <summary>On-access monitoring, the memory scan and the engine's own state.</summary>
 Partial Public Class ServerScanner
     Public Event MemoryScanCompleted(filesScanCount As ULong)
+    Public Event Renamed(ByRef sender As Object, ByRef e As RenamedEventArgs)
 
     ''' <summary>The folders watched on access (the MonitoredFolders setting, ;-separated), else the fixed drives.</summary>
     Public Property MonitoredFolders As String() = If(ConfigurationManager.AppSettings("MonitoredFolders")?.Split(";"c), DriveRoots())
@@ -16,15 +17,16 @@ Partial Public Class ServerScanner
     Public Sub StartDriveMonitoring()
         StopDriveMonitoring()
         For Each root In MonitoredFolders
-            Dim w As New FileSystemWatcher(root) With {.IncludeSubdirectories = True}
-            AddHandler w.Created, AddressOf OnFileEvent
-            AddHandler w.Changed, AddressOf OnFileEvent
             Try
+                Dim w As New FileSystemWatcher(root) With {.IncludeSubdirectories = True}
+                AddHandler w.Created, AddressOf OnFileEvent
+                AddHandler w.Changed, AddressOf OnFileEvent
+                AddHandler w.Renamed, AddressOf OnFileEvent
                 w.EnableRaisingEvents = True
                 _watchers.Add(w)
             Catch ex As Exception
-                ' A folder that can't be watched (no access) is reported; the others stay watched.
-                Report(ex)
+                ' A folder that can't be watched (missing, no access) is reported by name; the others stay watched.
+                Report(New IOException(root & ": " & ex.Message, ex))
             End Try
         Next
     End Sub
@@ -39,11 +41,12 @@ Partial Public Class ServerScanner
     Private Sub OnFileEvent(sender As Object, e As FileSystemEventArgs)
         If Not File.Exists(e.FullPath) Then Return
         QueueFile(e.FullPath)
-        RaiseEvent OnQueueFilter(sender, e)
+        If TypeOf e Is RenamedEventArgs Then RaiseEvent Renamed(sender, DirectCast(e, RenamedEventArgs)) Else RaiseEvent OnQueueFilter(sender, e)
     End Sub
 
     ''' <summary>Scans the main-module files of the running processes (those Mono can open) on a thread of its own.</summary>
     Public Sub StartMemoryScan()
+        If Refused() Then Return
         Dim t As New Thread(AddressOf MemoryScan) With {.IsBackground = True}
         t.Start()
     End Sub

@@ -51,6 +51,7 @@ Partial Public Class ServerScanner
     Private _signatures As New Dictionary(Of String, String)
     Private _sizes As New HashSet(Of String)
     Private ReadOnly _found As New Dictionary(Of String, String)
+    Private ReadOnly _badPatterns As New HashSet(Of String)
     Private ReadOnly _queueSignal As New AutoResetEvent(False)
     Private _queuePaused, _paused, _abort As Boolean
     Private _scanStart, _scanEnd As Date
@@ -119,7 +120,7 @@ Partial Public Class ServerScanner
         Try
             Dim name = IO.Path.GetFileName(path), size = New FileInfo(path).Length.ToString()
             If ExcludeFileFilter.Split({";"c, ","c}, StringSplitOptions.RemoveEmptyEntries).Any(
-                Function(p) LCase(name) Like LCase(p.Trim()) OrElse LCase(path) Like LCase(p.Trim())) Then Return Nothing
+                Function(p) Excluded(name, path, LCase(p.Trim()))) Then Return Nothing
             If OnlyScanUnsignedFiles AndAlso IsSigned(path) Then Return Nothing
             ' Empty files (and device files, which report no size) hold nothing to match. The
             ' pre-filter hashes only files of a size some signature has.
@@ -146,6 +147,18 @@ Partial Public Class ServerScanner
         Catch ex As Exception
             Report(ex)
             Return Nothing
+        End Try
+    End Function
+
+    ''' <summary>A pattern that Like rejects excludes nothing; its error is reported once.</summary>
+    Private Function Excluded(name As String, path As String, pattern As String) As Boolean
+        Try
+            Return LCase(name) Like pattern OrElse LCase(path) Like pattern
+        Catch ex As ArgumentException
+            SyncLock _badPatterns
+                If _badPatterns.Add(pattern) Then Report(New ArgumentException(pattern & ": " & ex.Message, ex))
+            End SyncLock
+            Return False
         End Try
     End Function
 
@@ -196,7 +209,7 @@ Partial Public Class ServerScanner
     End Function
 
     ''' <summary>A stopped engine refuses scans; its queued files wait for StartEngine.</summary>
-    Private Function Refused() As Boolean
+    Friend Function Refused() As Boolean
         If isEngineStopped Then NewMessage("The engine is stopped; the scan is refused.")
         Return isEngineStopped
     End Function
@@ -306,7 +319,11 @@ Partial Public Class ServerScanner
             ScanOneFile(path)
             Return
         End If
-        FileScanQue.Enqueue(path)
+        ' A path already waiting is not queued again.
+        SyncLock FileScanQue
+            If FileScanQue.Contains(path) Then Return
+            FileScanQue.Enqueue(path)
+        End SyncLock
         RaiseEvent FileQueueUpdate(path, BELRITECPCMed.FileQueueUpdateEvent.Added)
         _queueSignal.Set()
     End Sub
@@ -314,6 +331,8 @@ Partial Public Class ServerScanner
     Private Sub ProcessQueue()
         Do
             _queueSignal.WaitOne()
+            ' The events of one write (Created, then Changed) gather in the queue before it is scanned.
+            Thread.Sleep(200)
             scan()
         Loop
     End Sub
