@@ -73,8 +73,9 @@ Public Class EngineMonitorTests
         Assert.False(File.Exists(Path.Combine(engine.DefinitionsFolder, "0.dat")))
     End Sub
 
+    ' With VerifyDefinitionsOnDownload off the download is put in place unverified.
     <Fact>
-    Public Sub CorruptDownloadFailsVerificationAndOldDatabaseStays()
+    Public Sub CorruptDownloadFailsVerificationAndOldDatabaseStaysUnlessVerifyingIsOff()
         Dim server = EngineTests.TestFolder(), engine = UpdateEngine(New Uri(server).AbsoluteUri)
         Dim db = Path.Combine(engine.DefinitionsFolder, "0.dat"), old = "#VERSION 1 2024-01-01T00:00:00" & vbLf
         File.WriteAllText(db, old)
@@ -82,5 +83,8 @@ Public Class EngineMonitorTests
         engine.doMainDBUpdate()
         Assert.False(engine.VerifyDownloadedDB("0.dat"))
         Assert.Equal(old, File.ReadAllText(db))
+        engine.VerifyDefinitionsOnDownload = False
+        engine.doMainDBUpdate()
+        Assert.Equal(old & "44d88612fea8a8f3", File.ReadAllText(db))
     End Sub
 End Class

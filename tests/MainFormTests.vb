@@ -2,9 +2,11 @@ Imports System.Windows.Forms
 Imports Xunit
 
 Public Class MainFormTests
-    ' The window is made as the program makes it, shown (its Load runs the startup) and closed.
+    ' The window is made as the program makes it, shown (its Load runs the startup) and closed; what it logs is
+    ' checked (the log also holds what other tests' windows logged, such as their engines' errors at a scan's end).
     <Fact>
     Public Sub MainFormStartsAndClosesWithNoNullReference()
+        Dim before = BELRITEC.AntiVirus.AppContext.Instance.Entries.Count
         Dim form = BELRITEC.AntiVirus.My.MyProject.Forms.MainForm
         form.Show()
         Dim until = Now.AddSeconds(8)
@@ -15,7 +17,7 @@ Public Class MainFormTests
         form.MainIcon.Visible = False
         form.Dispose()
         Dim nre = New NullReferenceException().Message
-        For Each entry In BELRITEC.AntiVirus.AppContext.Instance.Entries.ToArray()
+        For Each entry In BELRITEC.AntiVirus.AppContext.Instance.Entries.ToArray().Skip(before)
             Dim text = String.Join(" | ", entry)
             Assert.False(text.Contains(nre) OrElse text.Contains("NullReferenceException"), text)
         Next

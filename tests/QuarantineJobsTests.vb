@@ -125,13 +125,14 @@ Public Class QuarantineJobsTests
         Assert.Same(item, Row(item.SubItems(3).Text))
     End Sub
 
+    ' Open containing folder, whose command is hidden, is not shown.
     <Fact>
-    Public Sub QuarantineMenuCopiesTheOriginalPathAndOpenFolderFailsOnItsHiddenCommand()
+    Public Sub QuarantineMenuCopiesTheOriginalPathAndHidesOpenFolder()
         Dim item = Quarantined()
         item.Selected = True
         Form._copyMenuItem.PerformClick()
         Assert.Equal(item.SubItems(3).Text, Clipboard.GetText())
-        Assert.ThrowsAny(Of Exception)(Sub() Form._openContainingFolderMenuItem.PerformClick())
+        Assert.False(Form._openContainingFolderMenuItem.Available)
     End Sub
 
     <Fact>
@@ -157,13 +158,16 @@ Public Class QuarantineJobsTests
         Form.ListView6.Items.Clear()
         Dim files = {Infected(), Infected()}
         For Each file In files
-            Form.ListView6.Items.Add(Path.GetFileName(file)).SubItems.AddRange({file, Now.ToString(), Now.ToUniversalTime().ToString()})
+            Form.ListView6.Items.Add(Path.GetFileName(file)).SubItems.AddRange({file, Now.ToString(), Now.ToUniversalTime().ToString(), "Threat-" & file})
         Next
         Dim before = Form.ListView3.Items.Count
         Form.ListView6.Items(0).Checked = True
+        Form.Label2.Text = ""
         Click(Form.TabPage3, Form.btnMarkSelected)
-        Pump(Function() Form.ListView3.Items.Count = before + 1)
-        Assert.Equal({files(0), files(0)}, {Form.ListView3.Items(before).SubItems(1).Text, Form.ListView3.Items(before).SubItems(3).Text})
+        Pump(Function() Form.ListView3.Items.Count = before + 1 AndAlso Form.Label2.Text <> "")
+        Assert.Equal({"Threat-" & files(0), files(0), files(0)}, {Form.ListView3.Items(before).Text, Form.ListView3.Items(before).SubItems(1).Text, Form.ListView3.Items(before).SubItems(3).Text})
+        ' The quarantine count is posted to its label.
+        Assert.StartsWith(EncodedStrings.DecodeString(-393479660), Form.Label2.Text)
         Click(Form.TabPage3, Form.btnMarkAll)
         Pump(Function() Form.ListView3.Items.Count = before + 3)
         Assert.Equal(before + 3, Form.ListView3.Items.Count)
@@ -171,6 +175,26 @@ Public Class QuarantineJobsTests
         Pump(Function() Form.ListView6.Items.Count = 0)
         Assert.Empty(Form.ListView6.Items)
         Assert.False(File.Exists(files(0)) OrElse File.Exists(files(1)))
+    End Sub
+
+    ' The tray's Delete quarantined files empties the quarantine; the link deletes the checked detections' files.
+    <Fact>
+    Public Sub TrayDeletesTheQuarantineAndTheLinkDeletesCheckedDetections()
+        Dim item = Quarantined()
+        Form.PurgeDataToolStripMenuItem.PerformClick()
+        Pump(Function() Row(item.SubItems(3).Text) Is Nothing)
+        Assert.False(File.Exists(item.SubItems(1).Text))
+        Form.CheckBox4.Checked = False
+        Form.ListView6.Items.Clear()
+        Dim files = {Infected(), Infected(), Infected()}
+        For Each file In files
+            Form.Engine.ScanFile(file)
+        Next
+        Form.ListView6.Items(0).Checked = True
+        Form.ListView6.Items(1).Checked = True
+        GetType(LinkLabel).GetMethod("OnLinkClicked", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(Form.clearThreat, {New LinkLabelLinkClickedEventArgs(Form.clearThreat.Links(0))})
+        Assert.Equal({False, False, True}, files.Select(Function(f) File.Exists(f)).ToArray())
+        Assert.Equal(files(2), Form.ListView6.Items.Cast(Of ListViewItem).Single().SubItems(1).Text)
     End Sub
 
     <Fact>

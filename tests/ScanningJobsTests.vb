@@ -53,12 +53,96 @@ Public Class ScanningJobsTests
         Assert.EndsWith(clean, w.infoMessage.Text)
     End Sub
 
+    Private Sub Drop(ParamArray paths As String())
+        Dim data As New DataObject(DataFormats.FileDrop, paths)
+        GetType(Control).GetMethod("OnDragDrop", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(w, {New DragEventArgs(data, 0, 0, 0, DragDropEffects.All, DragDropEffects.Move)})
+    End Sub
+
     <Fact>
     Public Sub DroppedFilesAreEachScannedOnce()
         Dim dir = EngineTests.TestFolder(), eicar = Path.Combine(dir, "eicar.com")
-        Dim data As New DataObject(DataFormats.FileDrop, New String() {Path.Combine(dir, "clean.txt"), eicar})
-        GetType(Control).GetMethod("OnDragDrop", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(w, {New DragEventArgs(data, 0, 0, 0, DragDropEffects.All, DragDropEffects.Move)})
+        Drop(Path.Combine(dir, "clean.txt"), eicar)
         Assert.Equal(1, Detected(eicar))
+    End Sub
+
+    ' A dropped folder is timed from its own start, each file is spoken in quick scan mode, and its end shows.
+    <Fact>
+    Public Sub DroppedFolderIsTimedSpokenFileByFileAndShownStopped()
+        Dim dir = EngineTests.TestFolder(), said As New List(Of String), elapsed As String = Nothing
+        Dim onMessage As BELRITECPCMed.ServerScanner.MessageLoggedEventHandler = Sub(m) said.Add(m)
+        Dim onClean As BELRITECPCMed.ServerScanner.FileCleanEventHandler = Sub(p) elapsed = w.Label32.Text
+        AddHandler w.Engine.MessageLogged, onMessage
+        AddHandler w.Engine.FileClean, onClean
+        w.Engine.OnDemandScanMode = BELRITECPCMed.OnDemandScanModeType.QuickScan
+        w.Engine.EnableSpeech = True
+        Try
+            Drop(dir)
+            Assert.True(PumpUntil(Function() said.Contains("(speech unavailable)  " & Path.Combine(dir, "clean.txt"))))
+        Finally
+            RemoveHandler w.Engine.MessageLogged, onMessage
+            RemoveHandler w.Engine.FileClean, onClean
+            w.Engine.EnableSpeech = False
+            w.Engine.OnDemandScanMode = BELRITECPCMed.OnDemandScanModeType.Quick
+        End Try
+        Assert.Equal(" : 0 seconds", elapsed)
+        Assert.StartsWith("Stopped after: ", w.Label32.Text)
+        Assert.Equal("", w.Label13.Text)
+    End Sub
+
+    ' Pause scan is enabled by a scan's start; it, Resume scan and the tray's Pause scan hold the running scan.
+    <Fact>
+    Public Sub PauseAndResumeCommandsHoldTheRunningScan()
+        Dim dir = EngineTests.TestFolder(), juice = w.Engine.ScanJuice
+        Drop(dir)
+        Assert.True(w.Button1.Enabled)
+        w.Engine.ScanJuice = 2000
+        w.Engine.ScanPath(dir)
+        Try
+            Assert.True(PumpUntil(Function() w.Engine.doingScan))
+            w.TabControl1.SelectedTab = w.TabPage1
+            w.Button1.PerformClick()
+            Assert.Equal("Paused", w.Engine.ScanState)
+            w.Button4.PerformClick()
+            Assert.Equal("Scanning", w.Engine.ScanState)
+            w.ToolStripMenuItem6.PerformClick()
+            Assert.Equal("Paused", w.Engine.ScanState)
+        Finally
+            w.Engine.AbortScan()
+            w.Engine.ScanJuice = juice
+            PumpUntil(Function() Not w.Engine.doingScan)
+        End Try
+    End Sub
+
+    ' The tray menu's Options, Scan file..., Scan memory and Scan computer, and the Scan file... link, run their commands.
+    <Fact>
+    Public Sub TrayMenuAndScanFileLinkRunTheirCommands()
+        Dim chosen As String = Nothing, caption As String = Nothing, closer As New Timer With {.Interval = 300}
+        AddHandler closer.Tick, Sub()
+                                    Dim dialog = Application.OpenForms.Cast(Of Form)().LastOrDefault(Function(f) f.Modal)
+                                    If dialog Is Nothing Then Return
+                                    caption = dialog.Text
+                                    If chosen IsNot Nothing Then w.OpenFileDialog1.FileName = chosen
+                                    dialog.Close()
+                                End Sub
+        closer.Start()
+        Try
+            w.ConfigureToolStripMenuItem.PerformClick()
+            Assert.Equal("Options", caption)
+            For Each scanCommand In New Action() {Sub() w.AddConstraintToolStripMenuItem.PerformClick(), Sub() GetType(LinkLabel).GetMethod("OnLinkClicked", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(w.clearFound, {New LinkLabelLinkClickedEventArgs(w.clearFound.Links(0))})}
+                chosen = Path.Combine(EngineTests.TestFolder(), "eicar.com")
+                scanCommand()
+                Assert.Equal(1, Detected(chosen))
+            Next
+        Finally
+            closer.Stop()
+        End Try
+        w.ThreatAboutButton.Tag = Nothing
+        w.CleanToolStripMenuItem.PerformClick()
+        Assert.True(PumpUntil(Function() "Cancel Scan".Equals(w.ThreatAboutButton.Tag), 120))
+        w.StartToolStripMenuItem.PerformClick()
+        Dim opened = Application.OpenForms.OfType(Of DriveScanForm)().ToList()
+        Assert.NotEmpty(opened)
+        opened.ForEach(Sub(f) f.Cancel_Button.PerformClick())
     End Sub
 
     <Fact>
@@ -130,6 +214,9 @@ Public Class ScanningJobsTests
         Assert.Equal("80 20", w.DriveModeProgressBar.Value & " " & w.DriveModeLabel.Text)
         w.ResumeToolStripMenuItem1.PerformClick()
         Assert.Equal(BELRITECPCMed.OnDemandScanModeType.Protected, w.Engine.OnDemandScanMode)
+        ' Only the chosen on-demand mode stays ticked, and it is saved.
+        Assert.False(w.StopToolStripMenuItem1.Checked Or w.CleanToolStripMenuItem1.Checked)
+        Assert.Equal(BELRITECPCMed.OnDemandScanModeType.Protected, BELRITEC.AntiVirus.My.MySettings.Default.OnDemandScanMode)
         ' Unchecking leaves the mode as it was.
         w.ResumeToolStripMenuItem1.PerformClick()
         Assert.Equal(BELRITECPCMed.OnDemandScanModeType.Protected, w.Engine.OnDemandScanMode)

@@ -12,6 +12,9 @@ Public Class MainFormFixture
     Public Sub New()
         AV.My.MySettings.Default.EnableDirectInjection = True
         AV.My.MySettings.Default.ScanJuice = 60
+        AV.My.MySettings.Default.VerifyDefinitionsOnDownload = False
+        AV.My.MySettings.Default.OnDemandScanMode = BELRITECPCMed.OnDemandScanModeType.Maximum
+        AV.My.MySettings.Default.DefinitionUpdates = 45
         AV.My.MySettings.Default.Save()
         Form = New MainForm()
         Form.Show()
@@ -52,6 +55,15 @@ Public Class SettingsJobsTests
     Public Sub SettingsLoadAtStartAndAreSavedOnChange()
         Assert.True(f.chkDirectInjection.Checked And f.Engine.DirectInjection)
         Assert.Equal(20, f.trackBar1.Value)
+        Assert.False(f.CheckBox3.Checked Or f.Engine.VerifyDefinitionsOnDownload)
+        Assert.True(f.CleanToolStripMenuItem1.Checked And Not f.StopToolStripMenuItem1.Checked)
+        Assert.Equal(BELRITECPCMed.OnDemandScanModeType.Maximum, f.Engine.OnDemandScanMode)
+        Assert.Equal("45", f.ComboBox2.Text)
+        f.CheckBox3.Checked = True
+        Assert.True(f.Engine.VerifyDefinitionsOnDownload)
+        ' Off Windows the retry choice is logged under its name.
+        f.CheckBox1.Checked = Not f.CheckBox1.Checked
+        Assert.Equal(f.CheckBox1.Checked, AV.AppContext.Instance.GetVariableValue("ReattemptOnFailureToDownloadDefs"))
         f.chkFastScan.Checked = True
         f.TrackBar2.Value = 30
         f.trackBar1.Value = 10
@@ -95,10 +107,13 @@ Public Class SettingsJobsTests
     <Fact>
     Public Sub UnlicensedStartAndActivationIsRefused()
         Assert.False(f.Panel7.Visible)
+        f.TabControl1.SelectedTab = f.TabPage6
         Assert.True(f.LinkPaypal.Visible And f.Button14.Visible)
         f.Button20.PerformClick()
         Dim reg = AV.My.MyProject.Forms.RegistrationForm
         Try
+            ' The code box stands beside the code's label.
+            Assert.Equal(reg.Label2.Top \ 10, reg.LicenseCodeTextBox.Top \ 10)
             reg.LicenseCodeTextBox.Text = "ABCD-1234"
             GetType(Control).GetMethod("OnValidated", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(reg.LicenseCodeTextBox, {EventArgs.Empty})
             Assert.Equal("Invalid Code", reg.ErrorProvider1.GetError(reg.LicenseCodeTextBox))
@@ -132,6 +147,10 @@ Public Class SettingsJobsTests
         f.ToolStripMenuItem1.PerformClick()
         Assert.True(f.Visible And f.ToolStripMenuItem5.Available)
         Assert.Equal(FormWindowState.Normal, f.WindowState)
+        ' A double click on the icon shows the window too.
+        f.ToolStripMenuItem5.PerformClick()
+        GetType(NotifyIcon).GetMethod("OnDoubleClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(f.MainIcon, {EventArgs.Empty})
+        Assert.True(f.Visible And f.ToolStripMenuItem5.Available And Not f.ToolStripMenuItem1.Available)
     End Sub
 
     ' Their addresses are hidden, so Process.Start fails and each link logs the failure.

@@ -79,14 +79,17 @@ Public Class UpdateJobsTests
         Next
     End Sub
 
+    ' The Update definitions link runs the same updates.
     <Fact>
-    Public Sub TrayUpdateMenuRunsAllUpdatesButSafeBrowsingUnlicensed()
-        For Each name In {"2.dat", "3.dat"}
-            File.Delete(Path.Combine(f.Folder, name))
+    Public Sub TrayUpdateMenuAndLinkRunAllUpdatesButSafeBrowsingUnlicensed()
+        For Each update In New Action() {Sub() form.AddFromSudocacheToolStripMenuItem.PerformClick(), Sub() GetType(LinkLabel).GetMethod("OnLinkClicked", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(form.clearDefinitions, {New LinkLabelLinkClickedEventArgs(form.clearDefinitions.Links(0))})}
+            For Each name In {"2.dat", "3.dat"}
+                File.Delete(Path.Combine(f.Folder, name))
+            Next
+            update()
+            Assert.True(UpdateFormFixture.Pump(Function() File.Exists(Path.Combine(f.Folder, "2.dat")), 30))
+            Assert.False(File.Exists(Path.Combine(f.Folder, "3.dat")))
         Next
-        form.AddFromSudocacheToolStripMenuItem.PerformClick()
-        Assert.True(UpdateFormFixture.Pump(Function() File.Exists(Path.Combine(f.Folder, "2.dat")), 30))
-        Assert.False(File.Exists(Path.Combine(f.Folder, "3.dat")))
     End Sub
 
     <Fact>
@@ -150,7 +153,10 @@ Public Class UpdateJobsTests
         AddHandler form.seScheduleTimer.Elapsed, Sub(s, e) Throw New InvalidOperationException("scheduled job failed")
         ' A stopped engine refuses the scan it is asked for, so no drive is walked here.
         form.Engine.StopEngine()
+        ' The scan is prepared first: the previous results are cleared.
+        form.ListView6.Items.Add("previous result")
         form.seScheduleTimer.AddEvent(Now.AddMilliseconds(100), TimeSpan.FromDays(7))
         Assert.True(UpdateFormFixture.Pump(Function() log.ToString().Contains("scheduled job failed") AndAlso log.ToString().Contains("the scan is refused"), 5), log.ToString())
+        Assert.Empty(form.ListView6.Items)
     End Sub
 End Class

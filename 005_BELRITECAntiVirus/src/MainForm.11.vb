@@ -308,8 +308,9 @@ Partial Friend Class MainForm
     ''' <summary>
     ''' Subtracting this from a later DateTime gives a TimeSpan, the type lastScanDuration holds.
     ''' For example, a start of 10:00:00 and an end of 10:02:30 give 00:02:30.
+    ''' Its hidden field _scanStartTime is the scan start that PrepareScan sets.
     ''' </summary>
-    Dim scanStartTime As DateTime
+    Private Property scanStartTime As DateTime
     Dim myHelper As Helper
     Dim scanResult As String
     Dim numberOfScans As String

@@ -81,7 +81,7 @@ Partial Friend NotInheritable Class MainForm
     Private _emptyListDelegate As New EmptyListDelegate(AddressOf hideStatusPanel)
     Private _listLock As Object = New Object
     Private _configStore As New ConfigStore(AddressOf ShowScanSummary)
-    Private _detailTextCallback As New EventLogger(AddressOf CheckLicenseAndClean)
+    Private _detailTextCallback As New EventLogger(AddressOf SetActivityLabel)
     Private _pauseHandler As New PauseCallback(AddressOf PauseTheScan)
     Private _fileFilter As New ExitHandler(AddressOf ExitApplication)
     Private _closeHandler As New ClearHandler(AddressOf UpdateElapsedLabel)

@@ -677,7 +677,7 @@ Partial Class MainForm
         '
         resources.ApplyResources(Me.Button1, "Button1")
         Me.Button1.Name = "Button1"
-        Me.Button1.Tag = ""
+        Me.Button1.Tag = "Pause Scan"
         Me.Button1.UseVisualStyleBackColor = True
         '
         'Button4

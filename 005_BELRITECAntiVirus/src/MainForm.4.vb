@@ -65,8 +65,9 @@ Partial Friend NotInheritable Class MainForm
         Application.DoEvents()
     End Sub
 
-    Private Sub BeginStatusUpdate(ByVal file As String)
-        StatusUpdater.BeginInvoke(file, Nothing, Nothing)
+    Private Sub BeginStatusUpdate(ByVal file As String) Handles Engine.OnItemProgress
+        ' On the window's thread: SpeakFileScanned pumps the window's messages.
+        Me.BeginInvoke(StatusUpdater, file)
     End Sub
 
     Private Sub SpeakFileScanned(ByVal file As String)
@@ -139,6 +140,7 @@ Partial Friend NotInheritable Class MainForm
     End Sub
 
     Private Sub OnFileDropped(ByVal sender As System.Object, ByVal e As System.Windows.Forms.DragEventArgs)
+        PrepareScan()
         shc.ScanDataObject(e.Data)
     End Sub
 

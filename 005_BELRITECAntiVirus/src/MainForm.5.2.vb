@@ -219,7 +219,8 @@ Partial Friend Class MainForm
     ''' cScanner GUI user control
     ''' </summary>
     ''' <remarks></remarks>
-    Private Sub cScanner_OnScanComplete()
+    Private Sub cScanner_OnScanComplete() Handles Engine.OnScanComplete
+        If InvokeRequired Then Invoke(New MethodInvoker(AddressOf cScanner_OnScanComplete)) : Return
         lstMemoryProcess.Items.Clear()
 
         LABEL_SCANTEXT.Text = String.Empty

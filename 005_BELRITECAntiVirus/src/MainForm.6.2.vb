@@ -505,13 +505,13 @@ Partial Friend Class MainForm
 		
 	End Sub
 	
-	Private Sub PauseAScan(sender As Object, e As EventArgs)
+	Private Sub PauseAScan(sender As Object, e As EventArgs) Handles Button1.Click, Button4.Click, ToolStripMenuItem6.Click
 
 
 
 		' Tag holds the fixed English key while Text holds the localized caption, so the test
 		' must use Tag. A Tag of Nothing matches neither branch.
-		Dim state As Object  = btnPauseScan.Tag
+		Dim state As Object  = sender.Tag
 
 		If (state = "Pause Scan") Then
 
@@ -525,7 +525,7 @@ Partial Friend Class MainForm
 
 	End Sub
 	
-	Private Sub btnScanFile_Click(sender As Object, e As EventArgs) Handles GoToIdentifyButton.Click
+	Private Sub btnScanFile_Click(sender As Object, e As EventArgs) Handles GoToIdentifyButton.Click, AddConstraintToolStripMenuItem.Click
 
 		' Cleared first, so a cancelled dialog passes an empty string on to vars.ScanFile.
 		dlgOpenFile.FileName = string.Empty

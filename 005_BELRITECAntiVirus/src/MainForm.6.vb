@@ -28,7 +28,7 @@ Partial Friend NotInheritable Class MainForm
 
     End Sub
 
-    Private Sub onMemoryScanClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ThreatAboutButton.Click
+    Private Sub onMemoryScanClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ThreatAboutButton.Click, CleanToolStripMenuItem.Click
         scanStartTime = Now
         ScanEngine.StartMemoryScan()
         ScanEngine.Speak("Scanning Memory.")
@@ -624,7 +624,7 @@ Partial Friend NotInheritable Class MainForm
         Try
 
             SyncLock Me._listLock
-                For Each QList In Me.lvQResults.Items
+                For Each QList In New ArrayList(Me.lvQResults.Items)
                     If QList.Checked Then
                         Me.deleteListItem(QList)
                     End If

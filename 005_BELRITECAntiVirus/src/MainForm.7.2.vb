@@ -125,7 +125,7 @@ Partial Friend Class MainForm
 		SaveQuarantineListView()
 	End Sub
 
-    Private Sub DeleteQuarantineFiles(ByVal sender As Object, ByVal e As EventArgs) Handles updateThreatButton.Click
+    Private Sub DeleteQuarantineFiles(ByVal sender As Object, ByVal e As EventArgs) Handles updateThreatButton.Click, PurgeDataToolStripMenuItem.Click
 		Dim bgThread As System.Threading.Thread = New System.Threading.Thread(AddressOf Me.DeleteQuarantineFiles)
 		bgThread.IsBackground = True
 		bgThread.Start()
@@ -203,7 +203,7 @@ Partial Friend Class MainForm
 		End Try
 	End Sub
 
-    Private Sub OpenOptionsClick(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub OpenOptionsClick(ByVal sender As Object, ByVal e As EventArgs) Handles ConfigureToolStripMenuItem.Click
 		Call New OptionsDialog(MainHelper).ShowDialog()
 	End Sub
 

@@ -298,7 +298,7 @@ Partial Friend Class MainForm
 
     End Sub
 
-    Private Sub chkReattemptOnFailureToDownload_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub chkReattemptOnFailureToDownload_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles CheckBox1.CheckedChanged
         btnSetFileCheckExclusions_SelectedIndexChanged(sender, e)
     End Sub
 
@@ -335,6 +335,7 @@ Partial Friend Class MainForm
 
     Private Sub chkVerifyAutoDownload_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CheckBox3.CheckedChanged
         EncryptSettings.DefaultSettings.VerifyDefinitionsOnDownload = chkVerifyAutoDownload.Checked
+        ProgramSettingsCache.VerifyDefinitionsOnDownload = chkVerifyAutoDownload.Checked
         EncryptSettings.DefaultSettings.Save()
     End Sub
 

@@ -209,7 +209,7 @@ Partial Friend NotInheritable Class MainForm
 
   End Sub
 
-  Private Sub OnTrayIconDoubleClick(ByVal sender As Object, ByVal e As EventArgs)
+  Private Sub OnTrayIconDoubleClick(ByVal sender As Object, ByVal e As EventArgs) Handles MainIcon.DoubleClick
     If Me.Visible = False Then
       Me.Show()
     End If
@@ -222,15 +222,15 @@ Partial Friend NotInheritable Class MainForm
     SaveMenuItem.Visible = False
   End Sub
 
-  Private Sub OnFirstLinkClicked(ByVal sender As Object, ByVal e As LinkLabelLinkClickedEventArgs)
+  Private Sub OnFirstLinkClicked(ByVal sender As Object, ByVal e As LinkLabelLinkClickedEventArgs) Handles clearFound.LinkClicked
     onScanFileClick(sender, e)
   End Sub
 
-  Private Sub OnSecondLinkClicked(ByVal sender As Object, ByVal e As LinkLabelLinkClickedEventArgs)
+  Private Sub OnSecondLinkClicked(ByVal sender As Object, ByVal e As LinkLabelLinkClickedEventArgs) Handles clearThreat.LinkClicked
     deleteCheckedItems()
   End Sub
 
-  Private Sub OnThirdLinkClicked(ByVal sender As Object, ByVal e As LinkLabelLinkClickedEventArgs)
+  Private Sub OnThirdLinkClicked(ByVal sender As Object, ByVal e As LinkLabelLinkClickedEventArgs) Handles clearDefinitions.LinkClicked
     onRefreshRequested(sender, e)
   End Sub
 

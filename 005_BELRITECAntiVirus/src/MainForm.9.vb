@@ -538,6 +538,7 @@ Partial Friend NotInheritable Class MainForm
         If Menu_ON_DEMAND_OPTION_STD.Checked Then
             ' SET ON-DEMAND SCAN MODE
             ScanEngine.OnDemandScanMode = OnDemandScanModeType.Quick
+            ApplyScanMode(OnDemandScanModeType.Quick)
         End If
     End Sub
 
@@ -547,6 +548,7 @@ Partial Friend NotInheritable Class MainForm
             ' warns and does not block or revert the choice. This relies on ScanState values being
             ' ordered by level.
             ScanEngine.OnDemandScanMode = OnDemandScanModeType.Protected
+            ApplyScanMode(OnDemandScanModeType.Protected)
             If AppContext.GetCurrent().GetLevel() < ScanState.Protected Then
                 ScanModeErrorProvider.SetError(Menu_ON_DEMAND_OPTION_PRO.Owner, ScanModeWarning)
             End If
@@ -556,6 +558,7 @@ Partial Friend NotInheritable Class MainForm
     Private Sub OnDemandCustomChecked(ByVal sender As Object, ByVal e As System.EventArgs) Handles CleanToolStripMenuItem1.CheckedChanged
         If Memu_ON_DEMAND_OPTION_MAX.Checked Then
             ScanEngine.OnDemandScanMode = OnDemandScanModeType.Maximum
+            ApplyScanMode(OnDemandScanModeType.Maximum)
             ' This is the same rule as the Protected case: the mode is set first, and the warning
             ' is only shown when the level is below Maximum.
             If AppContext.GetCurrent().GetLevel() < ScanState.Maximum Then
@@ -565,6 +568,11 @@ Partial Friend NotInheritable Class MainForm
     End Sub
 
     Private Sub ApplyScanMode(ByVal t As OnDemandScanModeType)
+
+        ' One on-demand mode is ticked at a time: the other two are unticked here, t below.
+        If t <> OnDemandScanModeType.Quick Then Menu_ON_DEMAND_OPTION_STD.Checked = False
+        If t <> OnDemandScanModeType.Protected Then Menu_ON_DEMAND_OPTION_PRO.Checked = False
+        If t <> OnDemandScanModeType.Maximum Then Memu_ON_DEMAND_OPTION_MAX.Checked = False
 
         Select Case t
             Case OnDemandScanModeType.Quick

@@ -1,7 +1,7 @@
 Partial Class MainForm
 
     ' The scan command opens a drive scan window for each drive to scan.
-    Private Sub OpenDriveScans() Handles LoadSudoButton.Click
+    Private Sub OpenDriveScans() Handles LoadSudoButton.Click, StartToolStripMenuItem.Click
         For Each drive In ObraTra.ServerScanner.DriveRoots()
             Call New DriveScanForm().ShowForOwner(Me, New ObraTra.GenericDriveScanner(drive, Engine), False)
         Next

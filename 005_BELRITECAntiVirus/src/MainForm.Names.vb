@@ -10,7 +10,7 @@ Partial Class MainForm
     Friend ConserveMemoryCheckBox, quarantineCheckbox, cbQuarntine, chkReattemptOnFailureToDownload, chkQuarantineInfectedFile, chkAutoRetryUntilDownloadedSuccessfully, chkVerifyAutoDownload, GetCheckBox13 As System.Windows.Forms.CheckBox
     Friend PreFilterCheckBox, chkCheckandDownloadContinuously, chkRetryDownloadOnFailure, chkLegacyDefinitionUpdate, chkOnlyScanUnsignedFiles, chkPrioritiseOnAccess, chkEnableVoice, chkDirectInjection As System.Windows.Forms.CheckBox
     Friend chkFastScan, chkEnableProcessMon, chkQuickScanDefault, chkCustomScanDefault, chkCompleteScanDefault, chkDefaultConserveMemory, chkPreFilterFiles As System.Windows.Forms.CheckBox
-    Friend GetComboBox25, GetComboBox24, cboLanguage, cmbCompleteSCanInterval, cmbUpdateInterval, cmbTimeOfDay As System.Windows.Forms.ComboBox
+    Friend GetComboBox25, GetComboBox24, cboLanguage, cmbCompleteSCanInterval, cmbUpdateInterval, cmbTimeOfDay, tpVersionNumber As System.Windows.Forms.ComboBox
     Friend GetDateTimePicker28, scrCompleteStartAt, dateCompleteSystemScanStartingFrom As System.Windows.Forms.DateTimePicker
     Friend ScanModeErrorProvider, MainErrorProvider As System.Windows.Forms.ErrorProvider
     Friend frmSelectLocationDialog, FolderDialog As System.Windows.Forms.FolderBrowserDialog
@@ -38,7 +38,7 @@ Partial Class MainForm
     Friend pgStats, toolstripAddonProgressBar, EngineUpdateProgressBar, pgUpdateLast, pbCPU, pbRAM, pbMainDBDownload, pbProgramU As System.Windows.Forms.ProgressBar
     Friend addOnDownloadProgressBar As System.Windows.Forms.ProgressBar
     Friend tabProgramUpdatesControls, tcMainTabs, tcSettingsTabs, tabMain, tbOptions, pnlRealTimeProtection As System.Windows.Forms.TabControl
-    Friend FourthTabPage, tpDiagnostics, tabProgram, tabUpdates, tpVersion, LogTabPage, tpVersionNumber, tabRegistration As System.Windows.Forms.TabPage
+    Friend FourthTabPage, tpDiagnostics, tabProgram, tabUpdates, tpVersion, LogTabPage, tabRegistration As System.Windows.Forms.TabPage
     Friend FifthTabPage, tbpReports As System.Windows.Forms.TabPage
     Friend MainProgressWindow, LogTextBox, tbxMD5DLProg, tbxProgramUpdateMessages, tbAddOnNotificationArea, SearchTextBox, UpdateLogTextBox, tbNotificationArea As System.Windows.Forms.TextBox
     Friend GetTextBox20, txtExclude, tbDriveScanNotificationArea, PathTextBox, DescriptionTextBox, AuthorTextBox, txtHexViewer, ExcludeFileFilter As System.Windows.Forms.TextBox
@@ -60,7 +60,7 @@ Partial Class MainForm
         myScanner = Engine : _serverScanner = Engine : ScanEngine = Engine : shc = Engine : vars = Engine : Twister = Engine : Scanner = Engine : ScannerControl = Engine : MainHelper = Engine : DS = Engine : ProgramSettingsCache = Engine
         tcMainTabs = TabControl1 : tabMain = TabControl1 : mainTabControl = TabControl1 : tcSettingsTabs = TabControl2
         tbOptions = TabControl2 : FourthTabPage = TabPage6 : tabRegistration = TabPage6 : FifthTabPage = TabPage5
-        tpDiagnostics = TabPage5 : tpVersion = TabPage10 : tpVersionNumber = TabPage10 : LogTabPage = TabPage9
+        tpDiagnostics = TabPage5 : tpVersion = TabPage10 : tpVersionNumber = ComboBox2 : LogTabPage = TabPage9
         lvQDetections = ListView6 : ResultsListView = ListView6 : lvwDetectionList = ListView6 : lvQResults = ListView6
         lvwQuarantine = ListView3 : QuarantineListView = ListView3 : lstvwQuarantine = ListView3 : lstMemoryProcess = ListView1
         processListView = ListView1 : lvwModulesList = ListView2 : processModuleListView = ListView2 : lvwScannedFilesList = ListView4
@@ -109,11 +109,13 @@ Partial Class MainForm
         lblScanStatusAlert = infoMessage : pnlDetections = TabPage3 : txtHexViewer = HexViewTextBox : btnPauseScan = Button1 : btnStartScan = ThreatAboutButton
         Menu_ON_DEMAND_OPTION_STD = StopToolStripMenuItem1 : Menu_ON_DEMAND_OPTION_PRO = ResumeToolStripMenuItem1 : Memu_ON_DEMAND_OPTION_MAX = CleanToolStripMenuItem1
         ProgressBarMain = ScanModeProgressBar : DriveScanProgressBar = DriveModeProgressBar : lblDrivePercent = DriveModeLabel
+        OpenMenuItem = ToolStripMenuItem5 : SaveMenuItem = ToolStripMenuItem1 : IgnoreButton = Button1 : ScanButton2 = Button6 : ProgressPercentLabel = infoMessage
+        LABEL_SCANTEXT = Label13 : LABEL_DURATION = Label32
     End Sub
 
     ' Marking a detection as a threat lists it in the quarantine list, where it stays at its path.
     Private Sub CopyDetection(ByVal item As ListViewItem)
-        QuarantineListView.Items.Add(item.Text).SubItems.AddRange({item.SubItems(1).Text, item.SubItems(2).Text, item.SubItems(1).Text, item.SubItems(3).Text})
+        QuarantineListView.Items.Add(item.SubItems(4).Text).SubItems.AddRange({item.SubItems(1).Text, item.SubItems(2).Text, item.SubItems(1).Text, item.SubItems(3).Text})
     End Sub
 
     ' The brand colours stand in Stylish.resources beside the program, under hidden names.

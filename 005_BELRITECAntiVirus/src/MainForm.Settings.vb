@@ -19,6 +19,8 @@ Partial Class MainForm
             If .ScanJuice >= 0 Then Engine.ScanJuice = .ScanJuice
             ' The scan slider shows the throttle; its handler saves it.
             ScanJuiceTrackBar.Value = (Engine.ScanJuiceMin - Engine.ScanJuice) \ 2
+            Engine.VerifyDefinitionsOnDownload = .VerifyDefinitionsOnDownload
+            ApplyScanMode(.OnDemandScanMode)
         End With
         RunAtStartupToolStripMenuItem.Checked = Registry.CurrentUser.OpenSubKey(getlv(-1588580157))?.GetValue(getlv(-1588580149)) IsNot Nothing
     End Sub

@@ -112,7 +112,6 @@ Partial Friend NotInheritable Class MainForm
     ''' </summary>
     Private _lastScanTime As Date
     Private LogFileName As String
-    Private _scanStartTime As Date
     Private _scanEndTime As Date
     Private _scanDuration As System.TimeSpan
     Private _isScanning As Boolean

@@ -145,14 +145,14 @@ Partial Class RegistrationForm
         '
         'LicenseNameTextBox
         '
-        Me.LicenseNameTextBox.Location = New System.Drawing.Point(127, 151)
+        Me.LicenseNameTextBox.Location = New System.Drawing.Point(127, 203)
         Me.LicenseNameTextBox.Name = "LicenseNameTextBox"
         Me.LicenseNameTextBox.Size = New System.Drawing.Size(256, 20)
         Me.LicenseNameTextBox.TabIndex = 24
         '
         'LicenseCodeTextBox
         '
-        Me.LicenseCodeTextBox.Location = New System.Drawing.Point(127, 203)
+        Me.LicenseCodeTextBox.Location = New System.Drawing.Point(127, 151)
         Me.LicenseCodeTextBox.Name = "LicenseCodeTextBox"
         Me.LicenseCodeTextBox.Size = New System.Drawing.Size(256, 20)
         Me.LicenseCodeTextBox.TabIndex = 25

@@ -499,7 +499,7 @@ Partial Friend NotInheritable Class MainForm
 
     Private Sub onScheduledEvent(ByVal sender As Object, ByVal e As Schedule.ScheduledEventArgs) Handles seScheduleTimer.Elapsed, seUpdateTimer.Elapsed
         Twister.NewMessage(EncodedStrings.DecodeString(-393484212) & CStr(e.EventTime) & EncodedStrings.DecodeString(-393484225) & e.ToString())
-        If sender Is seScheduleTimer Then Twister.StartScan() Else onRefreshRequested(sender, e)
+        If sender Is seScheduleTimer Then Invoke(New MethodInvoker(AddressOf PrepareScan)) : Twister.StartScan() Else onRefreshRequested(sender, e)
     End Sub
 
     Private Sub onScheduleError(ByVal sender As Object, ByVal e As Schedule.ExceptionEventArgs) Handles seScheduleTimer.Error, seUpdateTimer.Error

@@ -13,6 +13,8 @@ Partial Public Class ServerScanner
 
     ''' <summary>The folder the database files are served from (the UpdateServerUrl setting).</summary>
     Public Property UpdateServerUrl As String = ConfigurationManager.AppSettings("UpdateServerUrl")
+    ''' <summary>Off: a download is installed without VerifyDownloadedDB.</summary>
+    Public Property VerifyDefinitionsOnDownload As Boolean = True
 
     Private ReadOnly Property DownloadFolder As String
         Get
@@ -90,9 +92,9 @@ Partial Public Class ServerScanner
         End Try
     End Function
 
-    ''' <summary>Puts a verified download in place of the database file; the caller reloads.</summary>
+    ''' <summary>Puts a download (verified, if VerifyDefinitionsOnDownload) in place of the database file; the caller reloads.</summary>
     Public Function UpdateDBFile(fileName As String) As Boolean
-        If Not VerifyDownloadedDB(fileName) Then Return False
+        If VerifyDefinitionsOnDownload AndAlso Not VerifyDownloadedDB(fileName) Then Return False
         File.Copy(Path.Combine(DownloadFolder, fileName), Path.Combine(DefinitionsFolder, fileName), True)
         File.Delete(Path.Combine(DownloadFolder, fileName))
         NewMessage(fileName & " updated")

@@ -219,6 +219,8 @@ Partial Public Class ServerScanner
             ' A paused scan waits; with PrioritiseOnAccess it also waits while the file queue is busy.
             Do While Not _abort AndAlso (_paused OrElse (PrioritiseOnAccess AndAlso Not _queuePaused AndAlso Not FileScanQue.IsEmpty))
                 Thread.Sleep(100)
+                ' A scan run on the window's thread (a dropped folder) keeps the window answering, so it can be resumed.
+                If Application.MessageLoop Then Application.DoEvents()
             Loop
             If _abort Then Exit For
             RaiseEvent OnItemProgress(f)
