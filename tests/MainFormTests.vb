@@ -2,7 +2,8 @@ Imports System.Windows.Forms
 Imports Xunit
 
 Public Class MainFormTests
-    ' The window is made as the program makes it, shown (its Load runs the startup) and closed.
+    ' The window is made as the program makes it, shown (its Load runs the startup) and closed; what it logs is
+    ' checked (the log also holds what other tests' windows logged, such as their engines' errors at a scan's end).
     <Fact>
     Public Sub MainFormStartsAndClosesWithNoNullReference()
         Dim form = BELRITEC.AntiVirus.My.MyProject.Forms.MainForm, before = BELRITEC.AntiVirus.AppContext.Instance.Entries.Count

@@ -219,7 +219,7 @@ Partial Friend Class MainForm
     ''' cScanner GUI user control
     ''' </summary>
     ''' <remarks></remarks>
-    Private Sub cScanner_OnScanComplete()
+    Private Sub cScanner_OnScanComplete() Handles Engine.OnScanComplete
         lstMemoryProcess.Items.Clear()
 
         LABEL_SCANTEXT.Text = String.Empty
