@@ -88,6 +88,6 @@ Public Class EngineMonitorTests
         Assert.Equal(old, File.ReadAllText(db))
         engine.VerifyDefinitionsOnDownload = False
         engine.doMainDBUpdate()
-        Assert.Equal(old & "44d88612fea8a8f3", File.ReadAllText(db))
+        Assert.True(WaitFor(Function() File.ReadAllText(db) = old & "44d88612fea8a8f3"))
     End Sub
 End Class
