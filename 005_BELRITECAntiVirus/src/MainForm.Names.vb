@@ -110,8 +110,7 @@ Partial Class MainForm
         Menu_ON_DEMAND_OPTION_STD = StopToolStripMenuItem1 : Menu_ON_DEMAND_OPTION_PRO = ResumeToolStripMenuItem1 : Memu_ON_DEMAND_OPTION_MAX = CleanToolStripMenuItem1
         ProgressBarMain = ScanModeProgressBar : DriveScanProgressBar = DriveModeProgressBar : lblDrivePercent = DriveModeLabel
         OpenMenuItem = ToolStripMenuItem5 : SaveMenuItem = ToolStripMenuItem1 : IgnoreButton = Button1 : ScanButton2 = Button6 : ProgressPercentLabel = infoMessage
-        LABEL_SCANTEXT = Label13 : LABEL_DURATION = Label32
-        InfoLabelFive = Label32
+        LABEL_SCANTEXT = Label13 : LABEL_DURATION = Label32 : InfoLabelFive = Label32
     End Sub
 
     ' Marking a detection as a threat lists it in the quarantine list, where it stays at its path.
