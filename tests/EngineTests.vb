@@ -73,4 +73,47 @@ Public Class EngineTests
         Assert.Equal("1 day 1 hour", Helper.TimeSpanInWords(TimeSpan.FromMinutes(1500)))
         Assert.Equal("2 minutes 1 second", Helper.TimeSpanInWords(TimeSpan.FromSeconds(121)))
     End Sub
+
+    ''' <summary>An engine made on this thread as the window's (with its SynchronizationContext), and a folder of files.</summary>
+    Private Shared Function WindowEngine(files As Integer, ByRef dir As String) As ScanEngine
+        Threading.SynchronizationContext.SetSynchronizationContext(New WindowsFormsSynchronizationContext())
+        dir = TestFolder()
+        For i = 1 To files
+            File.WriteAllText(Path.Combine(dir, i & ".txt"), i.ToString())
+        Next
+        Return New ScanEngine() With {.FastScan = True}
+    End Function
+
+    ' A clean-file handler that pumps messages must not run the scan thread's next events inside itself.
+    <Fact>
+    Public Sub ScanThreadEventsDoNotNestInAHandlerThatPumpsMessages()
+        Dim dir As String = Nothing, engine = WindowEngine(400, dir), depth = 0, deepest = 0, cleans = 0
+        AddHandler engine.FileClean, Sub(p)
+                                         depth += 1
+                                         deepest = Math.Max(deepest, depth)
+                                         cleans += 1
+                                         Threading.Thread.Sleep(1)
+                                         Application.DoEvents()
+                                         depth -= 1
+                                     End Sub
+        engine.ScanPath(dir)
+        Assert.True(ScanningJobsTests.PumpUntil(Function() cleans = 401))
+        Assert.Equal(1, deepest)
+    End Sub
+
+    ' A scan paused on the window's thread pumps its messages even where Application.MessageLoop is False.
+    <Fact>
+    Public Sub PausedScanOnTheWindowThreadIsResumedThroughItsMessages()
+        Dim dir As String = Nothing, engine = WindowEngine(2, dir), context = Threading.SynchronizationContext.Current
+        Assert.False(Application.MessageLoop)
+        AddHandler engine.OnItemProgress, Sub(f)
+                                              If engine.ScanFileCount > 0 Then Return
+                                              engine.PauseScan()
+                                              context.Post(Sub(state) engine.ResumeScan(), Nothing)
+                                          End Sub
+        Using abort As New Threading.Timer(Sub(state) engine.AbortScan(), Nothing, 10000, -1)
+            engine.ScanFile(dir)
+        End Using
+        Assert.Equal(4, engine.ScanFileCount)
+    End Sub
 End Class

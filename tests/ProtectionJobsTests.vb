@@ -95,6 +95,28 @@ Public Class ProtectionJobsTests
         form.Engine.QuarantineInfection = quarantine
     End Sub
 
+    ' With "Scan queued files at once" a file copied in (Created, then Changed) is scanned once.
+    <Fact>
+    Public Sub DirectInjectionScansACopiedFileOnce()
+        Dim found As New List(Of String), quarantine = form.Engine.QuarantineInfection
+        Dim source = Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString("N")), copy = Path.Combine(f.Folder, "copied.com")
+        File.WriteAllText(source, EngineTests.Eicar)
+        AddHandler form.Engine.FileInfected, Sub(fp, n, d, t) found.Add(fp)
+        form.Engine.QuarantineInfection = False
+        form.Engine.DirectInjection = True
+        Try
+            Click(form.TabPage8, form.Button12)
+            Process.Start("cp", source & " " & copy).WaitForExit()
+            Assert.True(WaitFor(Function() found.Contains(copy)))
+            WaitFor(Function() False, 1)
+            Assert.Equal(1, found.FindAll(Function(x) x = copy).Count)
+        Finally
+            Click(form.TabPage8, form.Button13)
+            form.Engine.DirectInjection = False
+            form.Engine.QuarantineInfection = quarantine
+        End Try
+    End Sub
+
     ' A close the program cancels (one it did not start) leaves the engine running.
     <Fact>
     Public Sub CancelledCloseKeepsTheEngine()

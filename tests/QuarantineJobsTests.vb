@@ -82,7 +82,13 @@ Public Class QuarantineJobsTests
         Assert.False(File.Exists(item.SubItems(3).Text))
         Assert.True(File.Exists(item.SubItems(1).Text))
         Dim saved = Form.Engine.QuarantineFolder & BELRITECPCMed.getlv(-1588582506)
-        Pump(Function() File.Exists(saved) AndAlso File.ReadAllText(saved).Contains(item.SubItems(3).Text))
+        Pump(Function()
+                 Try
+                     Return File.ReadAllText(saved).Contains(item.SubItems(3).Text)
+                 Catch ex As IOException ' not written yet, or the window is still writing it
+                     Return False
+                 End Try
+             End Function)
         Assert.True(File.ReadAllText(saved).Contains(item.SubItems(1).Text))
     End Sub
 
@@ -173,9 +179,13 @@ Public Class QuarantineJobsTests
         Click(Form.TabPage3, Form.btnMarkAll)
         Pump(Function() Form.ListView3.Items.Count = before + 3)
         Assert.Equal(before + 3, Form.ListView3.Items.Count)
+        Form.TextBox2.Text = "log before Delete all"
         Click(Form.TabPage3, Form.btnDeleteAll)
-        Pump(Function() Form.ListView6.Items.Count = 0)
+        Pump(Function() Form.ListView6.Items.Count = 0 AndAlso Form.PcCountDateLabel.Text.StartsWith(EncodedStrings.DecodeString(-393479660)))
         Assert.Empty(Form.ListView6.Items)
+        ' The count goes to the title label; the log (and the process list) are not cleared and refilled.
+        Assert.StartsWith(EncodedStrings.DecodeString(-393479660), Form.PcCountDateLabel.Text)
+        Assert.True(Form.TextBox2.Text.Contains("log before Delete all"), Form.TextBox2.Text)
         Assert.False(File.Exists(files(0)) OrElse File.Exists(files(1)))
     End Sub
 

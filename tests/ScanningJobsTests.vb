@@ -54,16 +54,20 @@ Public Class ScanningJobsTests
     End Sub
 
     Private Sub Drop(ParamArray paths As String())
-        Dim data As New DataObject(DataFormats.FileDrop, paths)
+        DropData(New DataObject(DataFormats.FileDrop, paths))
+    End Sub
+
+    Private Sub DropData(data As DataObject)
         GetType(Control).GetMethod("OnDragDrop", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(w, {New DragEventArgs(data, 0, 0, 0, DragDropEffects.All, DragDropEffects.Move)})
     End Sub
 
     <Fact>
     Public Sub EngineEventsFromAScanThreadReachTheWindowOnItsThread()
-        Dim dir = EngineTests.TestFolder(), clean = Path.Combine(dir, "clean.txt"), onWindowThread As Boolean? = Nothing
+        Dim dir = EngineTests.TestFolder(), clean = Path.Combine(dir, "clean.txt"), onWindowThread As Boolean? = Nothing, completed = False
         AddHandler w.Engine.FileClean, Sub(p) If p = clean Then onWindowThread = Not w.InvokeRequired
+        AddHandler w.Engine.OnScanComplete, Sub() completed = True
         w.Engine.ScanPath(dir)
-        Assert.True(PumpUntil(Function() w.ListView4.Items.Cast(Of ListViewItem).Any(Function(i) i.Text = clean)))
+        Assert.True(PumpUntil(Function() completed AndAlso w.ListView4.Items.Cast(Of ListViewItem).Any(Function(i) i.Text = clean)))
         Assert.True(onWindowThread)
     End Sub
 
@@ -72,17 +76,24 @@ Public Class ScanningJobsTests
         Dim dir = EngineTests.TestFolder(), eicar = Path.Combine(dir, "eicar.com")
         Drop(Path.Combine(dir, "clean.txt"), eicar)
         Assert.Equal(1, Detected(eicar))
+        ' A drop without files (a text) is ignored, and the detections stay listed.
+        DropData(New DataObject(DataFormats.Text, "some text"))
+        Assert.Equal(1, Detected(eicar))
     End Sub
 
-    ' A dropped folder is timed from its own start, each file is spoken in quick scan mode, and its end shows.
+    ' A dropped folder is timed from its own start, each file is spoken in the Standard (quick) mode that File > Scan mode
+    ' sets, Files scanned shows the engine's total, and the scan's end shows.
     <Fact>
     Public Sub DroppedFolderIsTimedSpokenFileByFileAndShownStopped()
-        Dim dir = EngineTests.TestFolder(), said As New List(Of String), elapsed As String = Nothing
+        Dim dir = EngineTests.TestFolder(), said As New List(Of String), elapsed As String = Nothing, counted = True
         Dim onMessage As BELRITECPCMed.ServerScanner.MessageLoggedEventHandler = Sub(m) said.Add(m)
-        Dim onClean As BELRITECPCMed.ServerScanner.FileCleanEventHandler = Sub(p) elapsed = w.Label32.Text
+        Dim onClean As BELRITECPCMed.ServerScanner.FileCleanEventHandler = Sub(p)
+                                                                              elapsed = w.Label32.Text
+                                                                              counted = counted AndAlso w.Label9.Text = " : " & w.Engine.FilesScanned
+                                                                          End Sub
         AddHandler w.Engine.MessageLogged, onMessage
         AddHandler w.Engine.FileClean, onClean
-        w.Engine.OnDemandScanMode = BELRITECPCMed.OnDemandScanModeType.QuickScan
+        w.StopToolStripMenuItem1.PerformClick()
         w.Engine.EnableSpeech = True
         Try
             Drop(dir)
@@ -94,6 +105,8 @@ Public Class ScanningJobsTests
             w.Engine.OnDemandScanMode = BELRITECPCMed.OnDemandScanModeType.Quick
         End Try
         Assert.Equal(" : 0 seconds", elapsed)
+        Assert.True(counted)
+        Assert.Equal(" : " & w.Engine.FilesScanned, w.Label9.Text)
         Assert.StartsWith("Stopped after: ", w.Label32.Text)
         Assert.Equal("", w.Label13.Text)
     End Sub
@@ -227,9 +240,10 @@ Public Class ScanningJobsTests
         ' Only the chosen on-demand mode stays ticked, and it is saved.
         Assert.False(w.StopToolStripMenuItem1.Checked Or w.CleanToolStripMenuItem1.Checked)
         Assert.Equal(BELRITECPCMed.OnDemandScanModeType.Protected, BELRITEC.AntiVirus.My.MySettings.Default.OnDemandScanMode)
-        ' Unchecking leaves the mode as it was.
+        ' Clicking the ticked mode leaves it ticked and the mode as it was.
         w.ResumeToolStripMenuItem1.PerformClick()
         Assert.Equal(BELRITECPCMed.OnDemandScanModeType.Protected, w.Engine.OnDemandScanMode)
+        Assert.True(w.ResumeToolStripMenuItem1.Checked)
     End Sub
 
     <Fact>

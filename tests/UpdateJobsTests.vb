@@ -106,7 +106,7 @@ Public Class UpdateJobsTests
         End Try
     End Sub
 
-    ' The server's answer is shown, and so is a server that is down.
+    ' The server's answer is shown, and so are a server that is down and a version it can't read.
     <Fact>
     Public Sub ProgramUpdateLinkShowsTheServersAnswerOrThatItIsDown()
         Dim captions As New List(Of String)
@@ -120,13 +120,15 @@ Public Class UpdateJobsTests
                                     Next
                                 End Sub
         closer.Start()
-        For Each url In {form.Engine.UpdateServerUrl, "http://127.0.0.1:1/"}
+        Dim damaged = EngineTests.TestFolder()
+        File.WriteAllText(Path.Combine(damaged, "version.txt"), "one point two")
+        For Each url In {form.Engine.UpdateServerUrl, "http://127.0.0.1:1/", New Uri(damaged).AbsoluteUri}
             form.appUpdater.UpdateUrl = url
             GetType(LinkLabel).GetMethod("OnLinkClicked", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(form.LinkLabel2, {New LinkLabelLinkClickedEventArgs(form.LinkLabel2.Links(0))})
         Next
         closer.Stop()
         form.appUpdater.UpdateUrl = form.Engine.UpdateServerUrl
-        Assert.Equal({"Update", "Update"}, captions)
+        Assert.Equal({"Update", "Update", "Update"}, captions)
     End Sub
 
     <Fact>

@@ -80,7 +80,7 @@ Partial Friend NotInheritable Class MainForm
     Private _afterDeleteDelegate As New AfterDeleteDelegate(AddressOf updateStatusLabels)
     Private _emptyListDelegate As New EmptyListDelegate(AddressOf hideStatusPanel)
     Private _listLock As Object = New Object
-    Private _configStore As New ConfigStore(AddressOf ShowScanSummary)
+    Private _configStore As New ConfigStore(AddressOf SetFormTitle)
     Private _detailTextCallback As New EventLogger(AddressOf SetActivityLabel)
     Private _pauseHandler As New PauseCallback(AddressOf PauseTheScan)
     Private _fileFilter As New ExitHandler(AddressOf ExitApplication)

@@ -533,12 +533,13 @@ Partial Friend NotInheritable Class MainForm
 
 #Region "Right Click ScanBox Protected Mode"
     Private Sub OnDemandOffChecked(ByVal sender As Object, ByVal e As System.EventArgs) Handles StopToolStripMenuItem1.CheckedChanged
-        ' The mode is only changed when the item becomes checked, so an uncheck event leaves the
-        ' current mode alone.
+        ' The mode is only changed when the item becomes checked; unticking the current mode ticks it again.
         If Menu_ON_DEMAND_OPTION_STD.Checked Then
             ' SET ON-DEMAND SCAN MODE
             ScanEngine.OnDemandScanMode = OnDemandScanModeType.Quick
             ApplyScanMode(OnDemandScanModeType.Quick)
+        ElseIf ScanEngine.OnDemandScanMode = OnDemandScanModeType.Quick Then
+            Menu_ON_DEMAND_OPTION_STD.Checked = True
         End If
     End Sub
 
@@ -552,6 +553,8 @@ Partial Friend NotInheritable Class MainForm
             If AppContext.GetCurrent().GetLevel() < ScanState.Protected Then
                 ScanModeErrorProvider.SetError(Menu_ON_DEMAND_OPTION_PRO.Owner, ScanModeWarning)
             End If
+        ElseIf ScanEngine.OnDemandScanMode = OnDemandScanModeType.Protected Then
+            Menu_ON_DEMAND_OPTION_PRO.Checked = True
         End If
     End Sub
 
@@ -564,6 +567,8 @@ Partial Friend NotInheritable Class MainForm
             If AppContext.GetCurrent().GetLevel() < ScanState.Maximum Then
                 ScanModeErrorProvider.SetError(Memu_ON_DEMAND_OPTION_MAX.Owner, ScanModeWarning)
             End If
+        ElseIf ScanEngine.OnDemandScanMode = OnDemandScanModeType.Maximum Then
+            Memu_ON_DEMAND_OPTION_MAX.Checked = True
         End If
     End Sub
 

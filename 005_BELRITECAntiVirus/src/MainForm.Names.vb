@@ -89,7 +89,7 @@ Partial Class MainForm
         StartupPanel = MenuStrip1 : ControlCenterPanel = Panel7 : RegisterLinkLabel = LinkPaypal : AuthorTextBox = notificationTextBox
         PathTextBox = ifKeyTextBox : RegisterButton = Button20 : DescriptionTextBox = TextBox5 : restoreButton = ChangeRulerButton
         LaunchButton = Button14 : ReportDetailLabel = Label12 : InfoLabelThree = Label20 : InfoLabelOne = Label2 : DbAvailableLabel = Label21
-        ComputerNameLabel = PcCountLabel : FormTitleLabel = PcCountDateLabel : VersionLabel2 = Label17 : HostInfoLabel = Label45
+        ComputerNameLabel = PcCountLabel : FormTitleLabel = PcCountDateLabel : titleLabel = PcCountDateLabel : VersionLabel2 = Label17 : HostInfoLabel = Label45
         FooterLabel = infoMessage : ScanProgressBar2 = refresher : ShieldPictureBox = PictureBox3 : InfoPictureBox = PictureBox1
         WarningPictureBox = PictureBox2 : ClosePictureBox = floatingContainerPicture : MinimizePictureBox = rulerProfilePicture
         ScanJuiceLabel = _scanThrottleValueLabel : DriveScanJuiceLabel = _driveThrottleValueLabel : menuItemHide = ToolStripMenuItem5 : menuItemShow = ToolStripMenuItem1
@@ -104,7 +104,9 @@ Partial Class MainForm
         chkDefaultConserveMemory = ConserveMemoryCheckBox : tmrInactivity = timerEmpty
         ImportButton = Button12 : PauseButton = Button13 : ClearButton = Button2 : ResumeButton = Button7 : HelpMenuItem2 = StopToolStripMenuItem
         aboutMenuItem = ResumeToolStripMenuItem : lstQueueCount = Label39
-        lblFilesScanned = Label9 : lblScanFileCount = Label9 : lblLastScanFilesScanned = Label9 : lblScanMemCount = Label9 : lblStatsFilesScanned = Label20
+        lblFilesScanned = Label9 : lblStatsFilesScanned = Label20
+        ' The window has no place for a scan's own count or the memory scans' counts: they go to a label that is not shown.
+        lblScanFileCount = New Label : lblLastScanFilesScanned = lblScanFileCount : lblScanMemCount = lblScanFileCount
         lblScanDuration = Label32 : lblScanEndTime = Label32 : lblLastScanTime = Label32 : lblLastScanDuration = Label32 : lblItemCount = Label13
         lblScanStatusAlert = infoMessage : pnlDetections = ListView6 : txtHexViewer = HexViewTextBox : btnPauseScan = Button1 : btnStartScan = ThreatAboutButton
         Menu_ON_DEMAND_OPTION_STD = StopToolStripMenuItem1 : Menu_ON_DEMAND_OPTION_PRO = ResumeToolStripMenuItem1 : Memu_ON_DEMAND_OPTION_MAX = CleanToolStripMenuItem1

@@ -148,14 +148,14 @@ Partial Class RegistrationForm
         Me.LicenseNameTextBox.Location = New System.Drawing.Point(127, 203)
         Me.LicenseNameTextBox.Name = "LicenseNameTextBox"
         Me.LicenseNameTextBox.Size = New System.Drawing.Size(256, 20)
-        Me.LicenseNameTextBox.TabIndex = 24
+        Me.LicenseNameTextBox.TabIndex = 26
         '
         'LicenseCodeTextBox
         '
         Me.LicenseCodeTextBox.Location = New System.Drawing.Point(127, 151)
         Me.LicenseCodeTextBox.Name = "LicenseCodeTextBox"
         Me.LicenseCodeTextBox.Size = New System.Drawing.Size(256, 20)
-        Me.LicenseCodeTextBox.TabIndex = 25
+        Me.LicenseCodeTextBox.TabIndex = 24
         '
         'TextBox3
         '
@@ -165,7 +165,7 @@ Partial Class RegistrationForm
         Me.TextBox3.Multiline = True
         Me.TextBox3.Name = "TextBox3"
         Me.TextBox3.Size = New System.Drawing.Size(340, 43)
-        Me.TextBox3.TabIndex = 26
+        Me.TextBox3.TabIndex = 29
         Me.TextBox3.Text = "Please Enter your Activation Code and Deactivation Code.  You may purchase forth w" & _
     "ith and Activate"
         '
@@ -183,7 +183,7 @@ Partial Class RegistrationForm
         Me.OrderIDTextBox.Location = New System.Drawing.Point(127, 177)
         Me.OrderIDTextBox.Name = "OrderIDTextBox"
         Me.OrderIDTextBox.Size = New System.Drawing.Size(256, 20)
-        Me.OrderIDTextBox.TabIndex = 29
+        Me.OrderIDTextBox.TabIndex = 25
         '
         'Label4
         '

@@ -41,7 +41,7 @@ Public Class AppUpdater
 
     ''' <summary>
     ''' True when the server offers a newer version; with ShowDefaultUI the answer is shown too,
-    ''' unless quiet (the poller) and nothing newer is offered. An unreachable server is shown the same way.
+    ''' unless quiet (the poller) and nothing newer is offered. An unreachable server or an unreadable version is shown the same way.
     ''' </summary>
     Public Function CheckForUpdates(Optional ByVal quiet As Boolean = False) As Boolean
         Dim offered As Version
@@ -49,6 +49,9 @@ Public Class AppUpdater
             offered = New Version(Downloader.GetText(UpdateUrl.TrimEnd("/"c) & "/version.txt").Trim())
         Catch ex As WebException
             If ShowDefaultUI AndAlso Not quiet Then MessageBox.Show("The update server could not be reached: " & ex.Message, "Update")
+            Return False
+        Catch ex As Exception When TypeOf ex Is ArgumentException OrElse TypeOf ex Is FormatException OrElse TypeOf ex Is OverflowException
+            If ShowDefaultUI AndAlso Not quiet Then MessageBox.Show("The update server's version could not be read: " & ex.Message, "Update")
             Return False
         End Try
         Dim newer = offered > CurrentVersion()

@@ -53,12 +53,14 @@ Partial Public Class ServerScanner
     Private ReadOnly _found As New Dictionary(Of String, String)
     Private ReadOnly _badPatterns As New HashSet(Of String)
     Private ReadOnly _queueSignal As New AutoResetEvent(False)
+    Private ReadOnly _injected As New Dictionary(Of String, String)
     Private _queuePaused, _paused, _abort As Boolean
     Private _scanStart, _scanEnd As Date
     Private _scanMode As ScanMode = BELRITECPCMed.ScanMode.NORMAL_MODE
     ' The thread that made the engine (the window's) and its SynchronizationContext.
     Private ReadOnly _context As SynchronizationContext = SynchronizationContext.Current
     Private ReadOnly _contextThread As Thread = Thread.CurrentThread
+    Private ReadOnly _posted As New SemaphoreSlim(1)
 
     Public Sub New()
         LoadDefinitions()
@@ -158,9 +160,12 @@ Partial Public Class ServerScanner
         Try
             Return LCase(name) Like pattern OrElse LCase(path) Like pattern
         Catch ex As ArgumentException
+            Dim isNew As Boolean
             SyncLock _badPatterns
-                If _badPatterns.Add(pattern) Then Report(New ArgumentException(pattern & ": " & ex.Message, ex))
+                isNew = _badPatterns.Add(pattern)
             End SyncLock
+            ' Reported outside the lock: the report may wait for the window's thread.
+            If isNew Then Report(New ArgumentException(pattern & ": " & ex.Message, ex))
             Return False
         End Try
     End Function
@@ -187,7 +192,7 @@ Partial Public Class ServerScanner
 
     ''' <summary>Scans the files dropped on the window.</summary>
     Public Sub ScanDataObject(data As IDataObject)
-        If data.GetDataPresent(DataFormats.FileDrop) Then
+        If TypeOf data.GetData(DataFormats.FileDrop) Is String() Then
             For Each p As String In CType(data.GetData(DataFormats.FileDrop), String())
                 ScanFile(p)
             Next
@@ -236,7 +241,7 @@ Partial Public Class ServerScanner
             Do While Not _abort AndAlso (_paused OrElse (PrioritiseOnAccess AndAlso Not _queuePaused AndAlso Not FileScanQue.IsEmpty))
                 Thread.Sleep(100)
                 ' A scan run on the window's thread (a dropped folder) keeps the window answering, so it can be resumed.
-                If Application.MessageLoop Then Application.DoEvents()
+                If Thread.CurrentThread Is _contextThread Then Application.DoEvents()
             Loop
             If _abort Then Exit For
             Raise(Sub() RaiseEvent OnItemProgress(f))
@@ -321,6 +326,12 @@ Partial Public Class ServerScanner
     ''' <summary>Queues a file for the queue thread; with DirectInjection it is scanned at once.</summary>
     Friend Sub QueueFile(path As String)
         If DirectInjection Then
+            ' The events of one write (Created, then Changed) scan the file once: it is scanned again when it is written again.
+            Dim written = File.GetLastWriteTimeUtc(path).Ticks & ":" & New FileInfo(path).Length
+            SyncLock _injected
+                If _injected.ContainsKey(path) AndAlso _injected(path) = written Then Return
+                _injected(path) = written
+            End SyncLock
             ScanOneFile(path)
             Return
         End If
@@ -431,7 +442,16 @@ Partial Public Class ServerScanner
         If _context Is Nothing OrElse Thread.CurrentThread Is _contextThread Then
             raiseIt()
         Else
-            _context.Post(Sub(state) raiseIt(), Nothing)
+            ' One posted event at a time: the next waits until the window has run this one, so a
+            ' handler that pumps messages (DoEvents) never runs the engine's next event inside itself.
+            _posted.Wait()
+            _context.Post(Sub(state)
+                              Try
+                                  raiseIt()
+                              Finally
+                                  _posted.Release()
+                              End Try
+                          End Sub, Nothing)
         End If
     End Sub
 

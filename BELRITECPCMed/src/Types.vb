@@ -21,8 +21,9 @@ End Enum
 
 Public Enum OnDemandScanModeType
     Quick
-    QuickScan
-    CustomScan
+    ' One mode under the two names the program uses for it.
+    QuickScan = Quick
+    CustomScan = 2
     CompleteScan
     [Protected]
     Maximum
