@@ -76,8 +76,8 @@ Public Class ScanningJobsTests
         Dim dir = EngineTests.TestFolder(), eicar = Path.Combine(dir, "eicar.com")
         Drop(Path.Combine(dir, "clean.txt"), eicar)
         Assert.Equal(1, Detected(eicar))
-        ' A drop without files (a text) is ignored, and the detections stay listed.
-        DropData(New DataObject(DataFormats.Text, "some text"))
+        ' A drop without files is ignored, and the detections stay listed (Mono hands a dropped text over as no data).
+        DropData(Nothing)
         Assert.Equal(1, Detected(eicar))
     End Sub
 

@@ -140,7 +140,7 @@ Partial Friend NotInheritable Class MainForm
     End Sub
 
     Private Sub OnFileDropped(ByVal sender As System.Object, ByVal e As System.Windows.Forms.DragEventArgs)
-        If TypeOf e.Data.GetData(DataFormats.FileDrop) IsNot String() Then Return
+        If TypeOf e.Data?.GetData(DataFormats.FileDrop) IsNot String() Then Return
         PrepareScan()
         shc.ScanDataObject(e.Data)
     End Sub
