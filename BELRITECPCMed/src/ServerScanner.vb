@@ -192,7 +192,7 @@ Partial Public Class ServerScanner
 
     ''' <summary>Scans the files dropped on the window.</summary>
     Public Sub ScanDataObject(data As IDataObject)
-        If TypeOf data.GetData(DataFormats.FileDrop) Is String() Then
+        If data.GetDataPresent(DataFormats.FileDrop) Then
             For Each p As String In CType(data.GetData(DataFormats.FileDrop), String())
                 ScanFile(p)
             Next
