@@ -107,6 +107,8 @@ Partial Class MainForm
         lblFilesScanned = Label9 : lblStatsFilesScanned = Label20
         ' The window has no place for a scan's own count or the memory scans' counts: they go to a label that is not shown.
         lblScanFileCount = New Label : lblLastScanFilesScanned = lblScanFileCount : lblScanMemCount = lblScanFileCount
+        ' Nor for the default on-demand mode, which File > Scan mode ticks: its boxes are not shown.
+        chkQuickScanDefault = New CheckBox : chkCustomScanDefault = chkQuickScanDefault : chkCompleteScanDefault = chkQuickScanDefault
         lblScanDuration = Label32 : lblScanEndTime = Label32 : lblLastScanTime = Label32 : lblLastScanDuration = Label32 : lblItemCount = Label13
         lblScanStatusAlert = infoMessage : pnlDetections = ListView6 : txtHexViewer = HexViewTextBox : btnPauseScan = Button1 : btnStartScan = ThreatAboutButton
         Menu_ON_DEMAND_OPTION_STD = StopToolStripMenuItem1 : Menu_ON_DEMAND_OPTION_PRO = ResumeToolStripMenuItem1 : Memu_ON_DEMAND_OPTION_MAX = CleanToolStripMenuItem1
