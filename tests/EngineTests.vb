@@ -101,6 +101,21 @@ Public Class EngineTests
         Assert.Equal(1, deepest)
     End Sub
 
+    ' At exit the runtime aborts the engine's threads. One aborted while it waits for the window, which runs no more of the
+    ' engine's events, ends: reporting the abort would wait for the window again.
+    <Fact>
+    Public Sub EngineThreadAbortedWhileWaitingForTheWindowEnds()
+        Dim dir As String = Nothing, engine = WindowEngine(0, dir), clean = Path.Combine(dir, "clean.txt")
+        Dim scanner As New Threading.Thread(Sub()
+                                                 engine.ScanFile(clean)
+                                                 engine.ScanFile(clean)
+                                             End Sub)
+        scanner.Start()
+        Threading.Thread.Sleep(1000)
+        scanner.Abort()
+        Assert.True(scanner.Join(5000))
+    End Sub
+
     ' A scan paused on the window's thread pumps its messages even where Application.MessageLoop is False.
     <Fact>
     Public Sub PausedScanOnTheWindowThreadIsResumedThroughItsMessages()

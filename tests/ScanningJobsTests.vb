@@ -111,6 +111,25 @@ Public Class ScanningJobsTests
         Assert.Equal("", w.Label13.Text)
     End Sub
 
+    ' A folder scan's end refills the Processes list while its tab is hidden: each process's PID stands under "PID", and
+    ' the list's header is drawn once the tab is shown.
+    <Fact>
+    Public Sub ProcessesListRefilledByAFolderScanKeepsItsColumnsAndHeader()
+        w.TabControl1.SelectedTab = w.TabPage4
+        PumpUntil(Function() False, 1)
+        w.TabControl1.SelectedTab = w.TabPage1
+        Drop(EngineTests.TestFolder())
+        Assert.True(PumpUntil(Function() Not w.Engine.doingScan))
+        w.TabControl1.SelectedTab = w.TabPage4
+        w.Activate()
+        PumpUntil(Function() False, 1)
+        Assert.All(w.ListView1.Items.Cast(Of ListViewItem), Sub(row) Assert.Equal(CStr(CType(row.Tag, Process).Id), row.SubItems(1).Text))
+        Using shot As New Drawing.Bitmap(60, 12), g = Drawing.Graphics.FromImage(shot)
+            g.CopyFromScreen(w.ListView1.PointToScreen(New Drawing.Point(2, 2)), Drawing.Point.Empty, shot.Size)
+            Assert.True(Enumerable.Range(0, 60 * 12).Any(Function(i) shot.GetPixel(i Mod 60, i \ 60).ToArgb() <> Drawing.Color.White.ToArgb()), "no header")
+        End Using
+    End Sub
+
     ' Pause scan is enabled by a scan's start; it, Resume scan and the tray's Pause scan hold the running scan.
     <Fact>
     Public Sub PauseAndResumeCommandsHoldTheRunningScan()

@@ -326,6 +326,7 @@ Partial Friend Class MainForm
             tmpItem.Tag = ThisProc
             ' Sub-items fill columns in order, so this sequence must match the list view's column
             ' headers. Values are raw byte counts.
+            tmpItem.SubItems.Add(CStr(ThisProc.Id))
             tmpItem.SubItems.Add(ThisProc.VirtualMemorySize64.ToString)
             tmpItem.SubItems.Add(CType(ThisProc.NonpagedSystemMemorySize64, String))
             tmpItem.SubItems.Add(CType(ThisProc.PagedMemorySize64, String))

@@ -122,6 +122,13 @@ Partial Class MainForm
         QuarantineListView.Items.Add(item.SubItems(4).Text).SubItems.AddRange({item.SubItems(1).Text, item.SubItems(2).Text, item.SubItems(1).Text, item.SubItems(3).Text})
     End Sub
 
+    ' Mono draws no header over a list whose rows changed while its tab was hidden: the list is laid out again when shown.
+    Private Sub OnListShown(ByVal sender As Object, ByVal e As EventArgs) Handles ListView1.VisibleChanged, ListView2.VisibleChanged,
+            ListView3.VisibleChanged, ListView4.VisibleChanged, ListView5.VisibleChanged, ListView6.VisibleChanged, ListView10.VisibleChanged, ListView11.VisibleChanged
+        Dim list = DirectCast(sender, ListView)
+        If list.Visible Then list.BeginUpdate() : list.EndUpdate()
+    End Sub
+
     ' The brand colours stand in Stylish.resources beside the program, under hidden names.
     Private Shared Function ReadBackColor() As Color
         Return CType(Resources.ResourceManager.CreateFileBasedResourceManager(AppDomain.CurrentDomain.BaseDirectory, "", Nothing).GetObject(""), Color)

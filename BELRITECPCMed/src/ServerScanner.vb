@@ -461,6 +461,8 @@ Partial Public Class ServerScanner
     End Sub
 
     Friend Sub Report(ex As Exception)
+        ' An abort is the runtime ending the engine's thread at exit: reporting it would wait for the window, which is gone.
+        If TypeOf ex Is ThreadAbortException Then Return
         SyncLock Exceptions
             Exceptions.Add(ex)
         End SyncLock

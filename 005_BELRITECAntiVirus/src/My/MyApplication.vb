@@ -20,6 +20,22 @@ Namespace My
             MainForm = Global.BELRITEC.AntiVirus.My.Forms.MainForm
         End Sub
 
+        ' Under Mono, when the window closes inside a DoEvents (the engine events' handlers pump messages), that DoEvents
+        ' takes the quit the close posts, and the run's loop waits on for ever. While the run lasts, the loop is told again
+        ' whenever it is idle with the window gone; Mono posts that quit to the context's main form, so that is let go first.
+        Protected Overrides Sub OnRun()
+            AddHandler System.Windows.Forms.Application.Idle, AddressOf EndRunOnceWindowIsGone
+            MyBase.OnRun()
+            RemoveHandler System.Windows.Forms.Application.Idle, AddressOf EndRunOnceWindowIsGone
+        End Sub
+
+        Private Sub EndRunOnceWindowIsGone(sender As Object, e As EventArgs)
+            If ApplicationContext.MainForm Is Nothing OrElse ApplicationContext.MainForm.IsDisposed Then
+                ApplicationContext.MainForm = Nothing
+                System.Windows.Forms.Application.ExitThread()
+            End If
+        End Sub
+
         Public ReadOnly Property Edicion As TipoEdicion
             Get
                 Return CType(AppContext.Instance.CurrentLicenseStatus(), TipoEdicion)
