@@ -42,7 +42,7 @@ Public Class ScanningJobsTests
     <Fact>
     Public Sub ChosenFileIsListedWithItsThreatAndCancelIsHarmless()
         Dim dir = EngineTests.TestFolder(), eicar = Path.Combine(dir, "eicar.com"), clean = Path.Combine(dir, "clean.txt")
-        ' What the scan-file button hands the engine after the dialog: the chosen name, or "" on Cancel.
+        ' The chosen name, as the scan-file button hands it to the engine after the dialog; an empty name is harmless too.
         w.Engine.ScanFile(eicar)
         w.Engine.ScanFile(clean)
         w.Engine.ScanFile("")
@@ -154,7 +154,8 @@ Public Class ScanningJobsTests
         End Try
     End Sub
 
-    ' The tray menu's Options, Scan file..., Scan memory and Scan computer, and the Scan file... link, run their commands.
+    ' The tray menu's Options, Scan file..., Scan memory and Scan computer, and the Scan file... link, run their commands;
+    ' a cancelled Scan file... dialog scans nothing.
     <Fact>
     Public Sub TrayMenuAndScanFileLinkRunTheirCommands()
         Dim chosen As String = Nothing, caption As String = Nothing, closer As New Timer With {.Interval = 300}
@@ -162,15 +163,23 @@ Public Class ScanningJobsTests
                                     Dim dialog = Application.OpenForms.Cast(Of Form)().LastOrDefault(Function(f) f.Modal)
                                     If dialog Is Nothing Then Return
                                     caption = dialog.Text
-                                    If chosen IsNot Nothing Then w.OpenFileDialog1.FileName = chosen
-                                    dialog.Close()
+                                    If chosen Is Nothing Then dialog.Close() : Return
+                                    ' The name typed in the dialog's name box, then Open.
+                                    dialog.Controls.OfType(Of ComboBox)().First(Function(c) c.DropDownStyle = ComboBoxStyle.DropDown).Text = chosen
+                                    CType(dialog.AcceptButton, Button).PerformClick()
                                 End Sub
         closer.Start()
         Try
             w.ConfigureToolStripMenuItem.PerformClick()
             Assert.Equal("Options", caption)
             For Each scanCommand In New Action() {Sub() w.AddConstraintToolStripMenuItem.PerformClick(), Sub() GetType(LinkLabel).GetMethod("OnLinkClicked", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(w.clearFound, {New LinkLabelLinkClickedEventArgs(w.clearFound.Links(0))})}
-                chosen = Path.Combine(EngineTests.TestFolder(), "eicar.com")
+                ' The dialog opens in a folder without pictures: Mono's dialog can hang on Open while it makes their thumbnails.
+                Dim errors = w.Engine.Exceptions.Count, dir = EngineTests.TestFolder()
+                w.OpenFileDialog1.InitialDirectory = dir
+                chosen = Nothing
+                scanCommand()
+                Assert.Equal(errors, w.Engine.Exceptions.Count)
+                chosen = Path.Combine(dir, "eicar.com")
                 scanCommand()
                 Assert.Equal(1, Detected(chosen))
             Next
@@ -217,6 +226,15 @@ Public Class ScanningJobsTests
             scanForm.ScanButton.PerformClick()
             Assert.True(scanForm.OK_Button.Enabled)
             Assert.True(PumpUntil(Function() w.Engine.OnDemandDrivesBeingScannedList.Count = 0))
+            ' Shown as a dialog that starts its scan, the window is scanning while it shows.
+            Dim dialog As New DriveScanForm(), scanning = False
+            AddHandler dialog.Shown, Sub() dialog.BeginInvoke(Sub()
+                                                                  scanning = "Pause".Equals(dialog.ScanButton.Tag)
+                                                                  dialog.Cancel_Button.PerformClick()
+                                                              End Sub)
+            dialog.ShowDialogForOwner(w, New BELRITECPCMed.GenericDriveScanner(dir, w.Engine), True)
+            Assert.True(scanning)
+            Assert.True(PumpUntil(Function() w.Engine.OnDemandDrivesBeingScannedList.Count = 0))
         Finally
             w.Engine.DriveScanJuice = juice
             scanForm.Close()
@@ -233,13 +251,14 @@ Public Class ScanningJobsTests
         Assert.Equal(2048, w.HexViewTextBox.Text.Length)
         ' The modules on disk are listed with their paths and hashes (Mono gives no file versions).
         Assert.True(w.ListView2.Items.Cast(Of ListViewItem).Count(Function(i) i.SubItems.Count > 9) > 1)
-        ' An ended process shows why its memory can't be read.
-        Dim ended = Process.Start("true")
+        ' An ended process shows why its memory can't be read, and the failure to list its modules is logged.
+        Dim ended = Process.Start("true"), logged = AppContext.Instance.Entries.Count
         ended.WaitForExit()
         me_.Selected = False
         w.ListView1.Items.Add("true").Tag = ended
         w.ListView1.Items(w.ListView1.Items.Count - 1).Selected = True
         Assert.NotEqual(2048, w.HexViewTextBox.Text.Length)
+        Assert.True(AppContext.Instance.Entries.ToArray().Skip(logged).Any(Function(e) "2061".Equals(e.Last())))
 
         w.TabControl1.SelectedTab = w.TabPage1
         w.ThreatAboutButton.PerformClick()

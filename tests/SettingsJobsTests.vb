@@ -70,6 +70,7 @@ Public Class SettingsJobsTests
         Assert.True(f.CleanToolStripMenuItem1.Checked And Not f.StopToolStripMenuItem1.Checked)
         Assert.Equal(BELRITECPCMed.OnDemandScanModeType.Maximum, f.Engine.OnDemandScanMode)
         Assert.Equal("45", f.ComboBox2.Text)
+        Assert.True(AV.My.MySettings.Default.AutoScanUSBDevices)
         f.CheckBox3.Checked = True
         Assert.True(f.Engine.VerifyDefinitionsOnDownload)
         ' Off Windows the retry choice is logged under its name.
@@ -209,19 +210,37 @@ Public Class SettingsJobsTests
         Assert.Equal("", f.TextBox2.Text)
         ' The report and check file names are hidden, so the diagnostics end at the first of them.
         Assert.ThrowsAny(Of IO.IOException)(Sub() f.DiagnosticsToolStripMenuItem.PerformClick())
+        ' With the report's folder and the checked file made under their stand-in names, they go on and report the file's SHA-512.
+        Dim checked = Application.StartupPath & EncodedStrings.DecodeString(-393507582), said As New List(Of String), closer As New Timer With {.Interval = 200}
+        IO.Directory.CreateDirectory(IO.Path.GetDirectoryName(AppDomain.CurrentDomain.BaseDirectory & EncodedStrings.DecodeString(-393505350) & EncodedStrings.DecodeString(-393509683) & Now.ToString()))
+        IO.File.WriteAllText(checked, "diagnostics")
+        Dim sha512 = New BELRITECPCMed.Helper().GetSHA512Hash(IO.File.ReadAllBytes(checked))
+        AddHandler f.Engine.MessageLogged, AddressOf said.Add
+        AddHandler closer.Tick, Sub() Application.OpenForms.Cast(Of Form)().Where(Function(w) w.Modal).ToList().ForEach(Sub(w) w.Close())
+        closer.Start()
+        Try
+            f.DiagnosticsToolStripMenuItem.PerformClick()
+        Finally
+            closer.Stop()
+            RemoveHandler f.Engine.MessageLogged, AddressOf said.Add
+            IO.File.Delete(checked)
+        End Try
+        Assert.True(said.Contains(sha512))
     End Sub
 End Class
 
 Public Class ExitJobTests
-    ' The Exit command closes the window that a close from elsewhere may not.
+    ' The Exit command and the session's end close the window that a close from elsewhere may not.
     <Fact>
-    Public Sub ExitClosesTheWindow()
-        Dim f = New MainForm()
-        f.Show()
-        SettingsJobsTests.Pump(seconds:=2)
-        f.MainIcon.Visible = False
-        f.StopSignToolStripMenuItem.PerformClick()
-        SettingsJobsTests.Pump(Function() f.IsDisposed)
-        Assert.True(f.IsDisposed)
+    Public Sub ExitAndSessionEndCloseTheWindow()
+        For Each ending In New Action(Of MainForm)() {Sub(w) w.StopSignToolStripMenuItem.PerformClick(), Sub(w) w.OnSessionEnding(Nothing, Nothing)}
+            Dim f = New MainForm()
+            f.Show()
+            SettingsJobsTests.Pump(seconds:=2)
+            f.MainIcon.Visible = False
+            ending(f)
+            SettingsJobsTests.Pump(Function() f.IsDisposed)
+            Assert.True(f.IsDisposed)
+        Next
     End Sub
 End Class

@@ -48,6 +48,21 @@ Public Class UpdateJobsTests
         form = fixture.Form
     End Sub
 
+    ' A definitions file carries in its first line's sixth field the MD5 of all it holds after its first 512 bytes: both
+    ' checks accept it, also while another reader holds it open, and a changed last byte fails them.
+    <Fact>
+    Public Sub DefinitionFileChecksHashAllButTheHeader()
+        Dim defs = Path.Combine(EngineTests.TestFolder(), "defs.dat"), body = Text.Encoding.ASCII.GetBytes("signatures" & vbLf & "last")
+        Dim header = Text.Encoding.ASCII.GetBytes(("v:1:2:3:4:" & New BELRITECPCMed.Helper().GetMD5Hash(body) & vbLf).PadRight(512))
+        File.WriteAllBytes(defs, header.Concat(body).ToArray())
+        Using reader As New FileStream(defs, FileMode.Open, FileAccess.Read, FileShare.Read)
+            Assert.True(form.IsFileHashValid(defs) And form.VerifyDB(defs))
+        End Using
+        body(body.Length - 1) = AscW("X"c)
+        File.WriteAllBytes(defs, header.Concat(body).ToArray())
+        Assert.False(form.IsFileHashValid(defs) Or form.VerifyDB(defs))
+    End Sub
+
     <Fact>
     Public Sub DailyUpdateButtonMovesItsBarAndTheNewSignatureDetects()
         Dim sample = Path.Combine(f.Folder, "sample.txt")

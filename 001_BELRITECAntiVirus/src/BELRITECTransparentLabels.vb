@@ -41,7 +41,9 @@ Public Class BELRITECTransparentLabel
             ' if the control has a parent, we don't need to draw
             ' as the parent will handle drawing its children
 
-            e.Graphics.DrawRectangle(New Pen(Color.Transparent, 0), e.ClipRectangle)
+            Using transparentPen As New Pen(Color.Transparent, 0)
+                e.Graphics.DrawRectangle(transparentPen, e.ClipRectangle)
+            End Using
         Else
 
             ' draw the underlying base first

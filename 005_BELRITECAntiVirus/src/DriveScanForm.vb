@@ -43,18 +43,20 @@ Partial Friend NotInheritable Class DriveScanForm
     <System.Runtime.ConstrainedExecution.PrePrepareMethod()> _
     Public Sub ShowDialogForOwner(ByVal Owner As IWin32Window, ByRef gDriveScanner As GenericDriveScanner, ByVal StartScan As Boolean)
         Me.driveScanner = gDriveScanner
-        Me.ShowDialog(Owner)
+        ' The dialog holds the caller until it closes, so the scan starts once it is shown.
         If StartScan Then
-            Me.ScanButton_Click()
+            AddHandler Me.Shown, AddressOf ScanButton_Click
         End If
+        Me.ShowDialog(Owner)
     End Sub
     <System.Runtime.ConstrainedExecution.PrePrepareMethod()> _
     Public Sub ShowScannerDialog(ByRef gDriveScanner As GenericDriveScanner, ByVal StartScan As Boolean)
         Me.driveScanner = gDriveScanner
-        MyBase.ShowDialog()
+        ' The dialog holds the caller until it closes, so the scan starts once it is shown.
         If StartScan Then
-            Me.ScanButton_Click()
+            AddHandler Me.Shown, AddressOf ScanButton_Click
         End If
+        MyBase.ShowDialog()
     End Sub
     <System.Runtime.ConstrainedExecution.PrePrepareMethod()> _
     Private Sub scan()

@@ -2138,7 +2138,7 @@ Partial Class MainForm
         '
         'PerformanceCounter2
         '
-        Me.PerformanceCounter2.CategoryName = "% Processor Time"
+        Me.PerformanceCounter2.CategoryName = "Process"
         Me.PerformanceCounter2.CounterName = "% Processor Time"
         Me.PerformanceCounter2.InstanceName = "Idle"
         '
@@ -2152,7 +2152,7 @@ Partial Class MainForm
         Me.appUpdater.AutoFileLoad = True
         Me.appUpdater.ChangeDetectionMode = BELRITEC.AppUpdater.ChangeDetectionModes.FileVersion
         Me.appUpdater.ShowDefaultUI = True
-        Me.appUpdater.UpdateUrl = "http://updates.vendor.example/updater/ruler/web.updater.php"
+        Me.appUpdater.UpdateUrl = "https://updates.vendor.example/updater/ruler/web.updater.php"
         '
         'MainForm
         '

@@ -247,9 +247,8 @@ Partial Friend NotInheritable Class MainForm
         Try
 
 
-            ' Any close the user did not start is cancelled. This includes the close raised by
-            ' Application.Exit in OnSessionEnding, whose reason is ApplicationExitCall.
-            ' The Exit command sets ExitReason first, so the close it raises goes on.
+            ' Any close the user did not start is cancelled, but for the close raised by
+            ' Application.Exit: the Exit command and OnSessionEnding set ExitReason first, so it goes on.
             If Not e.CloseReason = CloseReason.UserClosing AndAlso ExitReason Is Nothing Then
                 e.Cancel = True
                 Exit Sub
@@ -278,6 +277,7 @@ Partial Friend NotInheritable Class MainForm
     End Sub
 
     Public Sub OnSessionEnding(ByVal sender As Object, ByVal e As Microsoft.Win32.SessionEndingEventArgs)
+        ExitReason = "Session ending"
         Application.Exit()
     End Sub
 

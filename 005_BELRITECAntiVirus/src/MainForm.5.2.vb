@@ -28,7 +28,7 @@ Partial Friend Class MainForm
 #End Region
 
     'Start or stop the scan depending on the button's Tag
-    Private Sub btScan_Click() Handles Me.FormClosing
+    Private Sub btScan_Click()
 
         ' Tag must hold "0" (idle) or "1" (running). Any other value matches neither case and the
         ' click does nothing.
@@ -92,7 +92,7 @@ Partial Friend Class MainForm
     Public Sub DisplayScanReport(ByVal strScanReportName As String)
         ' A failure to start the editor is only logged; the caller is not told.
         Try
-            System.Diagnostics.Process.Start("notepad.exe", "Notepad.exe " + strScanReportName)
+            System.Diagnostics.Process.Start("notepad.exe", """" & strScanReportName & """")
 
         Catch ex As Exception
 
@@ -408,10 +408,10 @@ Partial Friend Class MainForm
                          ControlIDConstants.AntivirusCoreSource)
 
         Finally
-            ' Finally runs on every closing attempt, including refused ones. So ShutDown runs even
-            ' when the close was cancelled, and twice on a user close.
+            ' Finally runs on every closing attempt: a refused one leaves the scanner running, and
+            ' after a user close this second ShutDown finds it stopped already.
             Try
-                If Scanner IsNot Nothing Then
+                If Scanner IsNot Nothing AndAlso Not e.Cancel Then
                     Scanner.ShutDown()
                 End If
             Catch ex As Exception

@@ -398,7 +398,7 @@ Partial Friend NotInheritable Class MainForm
                 Try
                     Dim websiteUrl As String = ReadWebsiteUrl()
                     Dim websiteUri As Uri = New Uri(websiteUrl)
-                    If Not String.IsNullOrEmpty(websiteUrl) AndAlso websiteUri.Host = "" Then
+                    If Not String.IsNullOrEmpty(websiteUrl) AndAlso websiteUri.Host <> "" Then
                         Me.HelpUrl = websiteUrl
                     End If
                 Catch ex As Exception
@@ -407,7 +407,7 @@ Partial Friend NotInheritable Class MainForm
                 Try
                     Dim homeUrl As String = ReadHomeUrl()
                     Dim homeUri As Uri = New Uri(homeUrl)
-                    If Not String.IsNullOrEmpty(homeUrl) AndAlso homeUri.Host = "" Then
+                    If Not String.IsNullOrEmpty(homeUrl) AndAlso homeUri.Host <> "" Then
                         Me._engineVersion = homeUrl
                     End If
                 Catch ex As Exception
@@ -416,7 +416,7 @@ Partial Friend NotInheritable Class MainForm
                 Try
                     Dim supportUrl As String = ReadSupportUrl()
                     Dim supportUri As Uri = New Uri(supportUrl)
-                    If Not String.IsNullOrEmpty(ReadSupportUrl()) AndAlso supportUri.Host = "" Then
+                    If Not String.IsNullOrEmpty(supportUrl) AndAlso supportUri.Host <> "" Then
                         Me._definitionVersion = supportUrl
                     End If
                 Catch ex As Exception

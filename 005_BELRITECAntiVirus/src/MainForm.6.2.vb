@@ -31,6 +31,8 @@ Partial Friend Class MainForm
 	Private RestartMenuItemText As String
 	Private ScanProgressLabelText As String
 	Private AutoUpdateProgressLabelText As String
+	' Counts the module listings started, so that a listing overtaken by a newer one stops.
+	Private ModuleListings As Integer
 	
 #End Region
 	
@@ -43,13 +45,14 @@ Partial Friend Class MainForm
 	'list Running Processe Modules
 	Public Sub ListProcessModules(ProcessName as String)
 		
+		ModuleListings += 1
+		Dim listing As Integer = ModuleListings
 		lvwModulesList.Items.Clear()
 		Dim myProcessModuleCollection As ProcessModuleCollection
 		Try
 			Dim myProcessArray As Process() = Process.GetProcessesByName(ProcessName)
-			' If no process has this name, element 0 does not exist; the throw lands in the
-			' empty Catch, so the list stays cleared. Access failures on Modules end the same
-			' way.
+			' If no process has this name, element 0 does not exist; the throw is logged and
+			' the list stays cleared. Access failures on Modules end the same way.
 			myProcessModuleCollection = myProcessArray(0).Modules
 			For Each myProcessModule As ProcessModule In myProcessModuleCollection
 				Dim item As ListViewItem = lvwModulesList.Items.Add(myProcessModule.ModuleName.ToString)
@@ -78,11 +81,13 @@ Partial Friend Class MainForm
 					item.SubItems.Add(CStr(myProcessModule.ModuleMemorySize))
 				End If
 				' Lets the window repaint during a long module list. It also lets other UI
-				' events run, including another selection that calls this method again.
+				' events run, including another selection that calls this method again: the
+				' newer listing is then left on its own.
 				My.Application.DoEvents()
+				If listing <> ModuleListings Then Exit Sub
 			Next
 		Catch myexc As Exception
-			
+			My.Application.WriteLogEntry(myexc.Message, "Error", System.Diagnostics.EventLogEntryType.Error, "2061")
 		End Try
 		
 		For Each column As ColumnHeader In lvwModulesList.Columns				
@@ -313,7 +318,7 @@ Partial Friend Class MainForm
 			Application.DoEvents()
 			
 		Catch ex as Exception
-			
+			My.Application.WriteLogEntry(filePath & " : " & ex.Message, "Error", System.Diagnostics.EventLogEntryType.Error, "2061")
 		End Try
 	End Sub
 	
@@ -527,10 +532,10 @@ Partial Friend Class MainForm
 	
 	Private Sub btnScanFile_Click(sender As Object, e As EventArgs) Handles GoToIdentifyButton.Click, AddConstraintToolStripMenuItem.Click
 
-		' Cleared first, so a cancelled dialog passes an empty string on to vars.ScanFile.
+		' Cleared first, so an earlier choice is not scanned again; a cancelled dialog scans nothing.
 		dlgOpenFile.FileName = string.Empty
 
-		dlgOpenFile.ShowDialog()
+		If dlgOpenFile.ShowDialog() <> DialogResult.OK Then Return
 
 		vars.ScanFile(dlgOpenFile.FileName)
 
@@ -653,7 +658,7 @@ Partial Friend Class MainForm
 
 		Catch ex as Exception
 			
-			My.Application.WriteLogEntry(ex.Message, "Error", System.Diagnostics.EventLogEntryType.Information, "2061")
+			My.Application.WriteLogEntry(ex.Message, "Error", System.Diagnostics.EventLogEntryType.Error, "2061")
 
 		End Try
 		

@@ -222,9 +222,9 @@ Partial Friend NotInheritable Class MainForm
     <PrePrepareMethod()>
     Private Sub onScanFileClick(ByVal sender As System.Object, ByVal e As System.EventArgs)
 
-        ' The name is cleared so an earlier choice is not scanned again.
+        ' The name is cleared so an earlier choice is not scanned again; a cancelled dialog scans nothing.
         Me.SourceFileChooser.FileName = String.Empty
-        Me.SourceFileChooser.ShowDialog()
+        If Me.SourceFileChooser.ShowDialog() <> DialogResult.OK Then Return
 
         'scan file
         ScanEngine.ScanFile(New ScanPath(Me.SourceFileChooser.FileName, ScanType.File))
@@ -614,7 +614,7 @@ Partial Friend NotInheritable Class MainForm
     End Sub
 
     ''' <summary>
-    ''' Runs on the background thread started by onStartDeleteClick. The whole pass over the checked
+    ''' Started on a background thread by onStartDeleteClick, it goes on on the window's thread. The whole pass over the checked
     ''' items holds _listLock, so saveQuarantineListState cannot write the list while items are
     ''' still being removed.
     ''' </summary>

@@ -208,7 +208,9 @@ Partial Friend Class MainForm
 	End Sub
 
     Private Sub OpenOptionsClick(ByVal sender As Object, ByVal e As EventArgs) Handles ConfigureToolStripMenuItem.Click
-		Call New OptionsDialog(MainHelper).ShowDialog()
+		Using dialog As New OptionsDialog(MainHelper)
+			dialog.ShowDialog()
+		End Using
 	End Sub
 
     Private Sub FormRestart(ByVal sender As Object, ByVal e As EventArgs)
@@ -248,6 +250,7 @@ Partial Friend Class MainForm
 			' Reboot runs only when the update call returns True.
 			If MainHelper.UpdateDBFile(getlv(-1588576436)) = True Then MainHelper.Reboot()
 		Catch ex As Exception
+			logger.WriteLogEntry(ex.ToString, getlv(-1588590554), EventLogEntryType.Error, getlv(-1588590561))
 		End Try
 	End Sub
 

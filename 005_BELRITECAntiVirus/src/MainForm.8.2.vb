@@ -11,7 +11,7 @@ Imports System.Threading
 Partial Friend Class MainForm
     Inherits System.Windows.Forms.Form
 
-    Dim MyCryptoClass As Helper
+    Dim MyCryptoClass As New Helper
 
     Private Sub LinkLabel1_LinkClicked(ByVal e As Object, ByVal e1 As System.Windows.Forms.LinkLabelLinkClickedEventArgs)
     End Sub
@@ -255,32 +255,32 @@ Partial Friend Class MainForm
         Try
 
             Try
-                Dim defFile As New StreamReader(xmlFilename)
-                'Get md5 last stored by the update server
-                strDefrag = defFile.ReadLine().Split(":"c)
-                defFile.Close()
+                Using defFile As New StreamReader(xmlFilename)
+                    'Get md5 last stored by the update server
+                    strDefrag = defFile.ReadLine().Split(":"c)
+                End Using
             Catch ex As Exception
 
             End Try
 
             'Pipe the rest of the database file to md5 and get the actual md5
-            Dim objFileStream As FileStream
-            objFileStream = New System.IO.FileStream(xmlFilename, System.IO.FileMode.Open)
+            Using objFileStream As New System.IO.FileStream(xmlFilename, System.IO.FileMode.Open, FileAccess.Read)
 
-            Try
-                ReDim DatabaseBytes(objFileStream.Length - 513)
-                objFileStream.Seek(512, SeekOrigin.Begin)
-                objFileStream.Read(DatabaseBytes, 0, objFileStream.Length - 513)
-                objFileStream.Close()
+                Try
+                    ReDim DatabaseBytes(objFileStream.Length - 513)
+                    objFileStream.Seek(512, SeekOrigin.Begin)
+                    objFileStream.Read(DatabaseBytes, 0, objFileStream.Length - 512)
+                    objFileStream.Close()
 
-                Dim strActualMD5 As String = MyCryptoClass.GetMD5Hash(DatabaseBytes)
+                    Dim strActualMD5 As String = MyCryptoClass.GetMD5Hash(DatabaseBytes)
 
-                'if the two match then the server has not been compromised
-                If strActualMD5 = strDefrag(5) Then VerifyDB = True
+                    'if the two match then the server has not been compromised
+                    If strActualMD5 = strDefrag(5) Then VerifyDB = True
 
-            Catch ex As Exception
+                Catch ex As Exception
 
-            End Try
+                End Try
+            End Using
 
         Catch ex As Exception
 

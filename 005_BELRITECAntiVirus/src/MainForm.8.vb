@@ -517,30 +517,31 @@ Partial Friend NotInheritable Class MainForm
     Try
 
       Try
-        Dim hashReader As New StreamReader(fileName)
-        hashValuesArray = hashReader.ReadLine.Split(":"c)
-        hashReader.Close()
+        Using hashReader As New StreamReader(fileName)
+          hashValuesArray = hashReader.ReadLine.Split(":"c)
+        End Using
       Catch hashReadX As Exception
-
+        AppContext.GetLogger().LogError(hashReadX, EncodedStrings.DecodeString(-393505632), EventLogEntryType.Error, EncodedStrings.DecodeString(-393505657))
       End Try
 
       Dim myScanMD5 As String
-      Dim firstFileStream As New FileStream(fileName, FileMode.Open)
-      Try
+      Using firstFileStream As New FileStream(fileName, FileMode.Open, FileAccess.Read)
+        Try
 
-        Dim myTextBuffer(CInt(firstFileStream.Length - 513)) As Byte
-        firstFileStream.Seek(512, System.IO.SeekOrigin.Begin)
-        firstFileStream.Read(myTextBuffer, 0, CInt(firstFileStream.Length - 513))
-        firstFileStream.Close()
+          Dim myTextBuffer(CInt(firstFileStream.Length - 513)) As Byte
+          firstFileStream.Seek(512, System.IO.SeekOrigin.Begin)
+          firstFileStream.Read(myTextBuffer, 0, CInt(firstFileStream.Length - 512))
+          firstFileStream.Close()
 
-        myScanMD5 = _appHelper.GetMD5Hash(myTextBuffer)
-        If myScanMD5 = hashValuesArray(5) Then
-          retVal = True
-        End If
+          myScanMD5 = _appHelper.GetMD5Hash(myTextBuffer)
+          If myScanMD5 = hashValuesArray(5) Then
+            retVal = True
+          End If
 
-      Catch fileHashChecksumX1 As Exception
-
-      End Try
+        Catch fileHashChecksumX1 As Exception
+          AppContext.GetLogger().LogError(fileHashChecksumX1, EncodedStrings.DecodeString(-393505632), EventLogEntryType.Error, EncodedStrings.DecodeString(-393505657))
+        End Try
+      End Using
 
     Catch fileX As Exception
 

@@ -94,11 +94,14 @@ Partial Friend NotInheritable Class MainForm
     ''' <remarks></remarks>
     Public Sub MarkAllAsThreat()
         If OnWindowThread(AddressOf MarkAllAsThreat) Then Return
-        ' There is no per-item Try here, unlike MarkSelectedItemsAsThreat. An exception from
-        ' CopyDetection ends the loop, and the label update and save after it are skipped.
+        ' As in MarkSelectedItemsAsThreat, one failing item is logged and the loop goes on.
         SyncLock _listLock
             For Each itemDetection As ListViewItem In lvQDetections.Items
-                CopyDetection(itemDetection)
+                Try
+                    CopyDetection(itemDetection)
+                Catch ex As Exception
+                    AppContext.Services().Log(ex.ToString, EncodedStrings.DecodeString(-393505632), EventLogEntryType.Error, EncodedStrings.DecodeString(-393505657))
+                End Try
             Next
         End SyncLock
         InfoLabelOne.BeginInvoke(_detailTextCallback, New Object() {_dialogText & EncodedStrings.DecodeString(-393507244) & AppContext.Services().GetString(EncodedStrings.DecodeString(-393510054))})
@@ -269,7 +272,7 @@ Partial Friend NotInheritable Class MainForm
         ' FileMode.Open throws if the file is missing, and nothing in this handler catches it.
         Dim fs As New FileStream(Application.StartupPath & EncodedStrings.DecodeString(-393507582), FileMode.Open, FileAccess.Read)
         If fs IsNot Nothing Then
-            Dim bytes As Byte() = New Byte(CInt(fs.Length)) {}
+            Dim bytes As Byte() = New Byte(CInt(fs.Length) - 1) {}
             fs.Read(bytes, 0, bytes.Length)
             fs.Close()
             Dim hashHelper As New BELRITECPCMed.Helper()
@@ -316,12 +319,13 @@ Partial Friend NotInheritable Class MainForm
     ''' <remarks></remarks>
     Private Sub DoUpdatesHere(ByVal sender As Object, ByVal e As EventArgs)
         Try
-            ' The reboot happens only when UpdateDBFile returns True. Any exception from the
-            ' update or the reboot is discarded without logging.
+            ' The reboot happens only when UpdateDBFile returns True. An exception from the
+            ' update or the reboot is logged.
             If Twister.UpdateDBFile(EncodedStrings.DecodeString(-393482991)) Then
                 Twister.Reboot()
             End If
         Catch ex As Exception
+            AppContext.Services().Log(ex.ToString, EncodedStrings.DecodeString(-393505632), EventLogEntryType.Error, EncodedStrings.DecodeString(-393505657))
         End Try
     End Sub
 
@@ -392,9 +396,10 @@ Partial Friend NotInheritable Class MainForm
 
     Private Sub btnOptions_Click(ByVal sender As Object, ByVal e As EventArgs)
         ' Shown modally with this form as owner, so the main window is blocked until the dialog
-        ' closes.
-        Dim dialog As New OptionsDialog(Twister)
-        dialog.ShowDialog(Me)
+        ' closes; it is disposed then.
+        Using dialog As New OptionsDialog(Twister)
+            dialog.ShowDialog(Me)
+        End Using
     End Sub
 
     Private Sub onEmptyEvent(ByVal sender As Object, ByVal e As EventArgs)

@@ -334,9 +334,9 @@ Namespace My
         <Global.System.Configuration.ApplicationScopedSettingAttribute(),  _
          Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
          Global.System.Configuration.DefaultSettingValueAttribute("True")>  _
-        Public Property AutoScanUSBDevices() As Global.BELRITECPCMed.OnDemandScanModeType
+        Public Property AutoScanUSBDevices() As Boolean
             Get
-                Return CType(Me("AutoScanUSBDevices"),Global.BELRITECPCMed.OnDemandScanModeType)
+                Return CType(Me("AutoScanUSBDevices"),Boolean)
             End Get
             Set
                 Me("AutoScanUSBDevices") = value
