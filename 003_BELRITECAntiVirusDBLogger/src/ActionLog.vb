@@ -192,15 +192,13 @@ Public Class ActionLog
     Private Shared emptyChangingEventArgs As System.ComponentModel.PropertyChangingEventArgs = New System.ComponentModel.PropertyChangingEventArgs(String.Empty)
 
     Protected Overridable Sub SendPropertyChanging()
-        If ((Not (Me.PropertyChangingEvent) Is Nothing) _
-                    = True) Then
+        If Me.PropertyChangingEvent IsNot Nothing Then
             RaiseEvent PropertyChanging(Me, emptyChangingEventArgs)
         End If
     End Sub
 
     Protected Overridable Sub SendPropertyChanged(ByVal propertyName As String)
-        If ((Not (Me.PropertyChangedEvent) Is Nothing) _
-                    = True) Then
+        If Me.PropertyChangedEvent IsNot Nothing Then
             RaiseEvent PropertyChanged(Me, New System.ComponentModel.PropertyChangedEventArgs(propertyName))
         End If
     End Sub

@@ -120,7 +120,7 @@ Public Class File
             Return Me._ChromosomeA
         End Get
         Set(ByVal value As String)
-            If (Not (String.Equals(Me._ChromosomeA, value)) = True) Then
+            If (String.Equals(Me._ChromosomeA, value) = False) Then
                 Me.SendPropertyChanging()
                 Me._ChromosomeA = value
                 Me.SendPropertyChanged("ChromosomeA")
@@ -138,7 +138,7 @@ Public Class File
             Return Me._ChromosomeB
         End Get
         Set(ByVal value As String)
-            If (Not (String.Equals(Me._ChromosomeB, value)) = True) Then
+            If (String.Equals(Me._ChromosomeB, value) = False) Then
                 Me.SendPropertyChanging()
                 Me._ChromosomeB = value
                 Me.SendPropertyChanged("ChromosomeB")
@@ -171,7 +171,7 @@ Public Class File
             Return Me._FileName
         End Get
         Set(ByVal value As String)
-            If (Not (String.Equals(Me._FileName, value)) = True) Then
+            If (String.Equals(Me._FileName, value) = False) Then
                 Me.SendPropertyChanging()
                 Me._FileName = value
                 Me.SendPropertyChanged("FileName")
@@ -189,7 +189,7 @@ Public Class File
             Return Me._FilePath
         End Get
         Set(ByVal value As String)
-            If (Not (String.Equals(Me._FilePath, value)) = True) Then
+            If (String.Equals(Me._FilePath, value) = False) Then
                 Me.SendPropertyChanging()
                 Me._FilePath = value
                 Me.SendPropertyChanged("FilePath")
@@ -232,7 +232,7 @@ Public Class File
             Return Me._MalewareName
         End Get
         Set(ByVal value As String)
-            If (Not (String.Equals(Me._MalewareName, value)) = True) Then
+            If (String.Equals(Me._MalewareName, value) = False) Then
                 Me.SendPropertyChanging()
                 Me._MalewareName = value
                 Me.SendPropertyChanged("MalewareName")
@@ -250,7 +250,7 @@ Public Class File
             Return Me._CheckSum
         End Get
         Set(ByVal value As String)
-            If (Not (String.Equals(Me._CheckSum, value)) = True) Then
+            If (String.Equals(Me._CheckSum, value) = False) Then
                 Me.SendPropertyChanging()
                 Me._CheckSum = value
                 Me.SendPropertyChanged("CheckSum")
@@ -326,15 +326,13 @@ Public Class File
     ''' values.
     ''' </summary>
     Protected Overridable Sub SendPropertyChanging()
-        If ((Not (Me.PropertyChangingEvent) Is Nothing) _
-                    = True) Then
+        If Me.PropertyChangingEvent IsNot Nothing Then
             RaiseEvent PropertyChanging(Me, emptyChangingEventArgs)
         End If
     End Sub
 
     Protected Overridable Sub SendPropertyChanged(ByVal propertyName As String)
-        If ((Not (Me.PropertyChangedEvent) Is Nothing) _
-                    = True) Then
+        If Me.PropertyChangedEvent IsNot Nothing Then
             RaiseEvent PropertyChanged(Me, New System.ComponentModel.PropertyChangedEventArgs(propertyName))
         End If
     End Sub
@@ -371,7 +369,7 @@ Public Class File
 
         ' A fresh GUID for each new File, assigned through the setter, so no caller needs to set
         ' the key.
-        Me.FileID = New Guid(Guid.NewGuid.ToString())
+        Me.FileID = Guid.NewGuid
 
     End Sub
     ''' <summary>

@@ -106,7 +106,7 @@ Public Class Product
             Return Me._OSVersion
         End Get
         Set(ByVal value As String)
-            If (Not (String.Equals(Me._OSVersion, value)) = True) Then
+            If (String.Equals(Me._OSVersion, value) = False) Then
                 Me.SendPropertyChanging()
                 Me._OSVersion = value
                 Me.SendPropertyChanged("OSVersion")
@@ -120,7 +120,7 @@ Public Class Product
              Return Me._RuntimeVersion
          End Get
          Set(ByVal value As String)
-             If (Not (String.Equals(Me._RuntimeVersion, value)) = True) Then
+             If (String.Equals(Me._RuntimeVersion, value) = False) Then
                  Me.SendPropertyChanging()
                  Me._RuntimeVersion = value
                  Me.SendPropertyChanged("RuntimeVersion")
@@ -183,15 +183,13 @@ Public Class Product
     Private Shared emptyChangingEventArgs As System.ComponentModel.PropertyChangingEventArgs = New System.ComponentModel.PropertyChangingEventArgs(String.Empty)
 
     Protected Overridable Sub SendPropertyChanging()
-        If ((Not (Me.PropertyChangingEvent) Is Nothing) _
-                    = True) Then
+        If Me.PropertyChangingEvent IsNot Nothing Then
             RaiseEvent PropertyChanging(Me, emptyChangingEventArgs)
         End If
     End Sub
 
     Protected Overridable Sub SendPropertyChanged(ByVal propertyName As String)
-        If ((Not (Me.PropertyChangedEvent) Is Nothing) _
-                    = True) Then
+        If Me.PropertyChangedEvent IsNot Nothing Then
             RaiseEvent PropertyChanged(Me, New System.ComponentModel.PropertyChangedEventArgs(propertyName))
         End If
     End Sub

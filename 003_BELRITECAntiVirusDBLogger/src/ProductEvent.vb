@@ -127,7 +127,7 @@ Implements System.ComponentModel.INotifyPropertyChanging, System.ComponentModel.
             Return Me._EventDescription
         End Get
         Set(ByVal value As String)
-            If (Not (String.Equals(Me._EventDescription, value)) = True) Then
+            If (String.Equals(Me._EventDescription, value) = False) Then
                 Me.SendPropertyChanging()
                 Me._EventDescription = value
                 Me.SendPropertyChanged("EventDescription")
@@ -181,15 +181,13 @@ Implements System.ComponentModel.INotifyPropertyChanging, System.ComponentModel.
     Private Shared emptyChangingEventArgs As System.ComponentModel.PropertyChangingEventArgs = New System.ComponentModel.PropertyChangingEventArgs(String.Empty)
 
     Protected Overridable Sub SendPropertyChanging()
-        If ((Not (Me.PropertyChangingEvent) Is Nothing) _
-                    = True) Then
+        If Me.PropertyChangingEvent IsNot Nothing Then
             RaiseEvent PropertyChanging(Me, emptyChangingEventArgs)
         End If
     End Sub
 
     Protected Overridable Sub SendPropertyChanged(ByVal propertyName As String)
-        If ((Not (Me.PropertyChangedEvent) Is Nothing) _
-                    = True) Then
+        If Me.PropertyChangedEvent IsNot Nothing Then
             RaiseEvent PropertyChanged(Me, New System.ComponentModel.PropertyChangedEventArgs(propertyName))
         End If
     End Sub
