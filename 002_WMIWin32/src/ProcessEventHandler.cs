@@ -1,7 +1,3 @@
-using System.Management;
-using System.Security.Principal;
-
-
 namespace WMI.Win32
 {
     #region DELEGATES
