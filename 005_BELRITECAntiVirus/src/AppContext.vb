@@ -9,7 +9,6 @@ Imports System.Security.Cryptography
 Friend NotInheritable Class AppContext
     Public Shared ReadOnly Property Instance As New AppContext()
     Public Shared ReadOnly Property awj As AppContext = Instance
-    Public Shared ReadOnly Property awl As AppContext = Instance
     Public Shared ReadOnly Property GetCurrent As AppContext = Instance
     Public Shared ReadOnly Property GetInstance As AppContext = Instance
     Public Shared ReadOnly Property GetLogger As AppContext = Instance
@@ -112,10 +111,6 @@ Friend NotInheritable Class AppContext
 
     ''' <summary>The folder the scan reports are saved in.</summary>
     Public ReadOnly Property awy As String = AppDomain.CurrentDomain.BaseDirectory & DecodeString(-393505350)
-
-    Public Function azc() As AppContext
-        Return Me
-    End Function
 
     ''' <summary>The licence status the licence service grants the saved code: 0 (unlicensed) when it refuses.</summary>
     Friend LicenceStatus As Integer = If(IsKeyValid(My.Settings.RegCode), 1, 0)

@@ -82,8 +82,6 @@ Partial Friend NotInheritable Class DriveScanForm
                 Me.PauseResumeButton.Enabled = True
                 Me.OK_Button.Enabled = False
 
-                Exit Select
-
             Case "Pause"
 
                 Me.driveScanner.StopScan()
@@ -94,7 +92,7 @@ Partial Friend NotInheritable Class DriveScanForm
         End Select
     End Sub
     <System.Runtime.ConstrainedExecution.PrePrepareMethod()> _
-    Private Sub ScanStoppedEvent() Handles driveScanner.ScanCompleted
+    Private Sub ScanCompletedEvent() Handles driveScanner.ScanCompleted
         Me.Timer1.Enabled = False
         ' Completion fills the bar, which the ticks alone never do.
         Me.ProgressBar1.Value = Me.ProgressBar1.Maximum
@@ -131,8 +129,6 @@ Partial Friend NotInheritable Class DriveScanForm
 
                 Me.Timer1.Enabled = False
 
-                Exit Select
-
             Case "Resume"
 
 
@@ -159,7 +155,7 @@ Partial Friend NotInheritable Class DriveScanForm
         Me.ScanButton.Text = "Pause"
     End Sub
     <System.Runtime.ConstrainedExecution.PrePrepareMethod()> _
-    Private Sub ScanStoppedEvent1() Handles driveScanner.ScanStopped
+    Private Sub ScanStoppedEvent() Handles driveScanner.ScanStopped
         Me.ScanButton.Tag = "Scan"
         Me.ScanButton.Text = "Scan"
     End Sub
@@ -173,13 +169,13 @@ Partial Friend NotInheritable Class DriveScanForm
         Me.ProgressBar1.Value = Me.ProgressBar1.Value + 1
     End Sub
     <System.Runtime.ConstrainedExecution.PrePrepareMethod()> _
-    Private Sub frmDriveScan_FormClosing(sender As Object, e As FormClosingEventArgs) Handles Me.FormClosing
+    Private Sub DriveScanForm_FormClosing(sender As Object, e As FormClosingEventArgs) Handles Me.FormClosing
         ' Stopping the timer keeps ticks from updating a closing form.
         Me.Timer1.Enabled = False
     End Sub
 
     <System.Runtime.ConstrainedExecution.PrePrepareMethod()> _
-    Private Sub frmDriveScan_Load(sender As System.Object, e As System.EventArgs) Handles MyBase.Load
+    Private Sub DriveScanForm_Load(sender As System.Object, e As System.EventArgs) Handles MyBase.Load
         Me.DriveLabel.Text = "Scans: " & Me.GetDrive
     End Sub
 

@@ -22,15 +22,15 @@ Partial Friend Class MainForm
 	Private ScanStopTime As DateTime
 	
 	Private FilesScannedLabelText As String
-	Private ScanStatusLableText As String
-	Private PauseMenuItemText As String
+	Private ItemCountLabelText As String
+	Private ScanDurationLabelText As String
 	Private PauseScanMenuItemText As String
-	Private msgRestartNow As String
+	Private ElapsedTimeLabelText As String
 	Private ScanButtonText As String = "Scan memory"
-	Private ResumeScanMenuItemText As String = "Pause scan"
-	Private RestartMenuItemText As String
-	Private ScanProgressLabelText As String
-	Private AutoUpdateProgressLabelText As String
+	Private PauseScanButtonText As String = "Pause scan"
+	Private TotalFilesScannedLabelText As String
+	Private MemoryScanCountLabelText As String
+	Private LastScanTimeLabelText As String
 	' Counts the module listings started, so that a listing overtaken by a newer one stops.
 	Private ModuleListings As Integer
 	
@@ -202,8 +202,8 @@ Partial Friend Class MainForm
 	''' Overload for a detected file: tray alert, detection row, persisted counter and a buzzer
 	''' on its own thread.
 	''' </summary>
-	Private Overloads Sub ScanFile(filePath As String, fileName As String, fileModifictionDateTime As DateTime, virusDefenitionHashID as String) Handles Engine.FileInfected
-		If InvokeRequired Then Invoke(New MethodInvoker(Sub() ScanFile(filePath, fileName, fileModifictionDateTime, virusDefenitionHashID))) : Return
+	Private Overloads Sub ScanFile(filePath As String, fileName As String, detected As DateTime, threatName as String) Handles Engine.FileInfected
+		If InvokeRequired Then Invoke(New MethodInvoker(Sub() ScanFile(filePath, fileName, detected, threatName))) : Return
 		
 		Try
 			
@@ -211,25 +211,25 @@ Partial Friend Class MainForm
 			
 			TrayIcon.ShowBalloonTip(10, "Threat Alert!", fileName & " found in " & filePath , ToolTipIcon.Warning )
 			
-			Dim lvwDetectedItems As ListViewItem =  lvwDetectionList.Items.Add(fileName)
+			Dim detectedItem As ListViewItem =  lvwDetectionList.Items.Add(fileName)
 			
-			lvwDetectedItems.SubItems.Add(filePath)
+			detectedItem.SubItems.Add(filePath)
 			' ToLocalTime and ToUniversalTime depend on the DateTime Kind. An Unspecified
 			' value is taken as UTC by the first and as local by the second.
-			lvwDetectedItems.SubItems.Add(CStr(fileModifictionDateTime.ToLocalTime()))
-			lvwDetectedItems.SubItems.Add(CStr(fileModifictionDateTime.ToUniversalTime()))
-			lvwDetectedItems.SubItems.Add(virusDefenitionHashID)
+			detectedItem.SubItems.Add(CStr(detected.ToLocalTime()))
+			detectedItem.SubItems.Add(CStr(detected.ToUniversalTime()))
+			detectedItem.SubItems.Add(threatName)
 			
 			lblFilesScanned.Text = FilesScannedLabelText & " : " & vars.FilesScanned
-			lblItemCount.Text = ScanStatusLableText & " : " & vars.FileScanQue.Count.ToString & Space(20) & "Scan State - : " & vars.ScanState
-			lblScanDuration.Text = PauseMenuItemText & " : " & BELRITECPCMed.Helper.TimeSpanInWords(getDuration())
+			lblItemCount.Text = ItemCountLabelText & " : " & vars.FileScanQue.Count.ToString & Space(20) & "Scan State - : " & vars.ScanState
+			lblScanDuration.Text = ScanDurationLabelText & " : " & BELRITECPCMed.Helper.TimeSpanInWords(getDuration())
 			
 			lblScanStatusAlert.ForeColor = Color.Red
 			lblScanStatusAlert.Text = PauseScanMenuItemText & " : " & filePath
 			
 										
 			If vars.doingScan Then
-				lblScanEndTime.Text = msgRestartNow & " : " & BELRITECPCMed.Helper.TimeSpanInWords(Now - ScanStartTime)
+				lblScanEndTime.Text = ElapsedTimeLabelText & " : " & BELRITECPCMed.Helper.TimeSpanInWords(Now - ScanStartTime)
 				lblScanFileCount.Text = PauseScanMenuItemText & " : " & vars.ScanFileCount
 			End If
 			
@@ -238,7 +238,7 @@ Partial Friend Class MainForm
 			lblStatsFilesScanned.Text = "Files Scanned : " & My.Application.GetStat("CountTotalFilesScanned")
 			
 			' Overwrites the previous line, so only the localized prefix is ever visible.
-			lblStatsFilesScanned.Text = RestartMenuItemText & " : " & My.Application.GetStat("CountTotalFilesScanned")
+			lblStatsFilesScanned.Text = TotalFilesScannedLabelText & " : " & My.Application.GetStat("CountTotalFilesScanned")
 
 			pnlDetections.Visible = True
 			
@@ -265,20 +265,20 @@ Partial Friend Class MainForm
 			filePath = System.IO.Path.GetFullPath(filePath)
 			
 			lblFilesScanned.Text = FilesScannedLabelText & " : " & vars.FilesScanned
-			lblItemCount.Text = ScanStatusLableText & " : " & vars.FileScanQue.Count.ToString & Space(20) & "Scan State - : " & vars.ScanState
+			lblItemCount.Text = ItemCountLabelText & " : " & vars.FileScanQue.Count.ToString & Space(20) & "Scan State - : " & vars.ScanState
 			
 			
 			lvwScannedFilesList.Items.Add(filePath)
 			
 			
-			lblScanDuration.Text = PauseMenuItemText & " : " & BELRITECPCMed.Helper.TimeSpanInWords(getDuration())
+			lblScanDuration.Text = ScanDurationLabelText & " : " & BELRITECPCMed.Helper.TimeSpanInWords(getDuration())
 			
 			
 			lblScanStatusAlert.ForeColor = Color.Green
 			lblScanStatusAlert.Text = PauseScanMenuItemText & " : " & filePath
 			
 			If vars.doingScan Then
-				lblScanEndTime.Text = msgRestartNow & " : " & BELRITECPCMed.Helper.TimeSpanInWords(Now - ScanStartTime)
+				lblScanEndTime.Text = ElapsedTimeLabelText & " : " & BELRITECPCMed.Helper.TimeSpanInWords(Now - ScanStartTime)
 				lblScanFileCount.Text = PauseScanMenuItemText & " : " & vars.ScanFileCount
 			End If
 			
@@ -293,21 +293,21 @@ Partial Friend Class MainForm
 	End Sub
 	
 	
-	Private Overloads Sub ScanFile(filePath As String, fileDescrioption As String)
+	Private Overloads Sub ScanFile(filePath As String, fileDescription As String)
 		
 		Try
 			filePath = System.IO.Path.GetFullPath(filePath)
 
 			lblFilesScanned.Text = FilesScannedLabelText & " : " & vars.FilesScanned
-			lblItemCount.Text = ScanStatusLableText & " : " & vars.FileScanQue.Count.ToString & Space(20) & "Scan State - : " & vars.ScanState
+			lblItemCount.Text = ItemCountLabelText & " : " & vars.FileScanQue.Count.ToString & Space(20) & "Scan State - : " & vars.ScanState
 			
-			Dim lvwDetectedItems As ListViewItem =  lvwScannedFilesList.Items.Add(filePath)
+			Dim scannedItem As ListViewItem =  lvwScannedFilesList.Items.Add(filePath)
 			
-			lvwDetectedItems.SubItems.Add(fileDescrioption)
+			scannedItem.SubItems.Add(fileDescription)
 			
 							
 			' Shows the raw TimeSpan format, not the wording used by the other overloads.
-			lblScanDuration.Text = PauseMenuItemText & " : " & getDuration().ToString
+			lblScanDuration.Text = ScanDurationLabelText & " : " & getDuration().ToString
 			
 			
 			lblScanStatusAlert.ForeColor = Color.Blue
@@ -452,13 +452,13 @@ Partial Friend Class MainForm
 			
 			lstQueueCount.Text = "Item Count : " & vars.FileScanQue.Count.ToString
 			
-			lblItemCount.Text = ScanStatusLableText & " : " & vars.FileScanQue.Count.ToString
+			lblItemCount.Text = ItemCountLabelText & " : " & vars.FileScanQue.Count.ToString
 			
 			
-			Dim lvwDetectedItems As ListViewItem =  lvwFileQueueList.Items.Add(fileName)
+			Dim queueItem As ListViewItem =  lvwFileQueueList.Items.Add(fileName)
 			
 			' The queue event kind is stored as its integer value, not its name.
-			lvwDetectedItems.SubItems.Add(CStr(CInt(crudType)))
+			queueItem.SubItems.Add(CStr(CInt(crudType)))
 			
 			Application.DoEvents()
 		Catch ex As Exception
@@ -557,9 +557,9 @@ Partial Friend Class MainForm
 		
 		lvwErrors.Items.Clear()
 
-		For Each Exz As Exception In vars.Exceptions.ToArray()
+		For Each collectedException As Exception In vars.Exceptions.ToArray()
 			
-			lvwErrors.Items.Add(Exz.Message)
+			lvwErrors.Items.Add(collectedException.Message)
 			
 		Next
 		
@@ -603,7 +603,7 @@ Partial Friend Class MainForm
 	''' <summary>
 	''' Ends a memory scan: records stats, resets buttons and saves detections if any exist.
 	''' </summary>
-	Private Sub StartMemoryScanr(filesScanCount As ULong) Handles Engine.MemoryScanCompleted
+	Private Sub onMemoryScanCompleted(filesScanCount As ULong) Handles Engine.MemoryScanCompleted
 		
 		Try
 			
@@ -611,7 +611,7 @@ Partial Friend Class MainForm
 			
 			My.Application.SetStat("CountTotalMem", My.Application.GetStat("CountTotalMem") + 1)
 			
-			lblScanMemCount.Text = ScanProgressLabelText & " : " & My.Application.GetStat("CountTotalMem").ToString
+			lblScanMemCount.Text = MemoryScanCountLabelText & " : " & My.Application.GetStat("CountTotalMem").ToString
 			
 			btnPauseScan.Enabled = False
 			
@@ -628,7 +628,7 @@ Partial Friend Class MainForm
 			
 			btnPauseScan.Text = "Pause Scan"
 			
-			btnPauseScan.Text = ResumeScanMenuItemText
+			btnPauseScan.Text = PauseScanButtonText
 			
 			btnPauseScan.Enabled = False
 			
@@ -648,9 +648,9 @@ Partial Friend Class MainForm
 			
 			My.Application.SetStat("CountTotalMemScanned", filesScanCount)
 			
-			lblLastScanTime.Text = AutoUpdateProgressLabelText & ": " & ScanStopTime.ToString
+			lblLastScanTime.Text = LastScanTimeLabelText & ": " & ScanStopTime.ToString
 			
-			lblLastScanDuration.Text = PauseMenuItemText & " : " & (ScanStopTime - ScanStartTime).ToString
+			lblLastScanDuration.Text = ScanDurationLabelText & " : " & (ScanStopTime - ScanStartTime).ToString
 			
 			lblLastScanFilesScanned.Text = PauseScanMenuItemText & " : " & filesScanCount
 			
@@ -701,27 +701,27 @@ Partial Friend Class MainForm
 
 		' Only top-level controls and direct children of TabControl1 pages are relocalized.
 		' Controls nested deeper keep their current text.
-		For Each ins As Control In Me.Controls
+		For Each ctrl As Control In Me.Controls
 
-			Dim resum As ComponentModel.ComponentResourceManager
+			Dim resources As ComponentModel.ComponentResourceManager
 			
-			resum = New ComponentModel.ComponentResourceManager(GetType(MainForm))
+			resources = New ComponentModel.ComponentResourceManager(GetType(MainForm))
 			
 			' The control's Name is the resource key prefix, so renaming a control breaks its
 			' translation.
-			resum.ApplyResources(ins, ins.Name, new System.Globalization.CultureInfo(lang))
+			resources.ApplyResources(ctrl, ctrl.Name, new System.Globalization.CultureInfo(lang))
 			
 		Next
 		
 		For Each page as tabpage in TabControl1.TabPages
 			
-			For Each ins As Control In page.Controls
+			For Each ctrl As Control In page.Controls
 				
-				Dim resum As ComponentModel.ComponentResourceManager
+				Dim resources As ComponentModel.ComponentResourceManager
 				
-				resum = New ComponentModel.ComponentResourceManager(GetType(MainForm))
+				resources = New ComponentModel.ComponentResourceManager(GetType(MainForm))
 				
-				resum.ApplyResources(ins, ins.Name, new System.Globalization.CultureInfo(lang))
+				resources.ApplyResources(ctrl, ctrl.Name, new System.Globalization.CultureInfo(lang))
 				
 			Next
 			

@@ -248,7 +248,7 @@ Partial Friend NotInheritable Class MainForm
         exitStoppingScan()
     End Sub
 
-    Private Sub updateScanProgress(ByVal scanEndTime As ULong)
+    Private Sub finishScan(ByVal filesScanCount As ULong)
 
 
         Try
@@ -280,7 +280,7 @@ Partial Friend NotInheritable Class MainForm
 
             Me.IgnoreButton.Tag = EncodedStrings.DecodeString(-393508107)
 
-            'set the text on the start/stop button
+            'set the text on the pause/resume button
             Me.IgnoreButton.Text = EncodedStrings.DecodeString(-393508107)
 
             ' Same pattern as ScanButton2: the localized _cancelText is what ends up displayed.
@@ -299,7 +299,7 @@ Partial Friend NotInheritable Class MainForm
             ' DateDiff in minutes drops partial minutes, so a 9 minute 50 second scan logs 9.
             AppContext.GetExceptionLog().LogEvent("Last Scan duration", DateDiff(DateInterval.Minute, Me._scanStartTime, Me._scanEndTime))
 
-            AppContext.GetExceptionLog().LogEvent("ScanTime", scanEndTime)
+            AppContext.GetExceptionLog().LogEvent("ScanTime", filesScanCount)
 
             'write the report to the scan report tab
             Me.DetailLabelTwo.Text = Me._driveText + EncodedStrings.DecodeString(-393507244) + Me._scanEndTime.ToString
@@ -312,7 +312,7 @@ Partial Friend NotInheritable Class MainForm
                 AppContext.GetExceptionLog().LogException(ex, "Virus Scanner Client", EventLogEntryType.Information, EncodedStrings.DecodeString(-393505657))
             End Try
 
-            Me.GetLabel9.Text = Me._mainUpdateText + EncodedStrings.DecodeString(-393479660) + CStr(scanEndTime)
+            Me.GetLabel9.Text = Me._mainUpdateText + EncodedStrings.DecodeString(-393479660) + CStr(filesScanCount)
 
 
             'increment the progress and announce completion
@@ -499,16 +499,16 @@ Partial Friend NotInheritable Class MainForm
 
     Private Sub checkForAppUpdate()
 
-        Dim ai As UpdateCheckInfo = Nothing
+        Dim updateInfo As UpdateCheckInfo = Nothing
 
         ' Outside a ClickOnce deployment this method returns without checking anything.
         If ApplicationDeployment.IsNetworkDeployed Then
 
-            Dim ad As ApplicationDeployment = ApplicationDeployment.CurrentDeployment
+            Dim deployment As ApplicationDeployment = ApplicationDeployment.CurrentDeployment
 
             Try
-                ' Both catches return, so ai is never used while still Nothing.
-                ai = ad.CheckForDetailedUpdate()
+                ' Both catches return, so updateInfo is never used while still Nothing.
+                updateInfo = deployment.CheckForDetailedUpdate()
 
             Catch dde As DeploymentDownloadException
 
@@ -520,14 +520,14 @@ Partial Friend NotInheritable Class MainForm
                 Return
             End Try
 
-            If (ai.UpdateAvailable) Then
+            If (updateInfo.UpdateAvailable) Then
 
                 Dim doUpdate As Boolean = True
 
                 ' A required update skips the prompt and always installs.
-                If Not ai.IsUpdateRequired Then
-                    Dim dr As DialogResult = MessageBox.Show("An update is available. Would you like to update the application now?", "Update Available", MessageBoxButtons.OKCancel)
-                    If Not (System.Windows.Forms.DialogResult.OK = dr) Then
+                If Not updateInfo.IsUpdateRequired Then
+                    Dim answer As DialogResult = MessageBox.Show("An update is available. Would you like to update the application now?", "Update Available", MessageBoxButtons.OKCancel)
+                    If Not (System.Windows.Forms.DialogResult.OK = answer) Then
                         doUpdate = False
                     End If
                 End If
@@ -535,7 +535,7 @@ Partial Friend NotInheritable Class MainForm
                 If doUpdate Then
                     Try
                         ' Perform an in-place update from the Internet Location.
-                        ad.Update()
+                        deployment.Update()
 
                         'Inform the user & shut down
                         MessageBox.Show("Update Successful.  The Program will automatically shut down Please repair your installation to restore your computer's security functionality and application health")
@@ -578,9 +578,9 @@ Partial Friend NotInheritable Class MainForm
         Try
             ' Deletion runs off the UI thread. IsBackground keeps it from holding the process open
             ' on exit.
-            Dim base As New Thread(New ThreadStart(AddressOf deleteCheckedItems))
-            base.IsBackground = True
-            base.Start()
+            Dim deleteThread As New Thread(New ThreadStart(AddressOf deleteCheckedItems))
+            deleteThread.IsBackground = True
+            deleteThread.Start()
         Catch ex As Exception
             AppContext.GetExceptionLog().LogException(ex, "Virus Scanner Client", EventLogEntryType.Information, EncodedStrings.DecodeString(-393505657))
         End Try
@@ -590,11 +590,11 @@ Partial Friend NotInheritable Class MainForm
     ''' The row is removed only when ScanEngine.DeleteFile returns True. A file that fails to delete
     ''' keeps its row and leaves both counters unchanged.
     ''' </summary>
-    Private Sub deleteListItem(ByVal QList As ListViewItem)
+    Private Sub deleteListItem(ByVal resultItem As ListViewItem)
         Try
-            If ScanEngine.DeleteFile(QList.SubItems(1).Text) Then
+            If ScanEngine.DeleteFile(resultItem.SubItems(1).Text) Then
                 SyncLock Me._deleteLock
-                    Me.lvQResults.Items.Remove(QList)
+                    Me.lvQResults.Items.Remove(resultItem)
                 End SyncLock
                 ' These two counters move together. One goes up by one and the other down by one
                 ' per deleted file, so a pair of 3 and 5 becomes 4 and 4. updateStatusLabels reads
@@ -620,14 +620,14 @@ Partial Friend NotInheritable Class MainForm
     ''' </summary>
     Public Sub deleteCheckedItems()
         If OnWindowThread(AddressOf deleteCheckedItems) Then Return
-        Dim QList As ListViewItem
+        Dim resultItem As ListViewItem
 
         Try
 
             SyncLock Me._listLock
-                For Each QList In New ArrayList(Me.lvQResults.Items)
-                    If QList.Checked Then
-                        Me.deleteListItem(QList)
+                For Each resultItem In New ArrayList(Me.lvQResults.Items)
+                    If resultItem.Checked Then
+                        Me.deleteListItem(resultItem)
                     End If
                 Next
             End SyncLock

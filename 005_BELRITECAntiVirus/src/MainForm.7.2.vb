@@ -12,19 +12,19 @@ Imports System.Runtime.InteropServices
 Partial Friend Class MainForm
     Inherits System.Windows.Forms.Form
 
-    Private vz As New BELRITECPCMed.Helper
-    Private wc As DateTime
-    Private wr As String
-    Private ws As String
-    Private wy As Boolean
+    Private _listViewHelper As New BELRITECPCMed.Helper
+    Private _timerStartTime As DateTime
+    Private _noNewDBButtonText As String
+    Private _newDBButtonText As String
+    Private _logTraffic As Boolean
 
     Public Sub SaveDetectedListView()
 		' Writes the same list to the same file as SaveQuarantineListView.
-		vz.saveListViewData(lvwQuarantine, MainHelper.GeneralSettings.QuarantineFolder & getlv(-1588582506))
+		_listViewHelper.saveListViewData(lvwQuarantine, MainHelper.GeneralSettings.QuarantineFolder & getlv(-1588582506))
 	End Sub
 
     Public Sub SaveQuarantineListView()
-		vz.saveListViewData(lvwQuarantine, MainHelper.GeneralSettings.QuarantineFolder & getlv(-1588582506))
+		_listViewHelper.saveListViewData(lvwQuarantine, MainHelper.GeneralSettings.QuarantineFolder & getlv(-1588582506))
 	End Sub
 
     Private Sub DeleteSelectedQuarantineFiles(ByVal sender As Object, ByVal e As EventArgs) Handles updateOnlineButton.Click
@@ -199,7 +199,7 @@ Partial Friend Class MainForm
 		StartScanningToolStripMenuItem.Visible = False
 	End Sub
 
-    Private Sub OpenOptions(ByVal sender As Object, ByVal e As EventArgs) Handles Button20.Click, Button14.Click, LinkPaypal.LinkClicked
+    Private Sub ShowRegistrationForm(ByVal sender As Object, ByVal e As EventArgs) Handles Button20.Click, Button14.Click, LinkPaypal.LinkClicked
 		Try
 			My.Forms.RegistrationForm.Show(Me)
 		Catch ex As Exception
@@ -222,7 +222,7 @@ Partial Friend Class MainForm
 		Application.DoEvents()
 	End Sub
 
-    Private Sub UpdateDefintionsMenu(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub UpdateDefinitionsMenu(ByVal sender As Object, ByVal e As EventArgs)
 		MainProgressWindow.Text = getlv(-1588576419) & VerifyDownloadedDB(getlv(-1588576436)).ToString & getlv(-1588583154) & MainProgressWindow.Text
 		' Both results are put on top in turn, so this second line ends up above the first.
 		MainProgressWindow.Text = getlv(-1588580164) & MainHelper.VerifyDownloadedDB(getlv(-1588576436)).ToString & getlv(-1588583154) & MainProgressWindow.Text
@@ -248,7 +248,7 @@ Partial Friend Class MainForm
     Private Sub UpdateTheProgram(ByVal sender As Object, ByVal e As EventArgs)
 		Try
 			' Reboot runs only when the update call returns True.
-			If MainHelper.UpdateDBFile(getlv(-1588576436)) = True Then MainHelper.Reboot()
+			If MainHelper.UpdateDBFile(getlv(-1588576436)) Then MainHelper.Reboot()
 		Catch ex As Exception
 			logger.WriteLogEntry(ex.ToString, getlv(-1588590554), EventLogEntryType.Error, getlv(-1588590561))
 		End Try
@@ -269,7 +269,7 @@ Partial Friend Class MainForm
 	End Sub
 
     Private Sub StartTimer()
-		wc = Now
+		_timerStartTime = Now
 		' The bar spans one step per drive plus two, e.g. 3 drives give a maximum of 5, and the
 		' first step is marked at once.
 		MainHelper.SetProgressBar(0, DriveInfo.GetDrives.Length + 2)
@@ -277,15 +277,15 @@ Partial Friend Class MainForm
 	End Sub
 
     Private Sub HelpClick(ByVal sender As Object, ByVal e As EventArgs)
-		Dim F As New Features(MainHelper)
-		F.ShowDialog(Me)
+		Dim featuresDialog As New Features(MainHelper)
+		featuresDialog.ShowDialog(Me)
 	End Sub
 
     Private Sub HelpAbout(ByVal sender As Object, ByVal e As EventArgs) Handles mnuAbout.Click
         My.Forms.AboutBox.Show(Me)
     End Sub
 
-    Private Sub ShowContextMenu(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub KeepMinimumWindowSize(ByVal sender As Object, ByVal e As EventArgs)
         ' Keeps the window at least 700 by 640.
         If Me.Width < 700 Then
             Me.Width = 700
@@ -357,11 +357,11 @@ Partial Friend Class MainForm
 	End Sub
 
     Private Sub logMessages(ByVal sender As Object, ByVal e As Schedule.ScheduledEventArgs)
-		MainHelper.NewMessage((getlv(-1588579879) & [e].EventTime & getlv(-1588579894) & e.ToString))
+		MainHelper.NewMessage(getlv(-1588579879) & e.EventTime & getlv(-1588579894) & e.ToString)
 	End Sub
 
     Private Sub handleExceptions(ByVal sender As Object, ByVal e As Schedule.ExceptionEventArgs)
-		MainHelper.NewMessage((getlv(-1588579879) & [e].EventTime & getlv(-1588578091) & [e].Error.ToString))
+		MainHelper.NewMessage(getlv(-1588579879) & e.EventTime & getlv(-1588578091) & e.Error.ToString)
 	End Sub
 
     Private Sub ManageServices(ByVal sender As Object, ByVal e As EventArgs)
@@ -376,7 +376,7 @@ Partial Friend Class MainForm
 		MainHelper.StartEngine()
 	End Sub
 
-    Private Sub Performance_TimeTick(ByVal sender As Object, ByVal e As DoWorkEventArgs)
+    Private Sub Performance_DoWork(ByVal sender As Object, ByVal e As DoWorkEventArgs)
         ' This loop never exits and has no delay, so the worker stays busy for the life of the
         ' process and its completion event never runs.
         While (1 = 1)
@@ -402,16 +402,16 @@ Partial Friend Class MainForm
 		End Try
 	End Sub
 
-    Private Sub HandleMessage(ByVal txt As String, ByVal text2 As String)
+    Private Sub HandleMessage(ByVal txt As String, ByVal detailText As String)
 		Application.DoEvents()
-		' Messages are written only while traffic logging is checked; LogTraffic keeps wy in step
+		' Messages are written only while traffic logging is checked; LogTraffic keeps _logTraffic in step
 		' with that menu item.
-		If wy = True Then MainProgressWindow.Text = txt & getlv(-1588583154) & text2 & MainProgressWindow.Text
+		If _logTraffic Then MainProgressWindow.Text = txt & getlv(-1588583154) & detailText & MainProgressWindow.Text
 		Application.DoEvents()
 	End Sub
 
     Private Sub LogTraffic(ByVal sender As Object, ByVal e As EventArgs)
-		wy = LogTrafficToolStripMenuItem.Checked
+		_logTraffic = LogTrafficToolStripMenuItem.Checked
 	End Sub
 
     Private Sub NewUpdateMessage(ByVal txt As String) Handles Engine.MessageLogged
@@ -425,7 +425,7 @@ Partial Friend Class MainForm
 		btnDBUpdate.Enabled = False
 	End Sub
 
-    Private Sub secondDownloadEvent(ByVal sender As Object, ByVal e As BELRITECPCMed.DownloadEventArgs) Handles Engine.MainDownloadProgress
+    Private Sub OnMainDownloadProgress(ByVal sender As Object, ByVal e As BELRITECPCMed.DownloadEventArgs) Handles Engine.MainDownloadProgress
 		' PercentDone must lie within the bar's range, or setting Value throws.
 		pbMainDBDownload.Value = e.PercentDone
 		lblMainDBDowloadProgressBarStatus.Text = e.PercentDone.ToString & getlv(-1588580025) & e.TotalFileSize.ToString & getlv(-1588580021)
@@ -434,7 +434,7 @@ Partial Friend Class MainForm
 		Application.DoEvents()
 	End Sub
 
-    Private Sub nResume()
+    Private Sub nStartProgU()
 		tabProgramUpdatesControls.Enabled = False
 	End Sub
 
@@ -447,7 +447,7 @@ Partial Friend Class MainForm
 		pbProgramU.Value = e.PercentDone
 		lblProgramUpdateBarStatus.Text = e.PercentDone.ToString & getlv(-1588580025) & e.TotalFileSize.ToString & getlv(-1588580021)
 		tbxProgramUpdateMessages.Text = getlv(-1588579680) & e.PercentDone.ToString & getlv(-1588579682) & e.CurrentFileSize & tbxProgramUpdateMessages.Text
-		NewToolStripTextBox1.Text = (getlv(-1588579643) & [e].PercentDone.ToString & getlv(-1588579619))
+		NewToolStripTextBox1.Text = getlv(-1588579643) & e.PercentDone.ToString & getlv(-1588579619)
 		Application.DoEvents()
 	End Sub
 
@@ -464,30 +464,29 @@ Partial Friend Class MainForm
 		Application.DoEvents()
 	End Sub
 
-    Private Sub HandleMessage2(ByVal txt As String, ByVal text2 As String)
-		Dim Task As String = txt
-		Select Case Task
+    Private Sub HandleMessage2(ByVal targetKey As String, ByVal messageText As String)
+		Select Case targetKey
 			' Keys other than these two are ignored.
 			Case getlv(-1588578218)
-				tbxMD5DLProg.Text = getlv(-1588583154) & text2 & tbxMD5DLProg.Text
+				tbxMD5DLProg.Text = getlv(-1588583154) & messageText & tbxMD5DLProg.Text
 			Case getlv(-1588579412)
-				tbxProgramUpdateMessages.Text = getlv(-1588583154) & text2 & tbxProgramUpdateMessages.Text
+				tbxProgramUpdateMessages.Text = getlv(-1588583154) & messageText & tbxProgramUpdateMessages.Text
 		End Select
 	End Sub
 
     Private Sub NewDBFound()
 		btnProgUpdate.Tag = getlv(-1588591779)
 		btnProgUpdate.Text = getlv(-1588591779)
-		' Text ends up as ws; only Tag keeps the looked-up value.
-		btnProgUpdate.Text = ws
+		' Text ends up as _newDBButtonText; only Tag keeps the looked-up value.
+		btnProgUpdate.Text = _newDBButtonText
 		tabUpdates.Enabled = False
 	End Sub
 
     Private Sub NewDBNotFound()
 		btnProgUpdate.Tag = getlv(-1588591767)
 		btnProgUpdate.Text = getlv(-1588591767)
-		' Text ends up as wr; only Tag keeps the looked-up value.
-		btnProgUpdate.Text = wr
+		' Text ends up as _noNewDBButtonText; only Tag keeps the looked-up value.
+		btnProgUpdate.Text = _noNewDBButtonText
 		tabUpdates.Enabled = True
 	End Sub
 
@@ -547,7 +546,7 @@ Partial Friend Class MainForm
         btCleanUp_Click(sender, CType(e, EventArgs))
     End Sub
 
-    Private Sub OptionsClicked(ByVal sender As Object, ByVal e As LinkLabelLinkClickedEventArgs)
-        OpenOptions(sender, e)
+    Private Sub RegistrationLinkClicked(ByVal sender As Object, ByVal e As LinkLabelLinkClickedEventArgs)
+        ShowRegistrationForm(sender, e)
     End Sub
 End Class

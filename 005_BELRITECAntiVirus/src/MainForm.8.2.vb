@@ -13,7 +13,7 @@ Partial Friend Class MainForm
 
     Dim MyCryptoClass As New Helper
 
-    Private Sub LinkLabel1_LinkClicked(ByVal e As Object, ByVal e1 As System.Windows.Forms.LinkLabelLinkClickedEventArgs)
+    Private Sub LinkLabel1_LinkClicked(ByVal sender As Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs)
     End Sub
 
     Private Sub lnkSubmit_LinkClicked(ByVal sender As Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs)
@@ -56,7 +56,7 @@ Partial Friend Class MainForm
         MainForm_DragDrop(sender, e)
     End Sub
 
-    Private Sub MainForm__Resize(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub frmMainPage_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
     End Sub
 
     Private Sub lblLearnMore_MouseEnter(ByVal sender As Object, ByVal e As System.EventArgs)
@@ -66,7 +66,7 @@ Partial Friend Class MainForm
     Private Sub lblLearnMore_Paint(ByVal sender As Object, ByVal e As System.EventArgs)
     End Sub
 
-    Private Sub pnlCrystalAVPro_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
+    Private Sub frmMainPage_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
     End Sub
 
     Private Sub lblPriceInfo_Click(ByVal sender As Object, ByVal e As System.EventArgs)
@@ -148,7 +148,7 @@ Partial Friend Class MainForm
     Private Sub lnkNoKeyGoToSystemSummary_LinkClicked(ByVal sender As Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs)
     End Sub
 
-    Private Sub frmReport_Level(ByVal sender As System.Object, ByVal e1 As System.Windows.Forms.LinkLabelLinkClickedEventArgs)
+    Private Sub frmReport_Level(ByVal sender As System.Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs)
     End Sub
 
     Private Sub lblSignInGate_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
@@ -172,10 +172,10 @@ Partial Friend Class MainForm
     Private Sub lstQuarantine_ItemActivate(ByVal sender As Object, ByVal e As System.EventArgs)
     End Sub
 
-    Private Sub pnlRealTimeProtection_Resize(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.ResizeEnd
+    Private Sub frmMainPage_ResizeEnd(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.ResizeEnd
     End Sub
 
-    Private Sub pnlCrystalAVPro_DragOver(ByVal sender As System.Object, ByVal e As System.Windows.Forms.DragEventArgs) Handles Me.DragOver
+    Private Sub frmMainPage_DragOver(ByVal sender As System.Object, ByVal e As System.Windows.Forms.DragEventArgs) Handles Me.DragOver
     End Sub
 
     Private Sub lnkBtnQuickScan_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs)
@@ -229,7 +229,7 @@ Partial Friend Class MainForm
         lblTotalInfectionsCount.Text = String.Empty
     End Sub
 
-    Private Sub checkforams(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub OnAutoDownloadDefinitionsChanged(ByVal sender As Object, ByVal e As System.EventArgs)
         chkAutoDownloadDefinitions_CheckedChanged(sender, e)
     End Sub
 
@@ -249,7 +249,7 @@ Partial Friend Class MainForm
     End Function
 
     Public Function VerifyDB(ByVal xmlFilename As String) As Boolean
-        Dim strDefrag As String() = Nothing
+        Dim headerFields As String() = Nothing
         Dim DatabaseBytes As Byte()
         VerifyDB = False
         Try
@@ -257,7 +257,7 @@ Partial Friend Class MainForm
             Try
                 Using defFile As New StreamReader(xmlFilename)
                     'Get md5 last stored by the update server
-                    strDefrag = defFile.ReadLine().Split(":"c)
+                    headerFields = defFile.ReadLine().Split(":"c)
                 End Using
             Catch ex As Exception
 
@@ -275,7 +275,7 @@ Partial Friend Class MainForm
                     Dim strActualMD5 As String = MyCryptoClass.GetMD5Hash(DatabaseBytes)
 
                     'if the two match then the server has not been compromised
-                    If strActualMD5 = strDefrag(5) Then VerifyDB = True
+                    If strActualMD5 = headerFields(5) Then VerifyDB = True
 
                 Catch ex As Exception
 
@@ -288,7 +288,7 @@ Partial Friend Class MainForm
 
     End Function
 
-    Private Sub btnSetFileCheckExclusions_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub SaveReattemptOnFailureSetting(ByVal sender As Object, ByVal e As System.EventArgs)
         If (Environment.OSVersion.ToString <> "Microsoft Windows NT 6.0.6002 Service Pack 2") Then
             TraceLog.Instance.WriteXml("ReattemptOnFailureToDownloadDefs", chkReattemptOnFailureToDownload.Checked)
         Else
@@ -299,7 +299,7 @@ Partial Friend Class MainForm
     End Sub
 
     Private Sub chkReattemptOnFailureToDownload_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles CheckBox1.CheckedChanged
-        btnSetFileCheckExclusions_SelectedIndexChanged(sender, e)
+        SaveReattemptOnFailureSetting(sender, e)
     End Sub
 
     Private Sub chkAutoDownloadDefinitions_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles CheckBox2.CheckedChanged
@@ -358,9 +358,9 @@ Partial Friend Class MainForm
                     logger.AppSetting(getlv(-1588592238)) += 1
                     pnlQuarantine.Visible = True
                     Try
-                        Dim trFillQuarantineList As New System.Threading.Thread(AddressOf SaveQuarantineListView)
-                        trFillQuarantineList.IsBackground = True
-                        trFillQuarantineList.Start()
+                        Dim saveQuarantineThread As New System.Threading.Thread(AddressOf SaveQuarantineListView)
+                        saveQuarantineThread.IsBackground = True
+                        saveQuarantineThread.Start()
                     Catch ex As Exception
                         ProgramSettingsCache.NewMessage(ex.Message)
                     End Try

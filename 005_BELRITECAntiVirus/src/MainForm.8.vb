@@ -222,30 +222,30 @@ Partial Friend NotInheritable Class MainForm
     SaveMenuItem.Visible = False
   End Sub
 
-  Private Sub OnFirstLinkClicked(ByVal sender As Object, ByVal e As LinkLabelLinkClickedEventArgs) Handles clearFound.LinkClicked
+  Private Sub OnScanFileLinkClicked(ByVal sender As Object, ByVal e As LinkLabelLinkClickedEventArgs) Handles clearFound.LinkClicked
     onScanFileClick(sender, e)
   End Sub
 
-  Private Sub OnSecondLinkClicked(ByVal sender As Object, ByVal e As LinkLabelLinkClickedEventArgs) Handles clearThreat.LinkClicked
+  Private Sub OnDeleteCheckedLinkClicked(ByVal sender As Object, ByVal e As LinkLabelLinkClickedEventArgs) Handles clearThreat.LinkClicked
     deleteCheckedItems()
   End Sub
 
-  Private Sub OnThirdLinkClicked(ByVal sender As Object, ByVal e As LinkLabelLinkClickedEventArgs) Handles clearDefinitions.LinkClicked
+  Private Sub OnRefreshLinkClicked(ByVal sender As Object, ByVal e As LinkLabelLinkClickedEventArgs) Handles clearDefinitions.LinkClicked
     onRefreshRequested(sender, e)
   End Sub
 
   Private Sub OnFourthLinkClicked(ByVal sender As Object, ByVal e As LinkLabelLinkClickedEventArgs)
   End Sub
 
-  Private Sub OnFifthLinkClicked(ByVal sender As Object, ByVal e As LinkLabelLinkClickedEventArgs)
+  Private Sub OnUpdateStatusLinkClicked(ByVal sender As Object, ByVal e As LinkLabelLinkClickedEventArgs)
     updateStatusLabels()
   End Sub
 
-  Private Sub OnFirstMenuClicked(ByVal sender As Object, ByVal e As EventArgs)
+  Private Sub OnRefreshMenuClicked(ByVal sender As Object, ByVal e As EventArgs)
     onRefreshRequested(sender, e)
   End Sub
 
-  Private Sub OnSecondMenuClicked(ByVal sender As Object, ByVal e As EventArgs)
+  Private Sub OnCheckUpdateMenuClicked(ByVal sender As Object, ByVal e As EventArgs)
     onCheckUpdateClick(sender, e)
   End Sub
 
@@ -286,7 +286,7 @@ Partial Friend NotInheritable Class MainForm
     OnFileDropped(sender, e)
   End Sub
 
-  Private Sub OnDragEnterForwarded(ByVal sender As Object, ByVal e As EventArgs) Handles MyBase.Load
+  Private Sub OnLoadForwarded(ByVal sender As Object, ByVal e As EventArgs) Handles MyBase.Load
     OnFormLoad(sender, e)
   End Sub
 
@@ -310,7 +310,7 @@ Partial Friend NotInheritable Class MainForm
 
   End Sub
 
-  Private Sub OnOptionOneChanged(ByVal sender As Object, ByVal e As EventArgs)
+  Private Sub OnPauseResumeScanChanged(ByVal sender As Object, ByVal e As EventArgs)
     onTimerTick(sender, e)
   End Sub
 
@@ -323,7 +323,7 @@ Partial Friend NotInheritable Class MainForm
   Private Sub OnOptionFourChanged(ByVal sender As Object, ByVal e As EventArgs)
   End Sub
 
-  Private Sub OnOptionFiveChanged(ByVal sender As Object, ByVal e As EventArgs)
+  Private Sub OnMemoryScanChanged(ByVal sender As Object, ByVal e As EventArgs)
     onMemoryScanClick(sender, e)
   End Sub
 
@@ -336,7 +336,7 @@ Partial Friend NotInheritable Class MainForm
   Private Sub OnOptionEightChanged(ByVal sender As Object, ByVal e As EventArgs)
   End Sub
 
-  Private Sub OnOptionNineChanged(ByVal sender As Object, ByVal e As EventArgs)
+  Private Sub OnStartDeleteChanged(ByVal sender As Object, ByVal e As EventArgs)
     onStartDeleteClick(sender, e)
   End Sub
 
@@ -351,27 +351,27 @@ Partial Friend NotInheritable Class MainForm
     AppSettings.Current().Save()
   End Sub
 
-  Private Sub OnCheckAllClicked(ByVal sender As Object, ByVal e As EventArgs)
+  Private Sub OnQuarantineSwitchClicked(ByVal sender As Object, ByVal e As EventArgs)
     onQuarantineInfectionChanged(sender, e)
   End Sub
 
-  Private Sub OnClearClicked(ByVal sender As Object, ByVal e As EventArgs)
+  Private Sub OnBrowseQuarantineClicked(ByVal sender As Object, ByVal e As EventArgs)
     browseQuarantineFolder(sender, e)
   End Sub
 
-  Private Sub OnSaveClicked(ByVal sender As Object, ByVal e As EventArgs)
+  Private Sub OnPauseProtectionClicked(ByVal sender As Object, ByVal e As EventArgs)
     onPauseButtonClick(sender, e)
   End Sub
 
-  Private Sub OnLoadClicked(ByVal sender As Object, ByVal e As EventArgs)
+  Private Sub OnResumeProtectionClicked(ByVal sender As Object, ByVal e As EventArgs)
     onResumeButtonClick(sender, e)
   End Sub
 
-  Private Sub OnPauseClicked(ByVal sender As Object, ByVal e As EventArgs)
+  Private Sub OnStopDriveMonitoringClicked(ByVal sender As Object, ByVal e As EventArgs)
     onStopDriveMonitorClick(sender, e)
   End Sub
 
-  Private Sub OnResumeClicked(ByVal sender As Object, ByVal e As EventArgs)
+  Private Sub OnStartDriveMonitoringClicked(ByVal sender As Object, ByVal e As EventArgs)
     onStartDriveMonitorClick(sender, e)
   End Sub
 
@@ -382,11 +382,11 @@ Partial Friend NotInheritable Class MainForm
     RestoreSelectedQuarantineFiles(sender, e)
   End Sub
 
-  Private Sub OnDeleteClicked(ByVal sender As Object, ByVal e As EventArgs)
+  Private Sub OnDailyDBUpdateClicked(ByVal sender As Object, ByVal e As EventArgs)
     onDailyUpdateClick(sender, e)
   End Sub
 
-  Private Sub OnUpdateClicked(ByVal sender As Object, ByVal e As EventArgs)
+  Private Sub OnMainDBUpdateClicked(ByVal sender As Object, ByVal e As EventArgs)
     onMainUpdateClick(sender, e)
   End Sub
 
@@ -396,11 +396,11 @@ Partial Friend NotInheritable Class MainForm
   Private Sub OnExportClicked(ByVal sender As Object, ByVal e As EventArgs)
   End Sub
 
-  Private Sub OnDetailsLinkClicked(ByVal sender As Object, ByVal e As LinkLabelLinkClickedEventArgs)
+  Private Sub OnAppUpdateLinkClicked(ByVal sender As Object, ByVal e As LinkLabelLinkClickedEventArgs)
     onUpdateLinkClicked(sender, e)
   End Sub
 
-  Private Sub OnHelpLinkClicked(ByVal sender As Object, ByVal e As LinkLabelLinkClickedEventArgs)
+  Private Sub OnPauseResumeScanLinkClicked(ByVal sender As Object, ByVal e As LinkLabelLinkClickedEventArgs)
     onTimerTick(sender, e)
   End Sub
 
@@ -414,11 +414,11 @@ Partial Friend NotInheritable Class MainForm
   Private Sub OnHomeClicked(ByVal sender As Object, ByVal e As EventArgs)
   End Sub
 
-  Private Sub OnIgnoreClicked(ByVal sender As Object, ByVal e As EventArgs)
+  Private Sub OnPauseProtectionMenuClicked(ByVal sender As Object, ByVal e As EventArgs)
     onPauseMenuClick(sender, e)
   End Sub
 
-  Private Sub OnUnignoreClicked(ByVal sender As Object, ByVal e As EventArgs)
+  Private Sub OnResumeProtectionMenuClicked(ByVal sender As Object, ByVal e As EventArgs)
     onResumeMenuClick(sender, e)
   End Sub
 
@@ -431,10 +431,10 @@ Partial Friend NotInheritable Class MainForm
   Private Sub OnPreviewClicked(ByVal sender As Object, ByVal e As EventArgs)
   End Sub
 
-  Private Sub OnSelectAllClicked(ByVal sender As Object, ByVal e As EventArgs) Handles Me.ResizeEnd
+  Private Sub OnResizeEnded(ByVal sender As Object, ByVal e As EventArgs) Handles Me.ResizeEnd
   End Sub
 
-  Private Sub OnDropHandled(ByVal sender As Object, ByVal e As DragEventArgs) Handles Me.DragOver
+  Private Sub OnDragOverForwarded(ByVal sender As Object, ByVal e As DragEventArgs) Handles Me.DragOver
     OnFileDragEnter(sender, e)
   End Sub
 
@@ -469,9 +469,9 @@ Partial Friend NotInheritable Class MainForm
     End Try
   End Sub
 
-  Private Sub NotifyDatabaseState(ByVal remainingCount As Long, ByVal scanInProgress As Database)
+  Private Sub NotifyDatabaseState(ByVal remainingCount As Long, ByVal whichDatabase As Database)
 
-    If (remainingCount > 3) AndAlso scanInProgress = Database.[False] Then
+    If (remainingCount > 3) AndAlso whichDatabase = Database.[False] Then
       DS.NewMessage(EncodedStrings.DecodeString(-393538305))
     ElseIf remainingCount < 0 Then
       DS.NewMessage(EncodedStrings.DecodeString(-393538384))
@@ -485,7 +485,7 @@ Partial Friend NotInheritable Class MainForm
     ToolStripButtonBarbeerNow.Enabled = True
   End Sub
 
-  Private Sub OnRefreshClicked(ByVal sender As Object, ByVal e As EventArgs) Handles Me.Resize
+  Private Sub OnResizeRefresh(ByVal sender As Object, ByVal e As EventArgs) Handles Me.Resize
     Me.Refresh()
     Application.DoEvents()
   End Sub
@@ -498,9 +498,9 @@ Partial Friend NotInheritable Class MainForm
     Dim retVal As Boolean = False
 
     Try
-      Dim myDefFileDBHash As String = AppDomain.CurrentDomain.BaseDirectory.ToString
+      Dim appDirectory As String = AppDomain.CurrentDomain.BaseDirectory.ToString
 
-      retVal = IsFileHashValid(myDefFileDBHash & EncodedStrings.DecodeString(-393538449) & fileName)
+      retVal = IsFileHashValid(appDirectory & EncodedStrings.DecodeString(-393538449) & fileName)
 
     Catch fileX As Exception
 
@@ -524,17 +524,17 @@ Partial Friend NotInheritable Class MainForm
         AppContext.GetLogger().LogError(hashReadX, EncodedStrings.DecodeString(-393505632), EventLogEntryType.Error, EncodedStrings.DecodeString(-393505657))
       End Try
 
-      Dim myScanMD5 As String
-      Using firstFileStream As New FileStream(fileName, FileMode.Open, FileAccess.Read)
+      Dim actualMD5 As String
+      Using dbFileStream As New FileStream(fileName, FileMode.Open, FileAccess.Read)
         Try
 
-          Dim myTextBuffer(CInt(firstFileStream.Length - 513)) As Byte
-          firstFileStream.Seek(512, System.IO.SeekOrigin.Begin)
-          firstFileStream.Read(myTextBuffer, 0, CInt(firstFileStream.Length - 512))
-          firstFileStream.Close()
+          Dim fileBytes(CInt(dbFileStream.Length - 513)) As Byte
+          dbFileStream.Seek(512, System.IO.SeekOrigin.Begin)
+          dbFileStream.Read(fileBytes, 0, CInt(dbFileStream.Length - 512))
+          dbFileStream.Close()
 
-          myScanMD5 = _appHelper.GetMD5Hash(myTextBuffer)
-          If myScanMD5 = hashValuesArray(5) Then
+          actualMD5 = _appHelper.GetMD5Hash(fileBytes)
+          If actualMD5 = hashValuesArray(5) Then
             retVal = True
           End If
 

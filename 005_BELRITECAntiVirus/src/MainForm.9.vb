@@ -11,20 +11,20 @@ Partial Friend NotInheritable Class MainForm
 #End Region
 
 #Region "Subs"
-    Private Sub ReportProgress(ByVal e As Integer)
+    Private Sub ReportProgress(ByVal progressPercent As Integer)
         Try
             If AppContext.GetCurrent().GetLevel() <> ScanState.Standard Then
-                If e > 0 Then
+                If progressPercent > 0 Then
                     ' BeginInvoke queues the update on the thread that owns the bar, so this may
                     ' be called from a download thread. Any value of zero or below is shown as 5,
                     ' e.g. -1 or 0 gives 5, and 42 stays 42.
-                    DirectCast(pbDBDownload, Control).BeginInvoke(ProgressCallback, e)
+                    DirectCast(pbDBDownload, Control).BeginInvoke(ProgressCallback, progressPercent)
                 Else
                     DirectCast(pbDBDownload, Control).BeginInvoke(ProgressCallback, 5)
                 End If
             Else
-                If e > 0 Then
-                    DirectCast(pbDBDownload, Control).BeginInvoke(ProgressCallback, e)
+                If progressPercent > 0 Then
+                    DirectCast(pbDBDownload, Control).BeginInvoke(ProgressCallback, progressPercent)
                 Else
                     DirectCast(pbDBDownload, Control).BeginInvoke(ProgressCallback, 5)
                 End If
@@ -38,12 +38,12 @@ Partial Friend NotInheritable Class MainForm
     ''' Setting ProgressBar.Value outside Minimum..Maximum throws ArgumentOutOfRangeException, so
     ''' callers must pass a value in the bar's range.
     ''' </summary>
-    Private Sub UpdateProgressBar(ByVal e As Integer)
+    Private Sub UpdateProgressBar(ByVal progressPercent As Integer)
         ' update 
-        DirectCast(pbDBDownload, ProgressBar).Value = e
+        pbDBDownload.Value = progressPercent
     End Sub
 
-    Private Sub OnProgressReset(ByVal e As Integer)
+    Private Sub OnProgressReset(ByVal progressPercent As Integer)
         ' don't do anything
     End Sub
 
@@ -349,9 +349,9 @@ Partial Friend NotInheritable Class MainForm
         MsgBox(EncodedStrings.DecodeString(-393538893), MsgBoxStyle.OkOnly)
 
         If ScanEngine.doingScan Then
-            DirectCast(FooterLabel, Label).Text = EncodedStrings.DecodeString(-393479483)
+            FooterLabel.Text = EncodedStrings.DecodeString(-393479483)
         Else
-            DirectCast(FooterLabel, Label).Text = String.Empty
+            FooterLabel.Text = String.Empty
         End If
         ' Refresh repaints the footer at once rather than waiting for the next paint message.
         DirectCast(FooterLabel, Control).Refresh()
@@ -457,8 +457,8 @@ Partial Friend NotInheritable Class MainForm
     Friend Function IsAdministrator() As Boolean
         ' This reads the process token directly, so it does not depend on Thread.CurrentPrincipal.
         ' Under UAC, a non-elevated process does not report the Administrator role.
-        Dim currentIdentity As WindowsPrincipal = New WindowsPrincipal(WindowsIdentity.GetCurrent())
-        If (currentIdentity.IsInRole(WindowsBuiltInRole.Administrator)) Then
+        Dim windowsUser As WindowsPrincipal = New WindowsPrincipal(WindowsIdentity.GetCurrent())
+        If (windowsUser.IsInRole(WindowsBuiltInRole.Administrator)) Then
             Return True
         End If
         Return False
@@ -532,7 +532,7 @@ Partial Friend NotInheritable Class MainForm
 #End Region
 
 #Region "Right Click ScanBox Protected Mode"
-    Private Sub OnDemandOffChecked(ByVal sender As Object, ByVal e As System.EventArgs) Handles StopToolStripMenuItem1.CheckedChanged
+    Private Sub OnDemandQuickChecked(ByVal sender As Object, ByVal e As System.EventArgs) Handles StopToolStripMenuItem1.CheckedChanged
         ' The mode is only changed when the item becomes checked; unticking the current mode ticks it again.
         If Menu_ON_DEMAND_OPTION_STD.Checked Then
             ' SET ON-DEMAND SCAN MODE
@@ -543,7 +543,7 @@ Partial Friend NotInheritable Class MainForm
         End If
     End Sub
 
-    Private Sub OnDemandFullChecked(ByVal sender As Object, ByVal e As System.EventArgs) Handles ResumeToolStripMenuItem1.CheckedChanged
+    Private Sub OnDemandProtectedChecked(ByVal sender As Object, ByVal e As System.EventArgs) Handles ResumeToolStripMenuItem1.CheckedChanged
         If Menu_ON_DEMAND_OPTION_PRO.Checked Then
             ' The mode is applied even when the current level is lower. The error provider only
             ' warns and does not block or revert the choice. This relies on ScanState values being
@@ -558,7 +558,7 @@ Partial Friend NotInheritable Class MainForm
         End If
     End Sub
 
-    Private Sub OnDemandCustomChecked(ByVal sender As Object, ByVal e As System.EventArgs) Handles CleanToolStripMenuItem1.CheckedChanged
+    Private Sub OnDemandMaximumChecked(ByVal sender As Object, ByVal e As System.EventArgs) Handles CleanToolStripMenuItem1.CheckedChanged
         If Memu_ON_DEMAND_OPTION_MAX.Checked Then
             ScanEngine.OnDemandScanMode = OnDemandScanModeType.Maximum
             ApplyScanMode(OnDemandScanModeType.Maximum)
@@ -572,14 +572,14 @@ Partial Friend NotInheritable Class MainForm
         End If
     End Sub
 
-    Private Sub ApplyScanMode(ByVal t As OnDemandScanModeType)
+    Private Sub ApplyScanMode(ByVal onDemandMode As OnDemandScanModeType)
 
-        ' One on-demand mode is ticked at a time: the other two are unticked here, t below.
-        If t <> OnDemandScanModeType.Quick Then Menu_ON_DEMAND_OPTION_STD.Checked = False
-        If t <> OnDemandScanModeType.Protected Then Menu_ON_DEMAND_OPTION_PRO.Checked = False
-        If t <> OnDemandScanModeType.Maximum Then Memu_ON_DEMAND_OPTION_MAX.Checked = False
+        ' One on-demand mode is ticked at a time: the other two are unticked here, onDemandMode below.
+        If onDemandMode <> OnDemandScanModeType.Quick Then Menu_ON_DEMAND_OPTION_STD.Checked = False
+        If onDemandMode <> OnDemandScanModeType.Protected Then Menu_ON_DEMAND_OPTION_PRO.Checked = False
+        If onDemandMode <> OnDemandScanModeType.Maximum Then Memu_ON_DEMAND_OPTION_MAX.Checked = False
 
-        Select Case t
+        Select Case onDemandMode
             Case OnDemandScanModeType.Quick
                 ' Setting Checked raises CheckedChanged for the item. The guard avoids raising it
                 ' when the item is already checked.
@@ -601,10 +601,10 @@ Partial Friend NotInheritable Class MainForm
 
         ' Set it in the Settings object
         ' Only set it if it's different from before
-        If AppSettings.GetCurrent().OnDemandScanMode = t Then
+        If AppSettings.GetCurrent().OnDemandScanMode = onDemandMode Then
             Return
         Else
-            AppSettings.GetCurrent().OnDemandScanMode = t
+            AppSettings.GetCurrent().OnDemandScanMode = onDemandMode
             AppSettings.GetCurrent().Save()
         End If
 

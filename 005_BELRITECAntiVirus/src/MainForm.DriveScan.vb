@@ -2,8 +2,8 @@ Partial Class MainForm
 
     ' The scan command opens a drive scan window for each drive to scan.
     Private Sub OpenDriveScans() Handles LoadSudoButton.Click, StartToolStripMenuItem.Click
-        For Each drive In ObraTra.ServerScanner.DriveRoots()
-            Call New DriveScanForm().ShowForOwner(Me, New ObraTra.GenericDriveScanner(drive, Engine), False)
+        For Each drive In BELRITECPCMed.ServerScanner.DriveRoots()
+            Call New DriveScanForm().ShowForOwner(Me, New BELRITECPCMed.GenericDriveScanner(drive, Engine), False)
         Next
     End Sub
 

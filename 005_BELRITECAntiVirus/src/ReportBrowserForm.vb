@@ -1,7 +1,7 @@
 Imports System.IO
 
 Friend NotInheritable Class ReportBrowserForm
-    Private reportFolder As String = AppContext.awl().azc().awy()
+    Private reportFolder As String = AppContext.Instance.awy
     Private reportHelper As BELRITECPCMed.Helper = New BELRITECPCMed.Helper()
 
     Public Sub New()
@@ -17,25 +17,23 @@ Friend NotInheritable Class ReportBrowserForm
         Try
             LoadReportFiles()
         Catch ex As Exception
-            AppContext.awj().dl(ex, EncodedStrings.DecodeString(-393505632), EventLogEntryType.Information, EncodedStrings.DecodeString(-393505657))
+            AppContext.Instance.Log(ex, EncodedStrings.DecodeString(-393505632), EventLogEntryType.Information, EncodedStrings.DecodeString(-393505657))
         End Try
     End Sub
 
     <System.Runtime.ConstrainedExecution.PrePrepareMethod()> _
     Public Sub LoadReportFiles()
         System.Runtime.CompilerServices.RuntimeHelpers.PrepareConstrainedRegions()
-        Dim files As String()
         Try
-            If Directory.Exists(AppContext.awl().azc().awy()) Then
+            If Directory.Exists(reportFolder) Then
                 ' Items are appended without clearing, so a second call lists each file twice. Tag
                 ' keeps the full path for the selection handler.
-                files = Directory.GetFiles(reportFolder)
-                For Each reportPath As String In files
-                    FileNameListView.Items.Add(Path.GetFileNameWithoutExtension(reportPath).ToString()).Tag = reportPath
+                For Each reportPath As String In Directory.GetFiles(reportFolder)
+                    FileNameListView.Items.Add(Path.GetFileNameWithoutExtension(reportPath)).Tag = reportPath
                 Next
             End If
         Catch ex As Exception
-            AppContext.awj().dl(ex, EncodedStrings.DecodeString(-393505632), EventLogEntryType.Information, EncodedStrings.DecodeString(-393505657))
+            AppContext.Instance.Log(ex, EncodedStrings.DecodeString(-393505632), EventLogEntryType.Information, EncodedStrings.DecodeString(-393505657))
         End Try
     End Sub
 
@@ -50,7 +48,7 @@ Friend NotInheritable Class ReportBrowserForm
                 reportHelper.loadListViewData(ReportListView, FileNameListView.SelectedItems(0).Tag.ToString())
             End If
         Catch ex As Exception
-            AppContext.awj().dl(ex, EncodedStrings.DecodeString(-393505632), EventLogEntryType.Information, EncodedStrings.DecodeString(-393505657))
+            AppContext.Instance.Log(ex, EncodedStrings.DecodeString(-393505632), EventLogEntryType.Information, EncodedStrings.DecodeString(-393505657))
         End Try
     End Sub
 End Class

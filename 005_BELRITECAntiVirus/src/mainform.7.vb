@@ -301,7 +301,7 @@ Partial Friend NotInheritable Class MainForm
         Twister.NewMessage(EncodedStrings.DecodeString(-393482682) & Now.ToString())
     End Sub
 
-    Private Sub GetCheckBox13_CheckedChanged(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub RunAtStartupCheckBox_CheckedChanged(ByVal sender As Object, ByVal e As EventArgs)
         AppContext.Services().Log(EncodedStrings.DecodeString(-393482734), GetCheckBox13.Checked)
         If GetCheckBox13.Checked Then
             ' The command text is built only when enabling. Disabling calls the two-argument
@@ -481,7 +481,7 @@ Partial Friend NotInheritable Class MainForm
         ApplySchedule()
     End Sub
 
-    Private Sub GetComboBox25_SelectedIndexChanged(ByVal sender As Object, ByVal e As EventArgs) Handles FoundHereCombo.SelectedIndexChanged
+    Private Sub CompleteScanPeriodCombo_SelectedIndexChanged(ByVal sender As Object, ByVal e As EventArgs) Handles FoundHereCombo.SelectedIndexChanged
         ' The date picker and its label are shown for only one period choice.
         If GetComboBox25.SelectedItem = EncodedStrings.DecodeString(-393484490) Then
             GetDateTimePicker28.Visible = True
@@ -498,7 +498,7 @@ Partial Friend NotInheritable Class MainForm
         ApplySchedule()
     End Sub
 
-    Private Sub GetComboBox24_SelectedIndexChanged(ByVal sender As Object, ByVal e As EventArgs) Handles ComboBox5.SelectedIndexChanged
+    Private Sub CompleteScanTimeCombo_SelectedIndexChanged(ByVal sender As Object, ByVal e As EventArgs) Handles ComboBox5.SelectedIndexChanged
         ' Throws NullReferenceException if the event fires with no item selected.
         AppSettings.Instance().CompleteSystemScanTime = GetComboBox24.SelectedItem.ToString()
         AppSettings.Instance().Save()
@@ -568,7 +568,7 @@ Partial Friend NotInheritable Class MainForm
         Application.DoEvents()
     End Sub
 
-    Private Sub GetMenuItem69_CheckedChanged(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub LogScanMessagesMenuItem_CheckedChanged(ByVal sender As Object, ByVal e As EventArgs)
         _isScanning = GetMenuItem69.Checked
     End Sub
 
