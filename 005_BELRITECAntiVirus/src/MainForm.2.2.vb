@@ -17,7 +17,7 @@ Partial Friend Class MainForm
     ''' Folder under the application base directory, ending in a separator so file names can be
     ''' appended directly.
     ''' </summary>
-    Dim DascomPath As String = AppDomain.CurrentDomain.BaseDirectory.ToString() & "\DASCOMLIB\"
+    Dim DascomPath As String = AppDomain.CurrentDomain.BaseDirectory & "\DASCOMLIB\"
     Friend WithEvents Scheduler As New Schedule.ScheduleTimer()
     Friend WithEvents Engine As New ScanEngine()
     ''' <summary>

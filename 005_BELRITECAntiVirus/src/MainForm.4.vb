@@ -34,18 +34,18 @@ Partial Friend NotInheritable Class MainForm
     End Sub
 
     Public Sub PlayStartSound()
-        Dim loopSound As New SoundPlayer(SoundResources.SurvivorVersion2)
-        loopSound.Play()
+        Dim player As New SoundPlayer(SoundResources.SurvivorVersion2)
+        player.Play()
     End Sub
 
     Public Sub PlayEndSound()
-        Dim loopSound As New SoundPlayer(SoundResources.MurdergassBySombre)
-        loopSound.Play()
+        Dim player As New SoundPlayer(SoundResources.MurdergassBySombre)
+        player.Play()
     End Sub
 
     Public Sub PlayErrorSound()
-        Dim loopSound As New SoundPlayer(SoundResources.RiverFlowsInYou)
-        loopSound.Play()
+        Dim player As New SoundPlayer(SoundResources.RiverFlowsInYou)
+        player.Play()
     End Sub
 
     ''' <summary>
@@ -103,14 +103,14 @@ Partial Friend NotInheritable Class MainForm
     ''' </summary>
     Private Function BuildDriveList() As String
         Dim value As String = String.Empty
-        Dim prependcomma As Boolean = False
+        Dim prependAnd As Boolean = False
         For Each d As String In shc.OnDemandDrivesBeingScannedList
-            If prependcomma Then
+            If prependAnd Then
                 value &= " and " & d
             Else
                 value &= d
             End If
-            prependcomma = True
+            prependAnd = True
         Next
         Return value
     End Function
@@ -198,26 +198,24 @@ Partial Friend NotInheritable Class MainForm
         If OnWindowThread(AddressOf RefreshProcessList) Then Return
 
         GetListView35.Items.Clear()
-        Dim TheProcessList() As Process
-        TheProcessList = Process.GetProcesses
-        Dim a_item As ListViewItem
-        For Each TheProcess As Process In TheProcessList
+        Dim processItem As ListViewItem
+        For Each TheProcess As Process In Process.GetProcesses
             ' A process that ends while the list is made is left out.
             If TheProcess.HasExited Then Continue For
-            a_item = GetListView35.Items.Add(TheProcess.ProcessName)
+            processItem = GetListView35.Items.Add(TheProcess.ProcessName)
             ' Tag keeps the Process object so later handlers can act on the listed process. The
             ' sub-items must stay in the same order as the list's columns.
-            a_item.Tag = TheProcess
-            a_item.SubItems.Add(CStr(TheProcess.Id))
-            a_item.SubItems.Add(TheProcess.VirtualMemorySize64.ToString)
-            a_item.SubItems.Add(CStr(TheProcess.NonpagedSystemMemorySize64))
-            a_item.SubItems.Add(CStr(TheProcess.PagedMemorySize64))
-            a_item.SubItems.Add(CStr(TheProcess.PagedSystemMemorySize64))
-            a_item.SubItems.Add(CStr(TheProcess.PeakPagedMemorySize64))
-            a_item.SubItems.Add(CStr(TheProcess.PeakVirtualMemorySize64))
-            a_item.SubItems.Add(CStr(TheProcess.PeakWorkingSet64))
-            a_item.SubItems.Add(CStr(TheProcess.PrivateMemorySize64))
-            a_item.SubItems.Add(CStr(TheProcess.WorkingSet64))
+            processItem.Tag = TheProcess
+            processItem.SubItems.Add(CStr(TheProcess.Id))
+            processItem.SubItems.Add(TheProcess.VirtualMemorySize64.ToString)
+            processItem.SubItems.Add(CStr(TheProcess.NonpagedSystemMemorySize64))
+            processItem.SubItems.Add(CStr(TheProcess.PagedMemorySize64))
+            processItem.SubItems.Add(CStr(TheProcess.PagedSystemMemorySize64))
+            processItem.SubItems.Add(CStr(TheProcess.PeakPagedMemorySize64))
+            processItem.SubItems.Add(CStr(TheProcess.PeakVirtualMemorySize64))
+            processItem.SubItems.Add(CStr(TheProcess.PeakWorkingSet64))
+            processItem.SubItems.Add(CStr(TheProcess.PrivateMemorySize64))
+            processItem.SubItems.Add(CStr(TheProcess.WorkingSet64))
             ' Pumping messages for each process keeps the window responsive while a long list
             ' fills.
             AppContext.Instance.DoEvents()
@@ -290,11 +288,11 @@ Partial Friend NotInheritable Class MainForm
     Private Sub LoadSettings()
         Try
             SetConfig()
-            TraceLog.LogMessage(("LoadMainAfterWizardIfReqired"))
+            TraceLog.LogMessage("LoadMainAfterWizardIfReqired")
             GetTextBox20.Text = shc.QuarantineFolder
             txtExclude.Text = shc.ExcludeFileFilter
 
-            TrayIcon.ShowBalloonTip(10, String.Empty, Application.ProductName.ToString() & vbCrLf & AppContext.Instance.GetVersionInfo() & EncodedStrings.DecodeString(-393479205), ToolTipIcon.None)
+            TrayIcon.ShowBalloonTip(10, String.Empty, Application.ProductName & vbCrLf & AppContext.Instance.GetVersionInfo() & EncodedStrings.DecodeString(-393479205), ToolTipIcon.None)
             ScanThread = New Threading.Thread(AddressOf PlayEndSound)
             ScanThread.Start()
             txtExclude.Text = shc.ExcludeFileFilter
@@ -446,7 +444,7 @@ Partial Friend NotInheritable Class MainForm
         ' A stored date below the picker's range (the time-only default) shows as today.
         GetDateTimePicker28.Value = If(AppSettings.Instance.CompleteSystemScanStartingFrom < GetDateTimePicker28.MinDate, Today, AppSettings.Instance.CompleteSystemScanStartingFrom)
 
-        TraceLog.LogMessage(("LoadMainAfterWizardIfReqired done"))
+        TraceLog.LogMessage("LoadMainAfterWizardIfReqired done")
 
     End Sub
 

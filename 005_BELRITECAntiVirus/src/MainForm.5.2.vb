@@ -106,30 +106,30 @@ Partial Friend Class MainForm
 #End Region
 
     Public Sub playSubSonarSound()
-        Dim m_oSoundPlayer As New System.Media.SoundPlayer( _
+        Dim player As New System.Media.SoundPlayer( _
                      Sound.SubSonar)
         ' Unlike the other sound helpers this one loops instead of playing once, and the player is
         ' not kept after the method returns.
-        m_oSoundPlayer.PlayLooping()
+        player.PlayLooping()
     End Sub
     Public Sub playSubDiveSound()
-        Dim m_oSoundPlayer As New System.Media.SoundPlayer( _
+        Dim player As New System.Media.SoundPlayer( _
                      Sound.SubDive)
-        m_oSoundPlayer.Play()
+        player.Play()
     End Sub
     Public Sub playBugleSound()
-        Dim m_oSoundPlayer As New System.Media.SoundPlayer( _
+        Dim player As New System.Media.SoundPlayer( _
                      Sound.Bugle)
-        m_oSoundPlayer.Play()
+        player.Play()
     End Sub
     Public Sub playBuzzerSound()
-        Dim m_oSoundPlayer As New System.Media.SoundPlayer( _
+        Dim player As New System.Media.SoundPlayer( _
                      Sound.Buzzer)
-        m_oSoundPlayer.Play()
+        player.Play()
     End Sub
 
     'Scan the program folder
-    Public Sub scanDrive()
+    Public Sub ScanProgramFolder()
         Scanner.ScanPath("%PROGRAMFILES%\Belritec")
     End Sub
 
@@ -138,7 +138,7 @@ Partial Friend Class MainForm
     ''' Prepends the scan start time to the status text
     ''' </summary>
     ''' <remarks></remarks>
-    Private Sub cScanner_MouseDown()
+    Private Sub PrependScanStartTime()
         ' The newest line goes on top. DoEvents lets the label repaint mid-scan but also runs
         ' other queued events, so handlers can re-enter here.
         LABEL_SCANTEXT.Text = "Scanning Started: " & Now.ToString & vbCrLf & LABEL_SCANTEXT.Text
@@ -149,7 +149,7 @@ Partial Friend Class MainForm
     ''' Prepends the scan stop time to the status text
     ''' </summary>
     ''' <remarks></remarks>
-    Private Sub cScanner_MouseUp()
+    Private Sub PrependScanStopTime()
         LABEL_SCANTEXT.Text = "Scanning Stopped : " & Now.ToString & vbCrLf & LABEL_SCANTEXT.Text
         Application.DoEvents()
     End Sub
@@ -353,10 +353,10 @@ Partial Friend Class MainForm
     Private Sub MainForm_DragDrop(ByVal sender As Object, ByVal e As System.Windows.Forms.DragEventArgs)
         'Trap Drag and Drop
         If e.Data.GetDataPresent(DataFormats.FileDrop) Then
-            Dim fls As Array
-            fls = e.Data.GetData(DataFormats.FileDrop)
+            Dim droppedFiles As Array
+            droppedFiles = e.Data.GetData(DataFormats.FileDrop)
             ' Only the first dropped file is scanned; the rest are ignored.
-            Scanner.ScanFile(fls.GetValue(0).ToString)
+            Scanner.ScanFile(droppedFiles.GetValue(0).ToString)
         End If
     End Sub
 

@@ -107,7 +107,7 @@ Partial Friend NotInheritable Class MainForm
 
                 ' BeginInvoke only queues the callback. It runs on the UI thread when the message
                 ' loop processes it, not at this point.
-                Me.ReportDetailLabel.BeginInvoke(Me._reloadCallback)
+                Me.ReportDetailLabel.BeginInvoke(Me._titleWithVersionCallback)
                 Try
                     ' A missing quarantine file leaves the list empty without logging. A load
                     ' failure is logged as Error, unlike the other steps here.
@@ -129,8 +129,8 @@ Partial Friend NotInheritable Class MainForm
                         ' OfflineLicenseExpires is read as minutes, so 1500 gives 1 day 1 hour. A
                         ' non-numeric value makes CInt throw. That skips everything up to the
                         ' outer Catch, including the feature panels and host addresses.
-                        Dim TS As TimeSpan = New TimeSpan(0, CInt(AppContext.GetCurrent().GetVariableValue("OfflineLicenseExpires")), 0)
-                        Me.OfflineExpiresLabel.Text = AppContext.GetCurrent().GetStrings().GetString("UI_Messages_string14") & ": " & Helper.TimeSpanInWords(TS)
+                        Dim offlineTimeLeft As TimeSpan = New TimeSpan(0, CInt(AppContext.GetCurrent().GetVariableValue("OfflineLicenseExpires")), 0)
+                        Me.OfflineExpiresLabel.Text = AppContext.GetCurrent().GetStrings().GetString("UI_Messages_string14") & ": " & Helper.TimeSpanInWords(offlineTimeLeft)
                     End If
                     Me.GetLabel9.Text = AppContext.GetCurrent().GetStrings().GetString("UI_Messages_string3") & ": " & AppContext.GetCurrent().GetVariableValue("DaysRemaining")
                 End If
@@ -205,7 +205,7 @@ Partial Friend NotInheritable Class MainForm
                 Try
                     ' The absence of 0.dat in the application folder is treated as having no
                     ' definitions database, so an update is started and the notice label is shown.
-                    If Not File.Exists(AppDomain.CurrentDomain.BaseDirectory.ToString() & "0.dat") Then
+                    If Not File.Exists(AppDomain.CurrentDomain.BaseDirectory & "0.dat") Then
                         Me.DbAvailableLabel.Visible = True
                         Me.ScanEngine.doMainDBUpdate()
                     End If
@@ -311,8 +311,8 @@ Partial Friend NotInheritable Class MainForm
 
     End Sub
 
-    Private Sub OnSessionEnding(ByVal e As Boolean)
-        Me.ShieldPictureBox.Visible = e
+    Private Sub SetShieldVisible(ByVal shieldVisible As Boolean)
+        Me.ShieldPictureBox.Visible = shieldVisible
     End Sub
 
     ''' <summary>
@@ -321,19 +321,19 @@ Partial Friend NotInheritable Class MainForm
     ''' </summary>
     Private Sub ShowHostAddresses()
         Try
-            Dim HostName As String = "Hostname= " & Dns.GetHostName() & vbNewLine
-            Dim lstIPs() As IPAddress = Dns.GetHostAddresses(Dns.GetHostName())
-            For Each lst As IPAddress In lstIPs
-                HostName = HostName & lst.ToString() & vbNewLine
+            Dim hostText As String = "Hostname= " & Dns.GetHostName() & vbNewLine
+            Dim hostAddresses() As IPAddress = Dns.GetHostAddresses(Dns.GetHostName())
+            For Each hostAddress As IPAddress In hostAddresses
+                hostText = hostText & hostAddress.ToString() & vbNewLine
             Next
             ' BeginInvoke marshals the label update to the UI thread.
-            Me.HostInfoLabel.BeginInvoke(Me._ipDisplayCallback, HostName)
+            Me.HostInfoLabel.BeginInvoke(Me._ipDisplayCallback, hostText)
         Catch ex As Exception
             AppContext.GetCurrent().WriteEntry(ex.Message, "", EventLogEntryType.Information, "")
         End Try
     End Sub
 
-    Private Sub SetStatusText2(ByVal strHostName As String)
+    Private Sub SetHostInfoText(ByVal strHostName As String)
         Me.HostInfoLabel.Text = strHostName
     End Sub
 
@@ -350,28 +350,28 @@ Partial Friend NotInheritable Class MainForm
             If File.Exists(Path.GetDirectoryName(Assembly.GetCallingAssembly().Location) & Path.DirectorySeparatorChar & "Stylish.resources") Then
                 Global.LicenseValidator.TraceLog.Write("Starting setTrayIcon")
                 Me.BrandPictureBox.Visible = True
-                Me.BrandPictureBox.BeginInvoke(Me._licenseValidator)
-                Dim Icon1 As Color = ReadBackColor()
+                Me.BrandPictureBox.BeginInvoke(Me._loadLogoCallback)
+                Dim brandColor As Color = ReadBackColor()
                 ' Nothing converts to Color.Empty, so a colour is applied only when one was
                 ' actually read and it is not Transparent.
-                If Icon1 <> Nothing AndAlso Icon1 <> Color.Transparent Then
-                    Me.BrandPictureBox.BackColor = Icon1
-                    Me.GetLinkLabel76.BackColor = Icon1
-                    Me.GetLinkLabel75.BackColor = Icon1
-                    Me.GetLinkLabel77.BackColor = Icon1
-                    Me.ThirdLinkLabel.BackColor = Icon1
-                    Me.FifthLinkLabel.BackColor = Icon1
-                    Me.SixthLinkLabel.BackColor = Icon1
-                    Me.SecondLinkLabel.BackColor = Icon1
-                    Me.SeventhLinkLabel.BackColor = Icon1
-                    Me.FirstLinkLabel.BackColor = Icon1
-                    Me.ThemePanel.BackColor = Icon1
-                    Me.FourthLinkLabel.BackColor = Icon1
-                    Me.ResultLabelOne.BackColor = Icon1
-                    Me.GlowLabel.BackColor = Icon1
-                    Me.LogoPictureBox.BackColor = Icon1
-                    Me.TitleLabel.BackColor = Icon1
-                    Me.GetLinkLabel62.BackColor = Icon1
+                If brandColor <> Nothing AndAlso brandColor <> Color.Transparent Then
+                    Me.BrandPictureBox.BackColor = brandColor
+                    Me.GetLinkLabel76.BackColor = brandColor
+                    Me.GetLinkLabel75.BackColor = brandColor
+                    Me.GetLinkLabel77.BackColor = brandColor
+                    Me.ThirdLinkLabel.BackColor = brandColor
+                    Me.FifthLinkLabel.BackColor = brandColor
+                    Me.SixthLinkLabel.BackColor = brandColor
+                    Me.SecondLinkLabel.BackColor = brandColor
+                    Me.SeventhLinkLabel.BackColor = brandColor
+                    Me.FirstLinkLabel.BackColor = brandColor
+                    Me.ThemePanel.BackColor = brandColor
+                    Me.FourthLinkLabel.BackColor = brandColor
+                    Me.ResultLabelOne.BackColor = brandColor
+                    Me.GlowLabel.BackColor = brandColor
+                    Me.LogoPictureBox.BackColor = brandColor
+                    Me.TitleLabel.BackColor = brandColor
+                    Me.GetLinkLabel62.BackColor = brandColor
                 End If
                 ' Link labels get LinkColor, while the plain labels ResultLabelOne and TitleLabel
                 ' get it as ForeColor.
@@ -445,8 +445,7 @@ Partial Friend NotInheritable Class MainForm
     ''' </summary>
     Private Shared Function LoadBitmapResource() As Bitmap
         Dim resources As ResourceManager = ResourceManager.CreateFileBasedResourceManager(Path.GetDirectoryName(Assembly.GetExecutingAssembly().Location) & Path.DirectorySeparatorChar & "", "", Nothing)
-        Dim logo As Bitmap = CType(resources.GetObject(""), Bitmap)
-        Return logo
+        Return CType(resources.GetObject(""), Bitmap)
     End Function
 
     ''' <summary>
