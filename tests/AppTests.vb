@@ -7,7 +7,6 @@ Public Class AppTests
     <Fact>
     Public Sub EveryLoggingNameWritesToTheOneLog()
         Dim ex As New InvalidOperationException("disk gone")
-        AppContext.awj().dl(ex, "dl", EventLogEntryType.Information, "")
         AppContext.GetCurrent().WriteEntry(ex.Message, "WriteEntry", EventLogEntryType.Error, "")
         AppContext.GetCurrent().WriteEventLog(ex, "WriteEventLog", EventLogEntryType.Information, "")
         AppContext.Instance.LogEvent(ex.Message, "LogEvent", EventLogEntryType.Information, "")
@@ -16,7 +15,7 @@ Public Class AppTests
         AppContext.Services().Log(ex.ToString(), "Log", EventLogEntryType.Information, "")
         Program.Application.STARTUP_CORE2LOG(ex.Message, "STARTUP_CORE2LOG", EventLogEntryType.Information, "")
         Global.LicenseValidator.TraceLog.Write("TraceLog")
-        For Each name In {"dl", "WriteEntry", "WriteEventLog", "LogEvent", "LogError", "LogException", "Log", "STARTUP_CORE2LOG", "TraceLog"}
+        For Each name In {"WriteEntry", "WriteEventLog", "LogEvent", "LogError", "LogException", "Log", "STARTUP_CORE2LOG", "TraceLog"}
             Assert.True(AppContext.Instance.Entries.Any(Function(entry) entry.Contains(name)), name)
         Next
 

@@ -28,10 +28,6 @@ Friend NotInheritable Class AppContext
         End SyncLock
     End Sub
 
-    Public Sub dl(ByVal ParamArray entry As Object())
-        Log(entry)
-    End Sub
-
     Public Sub WriteEntry(ByVal ParamArray entry As Object())
         Log(entry)
     End Sub
@@ -49,14 +45,6 @@ Friend NotInheritable Class AppContext
     End Sub
 
     Public Sub LogException(ByVal ParamArray entry As Object())
-        Log(entry)
-    End Sub
-
-    Public Sub DebugLog(ByVal ParamArray entry As Object())
-        Log(entry)
-    End Sub
-
-    Public Sub WriteXml(ByVal ParamArray entry As Object())
         Log(entry)
     End Sub
 

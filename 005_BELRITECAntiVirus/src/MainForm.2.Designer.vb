@@ -4,7 +4,7 @@ Partial Friend NotInheritable Class MainForm
     Friend WithEvents startRealtimeOnAccessMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents showScanReportsMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents helpMenuItem As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents aboutMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ResumeProtectionMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents forceDailyUpdateMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents rebootScanEngineMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents lastScanDurationLabel As System.Windows.Forms.Label

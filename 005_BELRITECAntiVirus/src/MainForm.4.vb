@@ -56,18 +56,18 @@ Partial Friend NotInheritable Class MainForm
     End Sub
 
     Private Sub ReportStarted()
-        shc.NewMessage("Real Time Enabled " & Now.ToString("ddd, dd MMM yyyy", Globalization.CultureInfo.CreateSpecificCulture("en-US")))
+        Engine.NewMessage("Real Time Enabled " & Now.ToString("ddd, dd MMM yyyy", Globalization.CultureInfo.CreateSpecificCulture("en-US")))
         Application.DoEvents()
     End Sub
 
     Private Sub ReportFinished()
-        shc.NewMessage("Real Time Disabled " & Now.ToString("ddd, dd MMM yyyy", Globalization.CultureInfo.CreateSpecificCulture("en-US")))
+        Engine.NewMessage("Real Time Disabled " & Now.ToString("ddd, dd MMM yyyy", Globalization.CultureInfo.CreateSpecificCulture("en-US")))
         Application.DoEvents()
     End Sub
 
     Private Sub BeginStatusUpdate(ByVal file As String) Handles Engine.OnItemProgress
         ' On the window's thread: SpeakFileScanned pumps the window's messages.
-        Me.BeginInvoke(StatusUpdater, file)
+        Me.BeginInvoke(_speakFileScannedCallback, file)
     End Sub
 
     Private Sub SpeakFileScanned(ByVal file As String)
@@ -76,23 +76,23 @@ Partial Friend NotInheritable Class MainForm
 
         ' In quick scan mode every file is announced. In other modes only the drive list is
         ' spoken, and only once for each MarkSpeakPending call.
-        If shc.OnDemandScanMode = OnDemandScanModeType.QuickScan Then
+        If Engine.OnDemandScanMode = OnDemandScanModeType.QuickScan Then
 
             ' BeginInvoke queues the label update on the UI thread and does not wait for it.
-            ProgressPercentLabel.BeginInvoke(SpeakCompletedHandler, SpeechPrefix & " " & file)
-            shc.OnDemandScanMode = OnDemandScanModeType.QuickScan
-            shc.Speak(SpeechPrefix & " " & file)
+            lblScanStatusAlert.BeginInvoke(_statusTextCallback, SpeechPrefix & " " & file)
+            Engine.OnDemandScanMode = OnDemandScanModeType.QuickScan
+            Engine.Speak(SpeechPrefix & " " & file)
         Else
             If SpeakPending Then
                 DrivesBeingScanned = BuildDriveList()
-                ProgressPercentLabel.BeginInvoke(SpeakCompletedHandler, SpeechPrefix & " " & DrivesBeingScanned)
-                shc.Speak(SpeechPrefix & " " & DrivesBeingScanned)
+                lblScanStatusAlert.BeginInvoke(_statusTextCallback, SpeechPrefix & " " & DrivesBeingScanned)
+                Engine.Speak(SpeechPrefix & " " & DrivesBeingScanned)
                 SpeakPending = False
             End If
 
         End If
 
-        shc.UpdateProgress(ScanProgressBar2.Value + 1)
+        Engine.UpdateProgress(ScanProgressBar2.Value + 1)
         Application.DoEvents()
 
     End Sub
@@ -104,7 +104,7 @@ Partial Friend NotInheritable Class MainForm
     Private Function BuildDriveList() As String
         Dim value As String = String.Empty
         Dim prependAnd As Boolean = False
-        For Each d As String In shc.OnDemandDrivesBeingScannedList
+        For Each d As String In Engine.OnDemandDrivesBeingScannedList
             If prependAnd Then
                 value &= " and " & d
             Else
@@ -117,8 +117,8 @@ Partial Friend NotInheritable Class MainForm
 
     Private Sub SetStatusText(ByVal filename As String)
         ' The lock only serialises writers that also lock the label.
-        SyncLock ProgressPercentLabel
-            ProgressPercentLabel.Text = filename
+        SyncLock lblScanStatusAlert
+            lblScanStatusAlert.Text = filename
         End SyncLock
     End Sub
 
@@ -126,15 +126,15 @@ Partial Friend NotInheritable Class MainForm
     End Sub
 
     Private Sub ShowScanSummary()
-        GetListView35.Items.Clear()
+        processListView.Items.Clear()
         LogTextBox.Text = String.Empty
-        shc.scan()
-        Me.InfoLabelFive.Text = "Scan Duration: " & shc.Duration.ToString()
-        Me.InfoLabelFive.Text = ElapsedPrefix & " " & shc.Duration.ToString()
+        Engine.scan()
+        Me.lblScanDuration.Text = "Scan Duration: " & Engine.Duration.ToString()
+        Me.lblScanDuration.Text = ElapsedPrefix & " " & Engine.Duration.ToString()
         RefreshProcessList()
         ' Errors collected during the scan are logged after the summary and process list are
         ' refreshed.
-        For Each ex As Exception In shc.Exceptions
+        For Each ex As Exception In Engine.Exceptions
             AppContext.Instance.LogEvent(ex.ToString, EncodedStrings.DecodeString(-393505632), EventLogEntryType.Information, EncodedStrings.DecodeString(-393505657))
         Next
     End Sub
@@ -142,7 +142,7 @@ Partial Friend NotInheritable Class MainForm
     Private Sub OnFileDropped(ByVal sender As System.Object, ByVal e As System.Windows.Forms.DragEventArgs)
         If TypeOf e.Data?.GetData(DataFormats.FileDrop) IsNot String() Then Return
         PrepareScan()
-        shc.ScanDataObject(e.Data)
+        Engine.ScanDataObject(e.Data)
     End Sub
 
     Private Sub OnFileDragEnter(ByVal sender As System.Object, ByVal e As System.Windows.Forms.DragEventArgs)
@@ -153,7 +153,7 @@ Partial Friend NotInheritable Class MainForm
 
     Public Sub AppendMessage(ByVal message As String)
         ' The new message is put in front of the existing text, so the newest entry is on top.
-        LogTextBox.BeginInvoke(MessageAppender, message & EncodedStrings.DecodeString(-393508916) & LogTextBox.Text)
+        LogTextBox.BeginInvoke(_reportStartedCallback, message & EncodedStrings.DecodeString(-393508916) & LogTextBox.Text)
         AppContext.Instance.DoEvents()
     End Sub
 
@@ -189,7 +189,7 @@ Partial Friend NotInheritable Class MainForm
     Public Sub RefreshProcessListAsync()
         ' The delegate runs RefreshProcessList on a thread-pool thread, and the caller does not
         ' wait for it.
-        Dim TaskDelegate As New ClosedHandler(AddressOf RefreshProcessList)
+        Dim TaskDelegate As New ProcessListCallback(AddressOf RefreshProcessList)
         TaskDelegate.BeginInvoke(Nothing, Nothing)
 
     End Sub
@@ -197,12 +197,12 @@ Partial Friend NotInheritable Class MainForm
     Public Sub RefreshProcessList()
         If OnWindowThread(AddressOf RefreshProcessList) Then Return
 
-        GetListView35.Items.Clear()
+        processListView.Items.Clear()
         Dim processItem As ListViewItem
         For Each TheProcess As Process In Process.GetProcesses
             ' A process that ends while the list is made is left out.
             If TheProcess.HasExited Then Continue For
-            processItem = GetListView35.Items.Add(TheProcess.ProcessName)
+            processItem = processListView.Items.Add(TheProcess.ProcessName)
             ' Tag keeps the Process object so later handlers can act on the listed process. The
             ' sub-items must stay in the same order as the list's columns.
             processItem.Tag = TheProcess
@@ -236,7 +236,7 @@ Partial Friend NotInheritable Class MainForm
             tcMainTabs.SelectedTab = FourthTabPage
             Exit Sub
         End If
-        shc.Clean()
+        Engine.Clean()
         RefreshProcessList()
 
     End Sub
@@ -252,21 +252,21 @@ Partial Friend NotInheritable Class MainForm
                 Exit Sub
             End If
 
-            tmrInactivity.Stop()
+            StatusTimer.Stop()
             seScheduleTimer = Nothing
             ' The window is hidden first so it disappears while the scanner shuts down.
             Hide()
             ' The tray icon and its menu go with the window: left to their finalizers, they crash or hang the exit.
             TrayIcon.Visible = False : TrayIcon.ContextMenuStrip.Dispose() : TrayIcon.Dispose()
             AppContext.Instance.StatusMessage = "Closing Form"
-            shc.ShutDown()
+            Engine.ShutDown()
 
         Catch ex As Exception
             AppContext.Instance.LogEvent(ex.Message, EncodedStrings.DecodeString(-393505632), EventLogEntryType.Information, EncodedStrings.DecodeString(-393505657))
         Finally
             Try
-                If shc IsNot Nothing AndAlso Not e.Cancel Then
-                    shc.ShutDown()
+                If Engine IsNot Nothing AndAlso Not e.Cancel Then
+                    Engine.ShutDown()
                 End If
             Catch ex As Exception
                 AppContext.Instance.LogEvent(ex.Message, EncodedStrings.DecodeString(-393505632), EventLogEntryType.Information, EncodedStrings.DecodeString(-393505657))
@@ -289,22 +289,22 @@ Partial Friend NotInheritable Class MainForm
         Try
             SetConfig()
             TraceLog.LogMessage("LoadMainAfterWizardIfReqired")
-            GetTextBox20.Text = shc.QuarantineFolder
-            txtExclude.Text = shc.ExcludeFileFilter
+            QuarantineFolderTextBox.Text = Engine.QuarantineFolder
+            txtExclude.Text = Engine.ExcludeFileFilter
 
             TrayIcon.ShowBalloonTip(10, String.Empty, Application.ProductName & vbCrLf & AppContext.Instance.GetVersionInfo() & EncodedStrings.DecodeString(-393479205), ToolTipIcon.None)
             ScanThread = New Threading.Thread(AddressOf PlayEndSound)
             ScanThread.Start()
-            txtExclude.Text = shc.ExcludeFileFilter
+            txtExclude.Text = Engine.ExcludeFileFilter
 
             ' The bar is filled inversely to ScanJuice: Maximum 100 and ScanJuice 30 show 70. A
             ' result outside the bar's range throws, and the outer Catch then skips the rest of
             ' this block.
-            pbarFixer.Value = pbarFixer.Maximum - shc.ScanJuice
-            nudLimitCPU.Maximum = shc.DriveScanJuiceMin
+            ScanProgressBar2.Value = ScanProgressBar2.Maximum - Engine.ScanJuice
+            DriveScanJuiceTrackBar.Maximum = Engine.DriveScanJuiceMin
             ' With DriveScanJuiceMin 50 and DriveScanJuice 20, the control shows 30. A value
             ' outside the control's Minimum to Maximum range throws.
-            nudLimitCPU.Value = shc.DriveScanJuiceMin - shc.DriveScanJuice
+            DriveScanJuiceTrackBar.Value = Engine.DriveScanJuiceMin - Engine.DriveScanJuice
             Try
                 chkQuarantineInfectedFile.Checked = AppSettings.Instance.QuarantineInfectedFile
             Catch ex As Exception
@@ -318,11 +318,11 @@ Partial Friend NotInheritable Class MainForm
 
         End Try
         Try
-            ' A value of -1 means "download continuously", so the attempt count comes from shc
+            ' A value of -1 means "download continuously", so the attempt count comes from Engine
             ' instead.
             If AppSettings.Instance.DownloadAttempts = -1 Then
                 chkCheckandDownloadContinuously.Checked = True
-                nudAttemptDownloads.Value = shc.DownloadAttempts
+                nudAttemptDownloads.Value = Engine.DownloadAttempts
             Else
                 nudAttemptDownloads.Value = AppSettings.Instance.DownloadAttempts
             End If
@@ -341,7 +341,7 @@ Partial Friend NotInheritable Class MainForm
 
 
         Try
-            chkLegacyDefinitionUpdate.Checked = AppSettings.Instance.VerifyDefinitionsOnDownload
+            chkVerifyAutoDownload.Checked = AppSettings.Instance.VerifyDefinitionsOnDownload
         Catch ex As Exception
 
             AppContext.Instance.LogEvent(ex.Message, EncodedStrings.DecodeString(-393505632), EventLogEntryType.Information, EncodedStrings.DecodeString(-393505657))
@@ -349,50 +349,50 @@ Partial Friend NotInheritable Class MainForm
 
 
         Try
-            chkOnlyScanUnsignedFiles.Checked = shc.OnlyScanUnsignedFiles
+            chkOnlyScanUnsignedFiles.Checked = Engine.OnlyScanUnsignedFiles
         Catch ex As Exception
 
             AppContext.Instance.LogEvent(ex, EncodedStrings.DecodeString(-393505632), EventLogEntryType.Information, EncodedStrings.DecodeString(-393505657))
         End Try
 
         Try
-            chkPrioritiseOnAccess.Checked = shc.PrioritiseOnAccess
+            chkPrioritiseOnAccess.Checked = Engine.PrioritiseOnAccess
         Catch ex As Exception
 
             AppContext.Instance.LogEvent(ex, EncodedStrings.DecodeString(-393505632), EventLogEntryType.Information, EncodedStrings.DecodeString(-393505657))
         End Try
 
         Try
-            chkEnableVoice.Checked = shc.EnableSpeech
+            chkEnableVoice.Checked = Engine.EnableSpeech
         Catch ex As Exception
             AppContext.Instance.LogEvent(ex.Message, EncodedStrings.DecodeString(-393505632), EventLogEntryType.Information, EncodedStrings.DecodeString(-393505657))
         End Try
 
         Try
-            chkDirectInjection.Checked = shc.DirectInjection
+            chkDirectInjection.Checked = Engine.DirectInjection
         Catch ex As Exception
 
             AppContext.Instance.LogEvent(ex, EncodedStrings.DecodeString(-393505632), EventLogEntryType.Information, EncodedStrings.DecodeString(-393505657))
         End Try
 
         Try
-            chkFastScan.Checked = shc.FastScan
+            chkFastScan.Checked = Engine.FastScan
         Catch ex As Exception
 
             AppContext.Instance.LogEvent(ex, EncodedStrings.DecodeString(-393505632), EventLogEntryType.Information, EncodedStrings.DecodeString(-393505657))
         End Try
 
         Try
-            chkEnableProcessMon.Checked = shc.EnableProcessMonitoring
+            chkEnableProcessMon.Checked = Engine.EnableProcessMonitoring
         Catch ex As Exception
 
             AppContext.Instance.LogEvent(ex, EncodedStrings.DecodeString(-393505632), EventLogEntryType.Information, EncodedStrings.DecodeString(-393505657))
         End Try
 
         Try
-            ' This runs after the AppSettings value set above, so shc.QuarantineInfection decides
+            ' This runs after the AppSettings value set above, so Engine.QuarantineInfection decides
             ' the final state of the box.
-            chkQuarantineInfectedFile.Checked = shc.QuarantineInfection
+            chkQuarantineInfectedFile.Checked = Engine.QuarantineInfection
         Catch ex As Exception
 
             AppContext.Instance.LogEvent(ex, EncodedStrings.DecodeString(-393505632), EventLogEntryType.Information, EncodedStrings.DecodeString(-393505657))
@@ -416,7 +416,7 @@ Partial Friend NotInheritable Class MainForm
 
 
         Try
-            chkDefaultConserveMemory.Checked = shc.ConserveMemory
+            chkDefaultConserveMemory.Checked = Engine.ConserveMemory
         Catch ex As Exception
 
             AppContext.Instance.LogEvent(ex, EncodedStrings.DecodeString(-393505632), EventLogEntryType.Information, EncodedStrings.DecodeString(-393505657))
@@ -424,7 +424,7 @@ Partial Friend NotInheritable Class MainForm
 
 
         Try
-            chkPreFilterFiles.Checked = shc.PreFilterFiles
+            chkPreFilterFiles.Checked = Engine.PreFilterFiles
         Catch ex As Exception
 
             AppContext.Instance.LogEvent(ex, EncodedStrings.DecodeString(-393505632), EventLogEntryType.Information, EncodedStrings.DecodeString(-393505657))
@@ -438,11 +438,11 @@ Partial Friend NotInheritable Class MainForm
         If IsAdministrator() = False Then
             tcMainTabs.TabPages.Remove(LogTabPage)
         End If
-        tpVersionNumber.Text = CStr(AppSettings.Instance.DefinitionUpdates)
-        GetComboBox25.Text = AppSettings.Instance.CompleteSystemScanPeriod
-        GetComboBox24.Text = AppSettings.Instance.CompleteSystemScanTime
+        DefinitionUpdatesComboBox.Text = CStr(AppSettings.Instance.DefinitionUpdates)
+        cmbCompleteSCanInterval.Text = AppSettings.Instance.CompleteSystemScanPeriod
+        cmbTimeOfDay.Text = AppSettings.Instance.CompleteSystemScanTime
         ' A stored date below the picker's range (the time-only default) shows as today.
-        GetDateTimePicker28.Value = If(AppSettings.Instance.CompleteSystemScanStartingFrom < GetDateTimePicker28.MinDate, Today, AppSettings.Instance.CompleteSystemScanStartingFrom)
+        dateCompleteSystemScanStartingFrom.Value = If(AppSettings.Instance.CompleteSystemScanStartingFrom < dateCompleteSystemScanStartingFrom.MinDate, Today, AppSettings.Instance.CompleteSystemScanStartingFrom)
 
         TraceLog.LogMessage("LoadMainAfterWizardIfReqired done")
 

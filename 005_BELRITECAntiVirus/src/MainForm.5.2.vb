@@ -107,24 +107,24 @@ Partial Friend Class MainForm
 
     Public Sub playSubSonarSound()
         Dim player As New System.Media.SoundPlayer( _
-                     Sound.SubSonar)
+                     SoundResources.SubSonar)
         ' Unlike the other sound helpers this one loops instead of playing once, and the player is
         ' not kept after the method returns.
         player.PlayLooping()
     End Sub
     Public Sub playSubDiveSound()
         Dim player As New System.Media.SoundPlayer( _
-                     Sound.SubDive)
+                     SoundResources.SubDive)
         player.Play()
     End Sub
     Public Sub playBugleSound()
         Dim player As New System.Media.SoundPlayer( _
-                     Sound.Bugle)
+                     SoundResources.Bugle)
         player.Play()
     End Sub
     Public Sub playBuzzerSound()
         Dim player As New System.Media.SoundPlayer( _
-                     Sound.Buzzer)
+                     SoundResources.Buzzer)
         player.Play()
     End Sub
 
@@ -185,8 +185,8 @@ Partial Friend Class MainForm
             End If
             lstItem = lstFileEvents.Items.Add(e.FullPath)
             lstItem.SubItems.Add(e.ChangeType.ToString)
-            lstQueueCount.Text = ItemLabelConstants.FilesToScan & Scanner.FileScanQue.Count.ToString
-            lstQueueCount.Text = sRebrandedFilesCaption & ItemLabelConstants.FilesToScan & Scanner.FileScanQue.Count.ToString
+            lblQueueCount.Text = ItemLabelConstants.FilesToScan & Scanner.FileScanQue.Count.ToString
+            lblQueueCount.Text = sRebrandedFilesCaption & ItemLabelConstants.FilesToScan & Scanner.FileScanQue.Count.ToString
             Application.DoEvents()
         Catch ex As Exception
             ' Any failure is dropped silently: the event is not listed and nothing is logged.
@@ -227,8 +227,8 @@ Partial Friend Class MainForm
         Scanner.scan()
 
         'Display the results of the scan
-        LABEL_DURATION.Text = ItemLabelConstants.Stopped & Scanner.Duration.ToString
-        LABEL_DURATION.Text = sRebrandedDurationCaption & ItemLabelConstants.Stopped & Scanner.Duration.ToString
+        lblScanDuration.Text = ItemLabelConstants.Stopped & Scanner.Duration.ToString
+        lblScanDuration.Text = sRebrandedDurationCaption & ItemLabelConstants.Stopped & Scanner.Duration.ToString
 
         ShowMemoryProcess()
         ' Scanner exceptions are logged one by one only after the duration and process list are
@@ -260,7 +260,7 @@ Partial Friend Class MainForm
         If Not My.Application.GetServerRegistrationStatus(My.Settings.RegCode) _
             And Not My.Application.bRegistrationDaysLeft Then
 
-            tabMain.SelectedTab = tabRegistration
+            mainTabControl.SelectedTab = tabRegistration
         Else
             Scanner.Clean()
             ShowMemoryProcess()

@@ -73,7 +73,7 @@ Partial Friend NotInheritable Class MainForm
                     Me.WindowState = FormWindowState.Minimized
                     Me.Visible = False
                     UpdateTrayText()
-                    Me.MainTabControl.TabPages.Remove(Me.FifthTabPage)
+                    Me.MainTabControl.TabPages.Remove(Me.tpDiagnostics)
                 Catch ex As Exception
                     AppContext.GetCurrent().WriteEntry(ex.Message, "", EventLogEntryType.Information, "")
                 End Try
@@ -107,7 +107,7 @@ Partial Friend NotInheritable Class MainForm
 
                 ' BeginInvoke only queues the callback. It runs on the UI thread when the message
                 ' loop processes it, not at this point.
-                Me.ReportDetailLabel.BeginInvoke(Me._titleWithVersionCallback)
+                Me.TitleVersionLabel.BeginInvoke(Me._titleWithVersionCallback)
                 Try
                     ' A missing quarantine file leaves the list empty without logging. A load
                     ' failure is logged as Error, unlike the other steps here.
@@ -121,8 +121,8 @@ Partial Friend NotInheritable Class MainForm
                 AppContext.GetCurrent().WriteEntry("Quarantine Listview Count ", Me.QuarantineListView.Items.Count)
                 Me.InfoLabelThree.Text = "Protecting you against " & AppContext.GetCurrent().GetVariableValue("BlocksFound")
                 Me.InfoLabelThree.Text = AppContext.GetCurrent().GetStrings().GetString("UI_Messages_string7") & ": " & AppContext.GetCurrent().GetVariableValue("BlocksFound")
-                Me.FormTitleLabel.BeginInvoke(Me._configStore, New Object() {AppContext.GetCurrent().GetStrings().GetString("MainUI_Label0") & ": " & AppContext.GetCurrent().GetVariableValue("BlocksFound")})
-                Me.InfoLabelOne.BeginInvoke(Me._detailTextCallback, New Object() {AppContext.GetCurrent().GetStrings().GetString("Quarantine Listview Count ") & ": " & AppContext.GetCurrent().GetVariableValue("Quarantine Listview Count ")})
+                Me.titleLabel.BeginInvoke(Me._formTitleCallback, New Object() {AppContext.GetCurrent().GetStrings().GetString("MainUI_Label0") & ": " & AppContext.GetCurrent().GetVariableValue("BlocksFound")})
+                Me.quarantineLabel.BeginInvoke(Me._activityLabelCallback, New Object() {AppContext.GetCurrent().GetStrings().GetString("Quarantine Listview Count ") & ": " & AppContext.GetCurrent().GetVariableValue("Quarantine Listview Count ")})
                 If Not IsNothing(AppContext.GetCurrent().GetVariableValue("LicenseTimeSpan")) Then
                     Me.DetailLabelTwo.Text = AppContext.GetCurrent().GetStrings().GetString("UI_Messages_string9") & ": " & AppContext.GetCurrent().GetVariableValue("LicenseTimeSpan")
                     If AppContext.GetCurrent().GetVariableValue("OfflineLicenseExpires") IsNot Nothing Then
@@ -180,8 +180,8 @@ Partial Friend NotInheritable Class MainForm
 
                 ' This must follow the Select because it copies the title that the Select just
                 ' set.
-                Me.GetMenuItem72.Text = Me.Text & " v" & AppContext.GetCurrent().Info.Version.ToString()
-                Me.GetToolStripTextBox70.Enabled = False
+                Me.VersionMenuItem.Text = Me.Text & " v" & AppContext.GetCurrent().Info.Version.ToString()
+                Me.TrayStatusTextBox.Enabled = False
 
                 ' The thresholds are cumulative. Status 2 adds drive scanning, 3 adds the scan
                 ' panel, and 4 or above shows GetLinkLabel62 even when offline, overriding the
@@ -238,27 +238,27 @@ Partial Friend NotInheritable Class MainForm
                 If Me.ScanEngine.IsOnline Then
                     ' Both branches are identical except for the Boolean passed to the shield
                     ' picture.
-                    Me.VersionLabel2.BeginInvoke(Me.StatusCallback, "")
+                    Me.ProtectionStatusLabel.BeginInvoke(Me.StatusCallback, "")
                     ' The timestamp uses a fixed culture, so its format does not depend on the
                     ' machine's regional settings.
                     Me.ScanEngine.NewMessage("" & Now.ToString("G", CultureInfo.CreateSpecificCulture("es-MX")))
-                    Me.ShieldPictureBox.BeginInvoke(Me.PictureStateCallback, True)
+                    Me.ShieldPictureBox.BeginInvoke(Me._shieldVisibleCallback, True)
                 Else
-                    Me.VersionLabel2.BeginInvoke(Me.StatusCallback, "")
+                    Me.ProtectionStatusLabel.BeginInvoke(Me.StatusCallback, "")
                     Me.ScanEngine.NewMessage("" & Now.ToString("G", CultureInfo.CreateSpecificCulture("es-MX")))
-                    Me.ShieldPictureBox.BeginInvoke(Me.PictureStateCallback, False)
+                    Me.ShieldPictureBox.BeginInvoke(Me._shieldVisibleCallback, False)
                 End If
             Catch ex As Exception
                 AppContext.GetCurrent().WriteEntry(ex.ToString(), "", EventLogEntryType.Information, "")
             End Try
 
             Try
-                Me.MinimizePictureBox.Visible = False
-                Me.SizeLabel2.Visible = False
-                Me.ClosePictureBox.Visible = False
+                Me.UpdateBusyPictureBox.Visible = False
+                Me.UpdateBusyLabel.Visible = False
+                Me.DownloadBusyPictureBox.Visible = False
                 Me.InfoPictureBox.Visible = False
                 Me.WarningPictureBox.Visible = False
-                Me.TimeLabel2.Visible = False
+                Me.DownloadBusyLabel.Visible = False
                 Me.CountLabel.Visible = False
                 Me.PathLabel.Visible = False
 
@@ -288,9 +288,9 @@ Partial Friend NotInheritable Class MainForm
         Try
             ' Reparenting onto the progress bar makes the label draw over the bar. From here on,
             ' Location is relative to the bar's client area, not the form.
-            Me.FooterLabel.Parent = Me.ScanProgressBar2
-            Me.FooterLabel.ForeColor = Color.Black
-            Me.FooterLabel.Location = New System.Drawing.Point(115, 2)
+            Me.lblScanStatusAlert.Parent = Me.ScanProgressBar2
+            Me.lblScanStatusAlert.ForeColor = Color.Black
+            Me.lblScanStatusAlert.Location = New System.Drawing.Point(115, 2)
         Catch ex As Exception
             AppContext.GetCurrent().WriteEntry(ex, "", EventLogEntryType.Information, "")
         End Try
@@ -327,7 +327,7 @@ Partial Friend NotInheritable Class MainForm
                 hostText = hostText & hostAddress.ToString() & vbNewLine
             Next
             ' BeginInvoke marshals the label update to the UI thread.
-            Me.HostInfoLabel.BeginInvoke(Me._ipDisplayCallback, hostText)
+            Me.HostInfoLabel.BeginInvoke(Me._hostInfoTextCallback, hostText)
         Catch ex As Exception
             AppContext.GetCurrent().WriteEntry(ex.Message, "", EventLogEntryType.Information, "")
         End Try
@@ -338,7 +338,7 @@ Partial Friend NotInheritable Class MainForm
     End Sub
 
     Private Sub SetTitleWithVersion()
-        Me.ReportDetailLabel.Text = Me._baseTitle & ": " & Assembly.GetExecutingAssembly().GetName().Version.ToString()
+        Me.TitleVersionLabel.Text = Me._baseTitle & ": " & Assembly.GetExecutingAssembly().GetName().Version.ToString()
     End Sub
 
     ''' <summary>
@@ -408,7 +408,7 @@ Partial Friend NotInheritable Class MainForm
                     Dim homeUrl As String = ReadHomeUrl()
                     Dim homeUri As Uri = New Uri(homeUrl)
                     If Not String.IsNullOrEmpty(homeUrl) AndAlso homeUri.Host <> "" Then
-                        Me._engineVersion = homeUrl
+                        Me._homeUrl = homeUrl
                     End If
                 Catch ex As Exception
                     AppContext.GetCurrent().WriteEntry(ex, "", EventLogEntryType.Information, "")
@@ -417,7 +417,7 @@ Partial Friend NotInheritable Class MainForm
                     Dim supportUrl As String = ReadSupportUrl()
                     Dim supportUri As Uri = New Uri(supportUrl)
                     If Not String.IsNullOrEmpty(supportUrl) AndAlso supportUri.Host <> "" Then
-                        Me._definitionVersion = supportUrl
+                        Me._supportUrl = supportUrl
                     End If
                 Catch ex As Exception
                     AppContext.GetCurrent().WriteEntry(ex, "", EventLogEntryType.Information, "")

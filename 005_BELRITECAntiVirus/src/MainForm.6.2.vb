@@ -157,7 +157,7 @@ Partial Friend Class MainForm
 			
 			' This count is the scan queue's length, not the number of rows in the file change
 			' list.
-			lblItemCount.Text = "Item Count : " & vars.FileScanQue.Count.ToString
+			lblItemCount.Text = "Item Count : " & Engine.FileScanQue.Count.ToString
 			
 		Catch ex As Exception
 			' A failure while adding the row is dropped, and the change is simply not shown.
@@ -186,9 +186,9 @@ Partial Friend Class MainForm
 	Private Sub ScanJuice_ValueChanged(sender As Object, e As EventArgs)
 		
 		
-		' Each slider step lowers vars.ScanJuice by 2 from ScanJuiceMin, e.g. min 100 and
+		' Each slider step lowers Engine.ScanJuice by 2 from ScanJuiceMin, e.g. min 100 and
 		' slider 10 gives 80.
-		vars.ScanJuice=vars.ScanJuiceMin - (ScanJuice.Value * 2)
+		Engine.ScanJuice=Engine.ScanJuiceMin - (ScanJuice.Value * 2)
 		
 	End Sub
 	
@@ -220,17 +220,17 @@ Partial Friend Class MainForm
 			detectedItem.SubItems.Add(CStr(detected.ToUniversalTime()))
 			detectedItem.SubItems.Add(threatName)
 			
-			lblFilesScanned.Text = FilesScannedLabelText & " : " & vars.FilesScanned
-			lblItemCount.Text = ItemCountLabelText & " : " & vars.FileScanQue.Count.ToString & Space(20) & "Scan State - : " & vars.ScanState
+			lblFilesScanned.Text = FilesScannedLabelText & " : " & Engine.FilesScanned
+			lblItemCount.Text = ItemCountLabelText & " : " & Engine.FileScanQue.Count.ToString & Space(20) & "Scan State - : " & Engine.ScanState
 			lblScanDuration.Text = ScanDurationLabelText & " : " & BELRITECPCMed.Helper.TimeSpanInWords(getDuration())
 			
 			lblScanStatusAlert.ForeColor = Color.Red
 			lblScanStatusAlert.Text = PauseScanMenuItemText & " : " & filePath
 			
 										
-			If vars.doingScan Then
+			If Engine.doingScan Then
 				lblScanEndTime.Text = ElapsedTimeLabelText & " : " & BELRITECPCMed.Helper.TimeSpanInWords(Now - ScanStartTime)
-				lblScanFileCount.Text = PauseScanMenuItemText & " : " & vars.ScanFileCount
+				lblScanFileCount.Text = PauseScanMenuItemText & " : " & Engine.ScanFileCount
 			End If
 			
 			My.Application.SetStat("CountTotalFilesScanned", My.Application.GetStat("CountTotalFilesScanned") + 1)
@@ -240,7 +240,7 @@ Partial Friend Class MainForm
 			' Overwrites the previous line, so only the localized prefix is ever visible.
 			lblStatsFilesScanned.Text = TotalFilesScannedLabelText & " : " & My.Application.GetStat("CountTotalFilesScanned")
 
-			pnlDetections.Visible = True
+			lvwDetectionList.Visible = True
 			
 			' Every detection starts a new buzzer thread, and this field holds only the latest
 			' one.
@@ -264,8 +264,8 @@ Partial Friend Class MainForm
 		Try
 			filePath = System.IO.Path.GetFullPath(filePath)
 			
-			lblFilesScanned.Text = FilesScannedLabelText & " : " & vars.FilesScanned
-			lblItemCount.Text = ItemCountLabelText & " : " & vars.FileScanQue.Count.ToString & Space(20) & "Scan State - : " & vars.ScanState
+			lblFilesScanned.Text = FilesScannedLabelText & " : " & Engine.FilesScanned
+			lblItemCount.Text = ItemCountLabelText & " : " & Engine.FileScanQue.Count.ToString & Space(20) & "Scan State - : " & Engine.ScanState
 			
 			
 			lvwScannedFilesList.Items.Add(filePath)
@@ -277,9 +277,9 @@ Partial Friend Class MainForm
 			lblScanStatusAlert.ForeColor = Color.Green
 			lblScanStatusAlert.Text = PauseScanMenuItemText & " : " & filePath
 			
-			If vars.doingScan Then
+			If Engine.doingScan Then
 				lblScanEndTime.Text = ElapsedTimeLabelText & " : " & BELRITECPCMed.Helper.TimeSpanInWords(Now - ScanStartTime)
-				lblScanFileCount.Text = PauseScanMenuItemText & " : " & vars.ScanFileCount
+				lblScanFileCount.Text = PauseScanMenuItemText & " : " & Engine.ScanFileCount
 			End If
 			
 			updatePerformance()
@@ -298,8 +298,8 @@ Partial Friend Class MainForm
 		Try
 			filePath = System.IO.Path.GetFullPath(filePath)
 
-			lblFilesScanned.Text = FilesScannedLabelText & " : " & vars.FilesScanned
-			lblItemCount.Text = ItemCountLabelText & " : " & vars.FileScanQue.Count.ToString & Space(20) & "Scan State - : " & vars.ScanState
+			lblFilesScanned.Text = FilesScannedLabelText & " : " & Engine.FilesScanned
+			lblItemCount.Text = ItemCountLabelText & " : " & Engine.FileScanQue.Count.ToString & Space(20) & "Scan State - : " & Engine.ScanState
 			
 			Dim scannedItem As ListViewItem =  lvwScannedFilesList.Items.Add(filePath)
 			
@@ -366,28 +366,28 @@ Partial Friend Class MainForm
 	Private Sub MenuItemSetVaultPath_Click(sender As Object, e As EventArgs)
 		
 		' QuarantineFolder must not be Nothing here, or Length throws.
-		If vars.QuarantineFolder.Length > 0 Then
+		If Engine.QuarantineFolder.Length > 0 Then
 			
-			frmSelectLocationDialog.SelectedPath =vars.QuarantineFolder
+			FolderDialog.SelectedPath =Engine.QuarantineFolder
 			
 		End If
 		
-		frmSelectLocationDialog.ShowDialog()
+		FolderDialog.ShowDialog()
 		
 		' The dialog result is not checked. On Cancel, SelectedPath keeps its preset value, so
 		' the folder is reassigned unchanged.
-		If frmSelectLocationDialog.SelectedPath <> Nothing AndAlso frmSelectLocationDialog.SelectedPath.Length > 0 Then
+		If FolderDialog.SelectedPath <> Nothing AndAlso FolderDialog.SelectedPath.Length > 0 Then
 			
-			vars.QuarantineFolder = frmSelectLocationDialog.SelectedPath
+			Engine.QuarantineFolder = FolderDialog.SelectedPath
 			
-			lblVaultDir.Text = vars.QuarantineFolder
+			lblVaultDir.Text = Engine.QuarantineFolder
 		End If
 		
 	End Sub
 	
 	Private Sub BtnScanMemory_Click(sender As Object, e As EventArgs)
 
-		vars.StartMemoryScan()
+		Engine.StartMemoryScan()
 		
 	End Sub
 	
@@ -404,7 +404,7 @@ Partial Friend Class MainForm
 	Private Sub PauseTheScan()
 		
 		
-		vars.PauseFileProcessing()
+		Engine.PauseFileProcessing()
 		
 		
 		btnResumeUpdate.Enabled = True
@@ -425,7 +425,7 @@ Partial Friend Class MainForm
 	
 	Private Sub ResumeTheScan()
 		
-		vars.ResumeFileProcessing()
+		Engine.ResumeFileProcessing()
 		
 		btnResumeUpdate.Enabled = false
 		
@@ -446,16 +446,16 @@ Partial Friend Class MainForm
 	
 	Private Sub FileQueueUpdate(filename As String, crudType As FileQueueUpdateEvent) Handles Engine.FileQueueUpdate
 		Try
-			lblFilesScanned.Text = "File Queue Count - " & vars.FilesScanned
+			lblFilesScanned.Text = "File Queue Count - " & Engine.FilesScanned
 			
-			lblFilesScanned.Text = FilesScannedLabelText & " : " & vars.FilesScanned
+			lblFilesScanned.Text = FilesScannedLabelText & " : " & Engine.FilesScanned
 			
-			lstQueueCount.Text = "Item Count : " & vars.FileScanQue.Count.ToString
+			lblQueueCount.Text = "Item Count : " & Engine.FileScanQue.Count.ToString
 			
-			lblItemCount.Text = ItemCountLabelText & " : " & vars.FileScanQue.Count.ToString
+			lblItemCount.Text = ItemCountLabelText & " : " & Engine.FileScanQue.Count.ToString
 			
 			
-			Dim queueItem As ListViewItem =  lvwFileQueueList.Items.Add(fileName)
+			Dim queueItem As ListViewItem =  lvwScanFileQueue.Items.Add(fileName)
 			
 			' The queue event kind is stored as its integer value, not its name.
 			queueItem.SubItems.Add(CStr(CInt(crudType)))
@@ -463,7 +463,7 @@ Partial Friend Class MainForm
 			Application.DoEvents()
 		Catch ex As Exception
 			' Collected errors are shown later by ListExceptionsBtn_Click.
-			vars.Exceptions.Add(ex)
+			Engine.Exceptions.Add(ex)
 		End Try
 	End Sub
 	
@@ -481,7 +481,7 @@ Partial Friend Class MainForm
 	
 	Private Sub btnStopMonitor_Click(sender As Object, e As EventArgs)
 		
-		vars.StopDriveMonitoring()
+		Engine.StopDriveMonitoring()
 		
 		btnStartMonitor.Enabled = True
 		
@@ -491,7 +491,7 @@ Partial Friend Class MainForm
 	
 	Private Sub btnStartMonitor_Click(sender As Object, e As EventArgs)
 		
-		vars.StartDriveMonitoring()
+		Engine.StartDriveMonitoring()
 		
 		btnStartMonitor.Enabled = False
 		
@@ -501,9 +501,9 @@ Partial Friend Class MainForm
 	
 	Private Sub ExcludeFileFilter_TextChanged(sender As Object, e As EventArgs)
 		
-		vars.ExcludeFileFilter = ExcludeFileFilter.Text
+		Engine.ExcludeFileFilter = ExcludeFileFilter.Text
 		
-		My.Settings.ExcludeFileFilter = vars.ExcludeFileFilter
+		My.Settings.ExcludeFileFilter = Engine.ExcludeFileFilter
 		
 		' Settings are written to disk on every keystroke in the filter box.
 		My.Settings.Save()
@@ -520,11 +520,11 @@ Partial Friend Class MainForm
 
 		If (state = "Pause Scan") Then
 
-			vars.PauseScan()
+			Engine.PauseScan()
 
 		ElseIf (state = "Resume Scan") Then
 
-			vars.ResumeScan()
+			Engine.ResumeScan()
 			
 		End If
 
@@ -537,7 +537,7 @@ Partial Friend Class MainForm
 
 		If dlgOpenFile.ShowDialog() <> DialogResult.OK Then Return
 
-		vars.ScanFile(dlgOpenFile.FileName)
+		Engine.ScanFile(dlgOpenFile.FileName)
 
 	End Sub
 	
@@ -545,7 +545,7 @@ Partial Friend Class MainForm
 		
 		lvwScanFileQueue.Items.Clear()
 		
-		For Each scanfile As String In vars.FileScanQue
+		For Each scanfile As String In Engine.FileScanQue
 			
 			lvwScanFileQueue.Items.Add(scanfile)
 			
@@ -557,7 +557,7 @@ Partial Friend Class MainForm
 		
 		lvwErrors.Items.Clear()
 
-		For Each collectedException As Exception In vars.Exceptions.ToArray()
+		For Each collectedException As Exception In Engine.Exceptions.ToArray()
 			
 			lvwErrors.Items.Add(collectedException.Message)
 			
@@ -654,7 +654,7 @@ Partial Friend Class MainForm
 			
 			lblLastScanFilesScanned.Text = PauseScanMenuItemText & " : " & filesScanCount
 			
-			vars.UpdateProgress(ProgressBar1.Value + 1)
+			Engine.UpdateProgress(ProgressBar1.Value + 1)
 
 		Catch ex as Exception
 			
@@ -783,7 +783,7 @@ Partial Friend Class MainForm
 						MessageBox.Show("The new version has been installed. The application will now restart.")
 						' Shutdown comes after the install and before Restart starts the new
 						' instance.
-						vars.ShutDown()
+						Engine.ShutDown()
 						Application.Restart()
 					Catch downloadEx As DeploymentDownloadException
 						' Only download failures are caught here; any other exception from
@@ -822,7 +822,7 @@ Partial Friend Class MainForm
 			
 		End If
 		
-		vars.QuarantineInfection = quarantineCheckbox.Checked
+		Engine.QuarantineInfection = quarantineCheckbox.Checked
 		
 	End Sub
 	
@@ -855,22 +855,22 @@ Partial Friend Class MainForm
 
 	Private Sub Checkupdebutton_Click(ByVal sender As Object, ByVal e As EventArgs)
 		
-		vars.doDailyDBUpdate()
+		Engine.doDailyDBUpdate()
 		
 	End Sub
 	
 	Private Sub Checkupdebutton_DoubleClick(ByVal sender As Object, ByVal e As EventArgs)
 		
-		vars.doMainDBUpdate()
+		Engine.doMainDBUpdate()
 		
 	End Sub
 	
 	Private Sub btnUpdateDB_Click(sender As Object, e As EventArgs)
 		
-		vars.doDailyDBUpdate()
+		Engine.doDailyDBUpdate()
 		
 		' The daily update runs first, then the main one.
-		vars.doMainDBUpdate()
+		Engine.doMainDBUpdate()
 		
 	End Sub
 	

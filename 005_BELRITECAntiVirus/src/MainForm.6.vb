@@ -22,7 +22,7 @@ Partial Friend NotInheritable Class MainForm
         If FolderDialog.SelectedPath <> Nothing Then
             If FolderDialog.SelectedPath.Length > 0 Then
                 ScanEngine.QuarantineFolder = FolderDialog.SelectedPath
-                Me.GetTextBox20.Text = ScanEngine.QuarantineFolder
+                Me.QuarantineFolderTextBox.Text = ScanEngine.QuarantineFolder
             End If
         End If
 
@@ -32,8 +32,8 @@ Partial Friend NotInheritable Class MainForm
         scanStartTime = Now
         ScanEngine.StartMemoryScan()
         ScanEngine.Speak("Scanning Memory.")
-        Me.FooterLabel.Text = "Scanning Memory"
-        Me.FooterLabel.Visible = True
+        Me.lblScanStatusAlert.Text = "Scanning Memory"
+        Me.lblScanStatusAlert.Visible = True
     End Sub
 
     Private Sub onPauseButtonClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button2.Click
@@ -47,11 +47,11 @@ Partial Friend NotInheritable Class MainForm
 
             ' Pause and resume set these four controls to opposite states. Keep the two methods in
             ' step.
-            Me.ResumeButton.Enabled = True
-            Me.ClearButton.Enabled = False
+            Me.ResumeProtectionButton.Enabled = True
+            Me.PauseProtectionButton.Enabled = False
 
-            Me.HelpMenuItem2.Visible = False
-            Me.AboutMenuItem.Visible = True
+            Me.PauseProtectionMenuItem.Visible = False
+            Me.ResumeProtectionMenuItem.Visible = True
 
         Catch ex As System.Exception
             ' Security failures show the permission dialog. All other exceptions are only logged
@@ -75,11 +75,11 @@ Partial Friend NotInheritable Class MainForm
 
             ScanEngine.ResumeFileProcessing()
 
-            Me.ResumeButton.Enabled = False
-            Me.ClearButton.Enabled = True
+            Me.ResumeProtectionButton.Enabled = False
+            Me.PauseProtectionButton.Enabled = True
 
-            Me.HelpMenuItem2.Visible = True
-            Me.AboutMenuItem.Visible = False
+            Me.PauseProtectionMenuItem.Visible = True
+            Me.ResumeProtectionMenuItem.Visible = False
 
         Catch ex As System.Exception
             If TypeOf ex Is SecurityException Then
@@ -100,7 +100,7 @@ Partial Friend NotInheritable Class MainForm
         Try
             ' Invoke waits for the UI thread. Any failure is collected in ScanEngine.Exceptions
             ' instead of reaching the queue's caller.
-            Me.DetailLabelOne.Invoke(Me._disconnectHandler, New Object() {Me._scanPrefix + EncodedStrings.DecodeString(-393479660) + CStr(ScanEngine.FilesScanned)})
+            Me.DetailLabelOne.Invoke(Me._errorSoundCallback, New Object() {Me._scanPrefix + EncodedStrings.DecodeString(-393479660) + CStr(ScanEngine.FilesScanned)})
         Catch ex As System.Exception
             ScanEngine.Exceptions.Add(ex)
         End Try
@@ -169,7 +169,7 @@ Partial Friend NotInheritable Class MainForm
             Application.DoEvents()
 
             'handles the pause or resume button, according to its tag value
-            Select Case Me.IgnoreButton.Tag
+            Select Case Me.btnPauseScan.Tag
                 'handles the pause click
                 Case EncodedStrings.DecodeString(-393508107)
 
@@ -264,9 +264,9 @@ Partial Friend NotInheritable Class MainForm
 
             updateStatusLabels()
 
-            Me.FooterLabel.Text = "Ready for Scan"
+            Me.lblScanStatusAlert.Text = "Ready for Scan"
 
-            Me.IgnoreButton.Enabled = False
+            Me.btnPauseScan.Enabled = False
 
             'set the tag property
             Me.ScanButton2.Tag = EncodedStrings.DecodeString(-393504448)
@@ -278,15 +278,15 @@ Partial Friend NotInheritable Class MainForm
             ' shown.
             Me.ScanButton2.Text = Me._errorText
 
-            Me.IgnoreButton.Tag = EncodedStrings.DecodeString(-393508107)
+            Me.btnPauseScan.Tag = EncodedStrings.DecodeString(-393508107)
 
             'set the text on the pause/resume button
-            Me.IgnoreButton.Text = EncodedStrings.DecodeString(-393508107)
+            Me.btnPauseScan.Text = EncodedStrings.DecodeString(-393508107)
 
             ' Same pattern as ScanButton2: the localized _cancelText is what ends up displayed.
-            Me.IgnoreButton.Text = Me._cancelText
+            Me.btnPauseScan.Text = Me._cancelText
 
-            Me.IgnoreButton.Enabled = False
+            Me.btnPauseScan.Enabled = False
 
             ' A scan with no result rows writes no log.
             If Me.ResultsListView.Items.Count > 0 Then
@@ -302,7 +302,7 @@ Partial Friend NotInheritable Class MainForm
             AppContext.GetExceptionLog().LogEvent("ScanTime", filesScanCount)
 
             'write the report to the scan report tab
-            Me.DetailLabelTwo.Text = Me._driveText + EncodedStrings.DecodeString(-393507244) + Me._scanEndTime.ToString
+            Me.DetailLabelTwo.Text = Me._lastScanTimeText + EncodedStrings.DecodeString(-393507244) + Me._scanEndTime.ToString
 
             Try
 
@@ -312,7 +312,7 @@ Partial Friend NotInheritable Class MainForm
                 AppContext.GetExceptionLog().LogException(ex, "Virus Scanner Client", EventLogEntryType.Information, EncodedStrings.DecodeString(-393505657))
             End Try
 
-            Me.GetLabel9.Text = Me._mainUpdateText + EncodedStrings.DecodeString(-393479660) + CStr(filesScanCount)
+            Me.GetLabel9.Text = Me._filesScannedText + EncodedStrings.DecodeString(-393479660) + CStr(filesScanCount)
 
 
             'increment the progress and announce completion
@@ -364,7 +364,7 @@ Partial Friend NotInheritable Class MainForm
         Next
 
         Dim tp As TabPage
-        For Each tp In tbOptions.TabPages
+        For Each tp In tcSettingsTabs.TabPages
 
             Dim ctr As Control
             For Each ctr In tp.Controls
@@ -390,7 +390,7 @@ Partial Friend NotInheritable Class MainForm
 
                 Dim newThread As Thread
                 Dim checker As New UpdateChecker
-                checker.Updater = Me.llLive
+                checker.Updater = Me.appUpdater
                 newThread = New Thread(New ThreadStart(AddressOf checker.RunUpdateCheck))
                 ' A background thread does not keep the process alive after the form exits.
                 newThread.IsBackground = True
@@ -409,20 +409,20 @@ Partial Friend NotInheritable Class MainForm
         ' through AppSettings; all others log it as an event. The engine flag below is set either
         ' way.
         If System.Environment.OSVersion.ToString <> "Microsoft Windows NT 4.0" Then
-            AppContext.GetExceptionLog().LogEvent("Quarantine Master Switch.", Me.cbQuarntine.Checked)
+            AppContext.GetExceptionLog().LogEvent("Quarantine Master Switch.", Me.chkQuarantineInfectedFile.Checked)
         Else
-            AppSettings.Current().QuarantineInfectedFile = Me.cbQuarntine.Checked
+            AppSettings.Current().QuarantineInfectedFile = Me.chkQuarantineInfectedFile.Checked
             AppSettings.Current().Save()
         End If
         'set the object value
-        ScanEngine.QuarantineInfection = Me.cbQuarntine.Checked
+        ScanEngine.QuarantineInfection = Me.chkQuarantineInfectedFile.Checked
     End Sub
 
 
     Private Sub onStatsDownloadProgress(ByVal sender As Object, ByVal e As DownloadEventArgs)
         ' PercentDone must be within the progress bar's Minimum and Maximum, or setting Value
         ' throws.
-        pgStats.Value = e.PercentDone
+        pbMainDBDownload.Value = e.PercentDone
         Application.DoEvents()
 
     End Sub
@@ -437,12 +437,12 @@ Partial Friend NotInheritable Class MainForm
             'reset the progress counter
             pgUpdateLast.Value = 0
             'clear the percent binder value
-            lblUpdateDone3.Text = String.Empty
+            DailyDBDownloadStatusLabel.Text = String.Empty
 
             ScanEngine.doDailyDBUpdate()
 
             'enable button
-            btnUpdateLast.Enabled = True
+            btnDailyUpdate.Enabled = True
 
         Catch ex As Exception
             If TypeOf ex Is SecurityException Then
@@ -457,8 +457,8 @@ Partial Friend NotInheritable Class MainForm
     Private Sub onMainUpdateClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button19.Click
         Try
             'reset the progress counter
-            pgStats.Value = 0
-            lblUpDone2.Text = String.Empty
+            pbMainDBDownload.Value = 0
+            lblMainDBDowloadProgressBarStatus.Text = String.Empty
 
             ScanEngine.doMainDBUpdate()
 
@@ -479,7 +479,7 @@ Partial Friend NotInheritable Class MainForm
 
     Private Sub onRefreshRequested(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles AddFromSudocacheToolStripMenuItem.Click
         ' BeginInvoke queues the refresh on the UI thread without blocking the sender.
-        Me.BeginInvoke(Me._refreshDelegate)
+        Me.BeginInvoke(Me._databaseUpdatesCallback)
     End Sub
 
     Private Sub runAllDatabaseUpdates()
@@ -563,14 +563,14 @@ Partial Friend NotInheritable Class MainForm
 
     <PrePrepareMethod()>
     Public Sub saveListState()
-        Me._appHelper.saveListViewData(Me.lvQResults, Application.StartupPath + EncodedStrings.DecodeString(-393479310))
+        Me._appHelper.saveListViewData(Me.ResultsListView, Application.StartupPath + EncodedStrings.DecodeString(-393479310))
     End Sub
 
     <PrePrepareMethod()>
     Public Sub saveQuarantineListState()
         ' This shares _listLock with deleteCheckedItems, so a save cannot overlap a delete pass.
         SyncLock Me._listLock
-            Me._appHelper.saveListViewData(Me.lvQResults, ScanEngine.QuarantineFolder + EncodedStrings.DecodeString(-393479310))
+            Me._appHelper.saveListViewData(Me.ResultsListView, ScanEngine.QuarantineFolder + EncodedStrings.DecodeString(-393479310))
         End SyncLock
     End Sub
 
@@ -594,7 +594,7 @@ Partial Friend NotInheritable Class MainForm
         Try
             If ScanEngine.DeleteFile(resultItem.SubItems(1).Text) Then
                 SyncLock Me._deleteLock
-                    Me.lvQResults.Items.Remove(resultItem)
+                    Me.ResultsListView.Items.Remove(resultItem)
                 End SyncLock
                 ' These two counters move together. One goes up by one and the other down by one
                 ' per deleted file, so a pair of 3 and 5 becomes 4 and 4. updateStatusLabels reads
@@ -625,7 +625,7 @@ Partial Friend NotInheritable Class MainForm
         Try
 
             SyncLock Me._listLock
-                For Each resultItem In New ArrayList(Me.lvQResults.Items)
+                For Each resultItem In New ArrayList(Me.ResultsListView.Items)
                     If resultItem.Checked Then
                         Me.deleteListItem(resultItem)
                     End If
@@ -640,7 +640,7 @@ Partial Friend NotInheritable Class MainForm
             saveQuarantineListState()
 
             ' The empty-list delegate is queued only when no rows remain, checked or not.
-            If Me.lvQResults.Items.Count = 0 Then
+            If Me.ResultsListView.Items.Count = 0 Then
                 Me.BeginInvoke(Me._emptyListDelegate)
             End If
 
@@ -661,8 +661,8 @@ Partial Friend NotInheritable Class MainForm
 
         ' BeginInvoke queues both label updates on the UI thread and returns at once. The counts
         ' are read now, on the calling thread, not when the labels are painted.
-        Me.lblQDeleted.BeginInvoke(Me._configStore, New Object() {Me._detailText + EncodedStrings.DecodeString(-393479660) & AppContext.GetExceptionLog().GetEventCount(EncodedStrings.DecodeString(-393510046))})
-        Me.InfoLabelOne.BeginInvoke(Me._detailTextCallback, New Object() {Me._dialogText + EncodedStrings.DecodeString(-393479660) & AppContext.GetExceptionLog().GetEventCount(EncodedStrings.DecodeString(-393510054))})
+        Me.lblQDeleted.BeginInvoke(Me._formTitleCallback, New Object() {Me._deletedCountText + EncodedStrings.DecodeString(-393479660) & AppContext.GetExceptionLog().GetEventCount(EncodedStrings.DecodeString(-393510046))})
+        Me.quarantineLabel.BeginInvoke(Me._activityLabelCallback, New Object() {Me._quarantinedCountText + EncodedStrings.DecodeString(-393479660) & AppContext.GetExceptionLog().GetEventCount(EncodedStrings.DecodeString(-393510054))})
 
     End Sub
 

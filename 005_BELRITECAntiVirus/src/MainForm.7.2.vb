@@ -20,11 +20,11 @@ Partial Friend Class MainForm
 
     Public Sub SaveDetectedListView()
 		' Writes the same list to the same file as SaveQuarantineListView.
-		_listViewHelper.saveListViewData(lvwQuarantine, MainHelper.GeneralSettings.QuarantineFolder & getlv(-1588582506))
+		_listViewHelper.saveListViewData(lvwQuarantine, Engine.GeneralSettings.QuarantineFolder & getlv(-1588582506))
 	End Sub
 
     Public Sub SaveQuarantineListView()
-		_listViewHelper.saveListViewData(lvwQuarantine, MainHelper.GeneralSettings.QuarantineFolder & getlv(-1588582506))
+		_listViewHelper.saveListViewData(lvwQuarantine, Engine.GeneralSettings.QuarantineFolder & getlv(-1588582506))
 	End Sub
 
     Private Sub DeleteSelectedQuarantineFiles(ByVal sender As Object, ByVal e As EventArgs) Handles updateOnlineButton.Click
@@ -39,7 +39,7 @@ Partial Friend Class MainForm
 		If OnWindowThread(AddressOf DeleteSelectedQuarantineFiles) Then Return
 		For Each Item As ListViewItem In New ArrayList(lvwQuarantine.Items)
 			If Item.Checked Then
-				If MainHelper.DeleteFile(Item.SubItems(1).Text) Then
+				If Engine.DeleteFile(Item.SubItems(1).Text) Then
 					lvwQuarantine.Items.Remove(Item)
 					' Both counters change only when the delete succeeded; items whose delete
 					' fails stay listed and checked.
@@ -50,25 +50,25 @@ Partial Friend Class MainForm
 			End If
 		Next
 		' Labels and the saved list are refreshed once, after the whole pass.
-		LogLabel.Text = getlv(-1588582430) & logger.AppSetting(getlv(-1588592198))
+		lblQDeleted.Text = getlv(-1588582430) & logger.AppSetting(getlv(-1588592198))
 		QuarantineLabel.Text = getlv(-1588582598) & logger.AppSetting(getlv(-1588592238))
 		SaveQuarantineListView()
 		' The panel stays visible while any item remains, including ones that failed to delete.
-		If lvwQuarantine.Items.Count = 0 Then pnlQuarantine.Visible = False
+		If lvwQuarantine.Items.Count = 0 Then lvwQuarantine.Visible = False
 	End Sub
 
     Public Sub RestoreSelectedQuarantineFiles()
 		If OnWindowThread(AddressOf RestoreSelectedQuarantineFiles) Then Return
 		' Drive monitoring is off while files are written back and is started again after the
 		' loop.
-		MainHelper.StopDriveMonitoring()
+		Engine.StopDriveMonitoring()
 		For Each Item As ListViewItem In New ArrayList(lvwQuarantine.Items)
             Try
                 If Item.Checked Then
                     ' A file is restored only when nothing exists at its original path, so an
                     ' existing file is never overwritten; such items stay in the list.
                     If File.Exists(Item.SubItems(3).Text) = False Then
-                        If MainHelper.RestoreFileFromQuarantine(Item.SubItems(3).Text, Item.SubItems(1).Text) Then
+                        If Engine.RestoreFileFromQuarantine(Item.SubItems(3).Text, Item.SubItems(1).Text) Then
                             lvwQuarantine.Items.Remove(Item)
                             ' A restore lowers only the quarantine count; the other counter is
                             ' left as it is.
@@ -85,7 +85,7 @@ Partial Friend Class MainForm
                 logger.WriteLogEntry(ex.ToString, getlv(-1588590554), EventLogEntryType.Information, getlv(-1588590561))
             End Try
         Next
-        MainHelper.StartDriveMonitoring()
+        Engine.StartDriveMonitoring()
         QuarantineLabel.Text = getlv(-1588582598) & logger.AppSetting(getlv(-1588592238))
         Application.DoEvents()
 		SaveQuarantineListView()
@@ -95,26 +95,26 @@ Partial Friend Class MainForm
 		If OnWindowThread(AddressOf DeleteQuarantineFiles) Then Return
 		' Unlike DeleteSelectedQuarantineFiles, every item is tried whatever its check state.
 		For Each Item As ListViewItem In New ArrayList(lvwQuarantine.Items)
-			If MainHelper.DeleteFile(Item.SubItems(1).Text) Then
+			If Engine.DeleteFile(Item.SubItems(1).Text) Then
 				lvwQuarantine.Items.Remove(Item)
 				logger.AppSetting(getlv(-1588592198)) += 1
 				logger.AppSetting(getlv(-1588592238)) -= 1
 				Application.DoEvents()
 			End If
 		Next
-		LogLabel.Text = getlv(-1588582430) & logger.AppSetting(getlv(-1588592198))
+		lblQDeleted.Text = getlv(-1588582430) & logger.AppSetting(getlv(-1588592198))
 		QuarantineLabel.Text = getlv(-1588582598) & logger.AppSetting(getlv(-1588592238))
 		Application.DoEvents()
 		SaveQuarantineListView()
-		If lvwQuarantine.Items.Count = 0 Then pnlQuarantine.Visible = False
+		If lvwQuarantine.Items.Count = 0 Then lvwQuarantine.Visible = False
 	End Sub
 
     Public Sub RestoreQuarantineFiles()
 		If OnWindowThread(AddressOf RestoreQuarantineFiles) Then Return
-		MainHelper.StopDriveMonitoring()
+		Engine.StopDriveMonitoring()
 		For Each Item As ListViewItem In New ArrayList(lvwQuarantine.Items)
 			If File.Exists(Item.SubItems(3).Text) = False Then
-				If MainHelper.RestoreFileFromQuarantine(Item.SubItems(3).Text, Item.SubItems(1).Text) Then
+				If Engine.RestoreFileFromQuarantine(Item.SubItems(3).Text, Item.SubItems(1).Text) Then
 					lvwQuarantine.Items.Remove(Item)
 					logger.AppSetting(getlv(-1588592238)) -= 1
 					Application.DoEvents()
@@ -123,7 +123,7 @@ Partial Friend Class MainForm
                 logger.WriteLogEntry(getlv(-1588576750) & Item.SubItems(1).Text & getlv(-1588576650) & Item.SubItems(3).Text & getlv(-1588576686), getlv(-1588590554), EventLogEntryType.Information, getlv(-1588590561))
             End If
 		Next
-        MainHelper.StartDriveMonitoring()
+        Engine.StartDriveMonitoring()
         QuarantineLabel.Text = getlv(-1588582598) & logger.AppSetting(getlv(-1588592238))
         Application.DoEvents()
 		SaveQuarantineListView()
@@ -161,11 +161,11 @@ Partial Friend Class MainForm
 
     Private Sub updateLogHeader()
 		' New lines go on top: header, time, the separator, then the earlier text.
-		MainProgressWindow.Text = getlv(-1588576364) & Now.ToString & getlv(-1588583154) & MainProgressWindow.Text
+		LogTextBox.Text = getlv(-1588576364) & Now.ToString & getlv(-1588583154) & LogTextBox.Text
 	End Sub
 
     Private Sub updateLogHeaderStop()
-		MainProgressWindow.Text = getlv(-1588576259) & Now.ToString & getlv(-1588583154) & MainProgressWindow.Text
+		LogTextBox.Text = getlv(-1588576259) & Now.ToString & getlv(-1588583154) & LogTextBox.Text
 		PauseScanningToolStripMenuItem.Enabled = False
 		ResumeScanningToolStripMenuItem.Enabled = True
 		StopScanningToolStripMenuItem.Visible = True
@@ -174,12 +174,12 @@ Partial Friend Class MainForm
 	End Sub
 
     Private Sub updateLogStart()
-		MainProgressWindow.Text = getlv(-1588576319) & Now.ToString & getlv(-1588583154) & MainProgressWindow.Text
+		LogTextBox.Text = getlv(-1588576319) & Now.ToString & getlv(-1588583154) & LogTextBox.Text
 		Application.DoEvents()
 	End Sub
 
     Private Sub updateLogPause()
-		MainProgressWindow.Text = getlv(-1588576490) & Now.ToString & getlv(-1588583154) & MainProgressWindow.Text
+		LogTextBox.Text = getlv(-1588576490) & Now.ToString & getlv(-1588583154) & LogTextBox.Text
 		PauseScanningToolStripMenuItem.Enabled = True
 		ResumeScanningToolStripMenuItem.Enabled = False
 		StopScanningToolStripMenuItem.Visible = False
@@ -188,13 +188,13 @@ Partial Friend Class MainForm
 	End Sub
 
     Private Sub StopScanning(ByVal sender As Object, ByVal e As EventArgs)
-		MainHelper.StopDriveMonitoring()
+		Engine.StopDriveMonitoring()
 		StopScanningToolStripMenuItem.Visible = False
 		StartScanningToolStripMenuItem.Visible = True
 	End Sub
 
     Private Sub StartScanning(ByVal sender As Object, ByVal e As EventArgs)
-		MainHelper.StartDriveMonitoring()
+		Engine.StartDriveMonitoring()
 		StopScanningToolStripMenuItem.Visible = True
 		StartScanningToolStripMenuItem.Visible = False
 	End Sub
@@ -208,29 +208,29 @@ Partial Friend Class MainForm
 	End Sub
 
     Private Sub OpenOptionsClick(ByVal sender As Object, ByVal e As EventArgs) Handles ConfigureToolStripMenuItem.Click
-		Using dialog As New OptionsDialog(MainHelper)
+		Using dialog As New OptionsDialog(Engine)
 			dialog.ShowDialog()
 		End Using
 	End Sub
 
     Private Sub FormRestart(ByVal sender As Object, ByVal e As EventArgs)
-		MainHelper.Reboot()
+		Engine.Reboot()
 	End Sub
 
     Private Sub updateLogCheck()
-		MainProgressWindow.Text = getlv(-1588576390) & Now.ToString & getlv(-1588583154) & MainProgressWindow.Text
+		LogTextBox.Text = getlv(-1588576390) & Now.ToString & getlv(-1588583154) & LogTextBox.Text
 		Application.DoEvents()
 	End Sub
 
     Private Sub UpdateDefinitionsMenu(ByVal sender As Object, ByVal e As EventArgs)
-		MainProgressWindow.Text = getlv(-1588576419) & VerifyDownloadedDB(getlv(-1588576436)).ToString & getlv(-1588583154) & MainProgressWindow.Text
+		LogTextBox.Text = getlv(-1588576419) & VerifyDownloadedDB(getlv(-1588576436)).ToString & getlv(-1588583154) & LogTextBox.Text
 		' Both results are put on top in turn, so this second line ends up above the first.
-		MainProgressWindow.Text = getlv(-1588580164) & MainHelper.VerifyDownloadedDB(getlv(-1588576436)).ToString & getlv(-1588583154) & MainProgressWindow.Text
+		LogTextBox.Text = getlv(-1588580164) & Engine.VerifyDownloadedDB(getlv(-1588576436)).ToString & getlv(-1588583154) & LogTextBox.Text
 	End Sub
 
     Private Sub UpdateDB(ByVal LocalDBFile As String)
 		UpdateTrayText()
-		MainProgressWindow.Text = getlv(-1588580201) & Now.ToString & getlv(-1588583154) & MainProgressWindow.Text
+		LogTextBox.Text = getlv(-1588580201) & Now.ToString & getlv(-1588583154) & LogTextBox.Text
 	End Sub
 
     Private Sub RunAtStartupToolStripMenuItem_Click(ByVal sender As Object, ByVal e As EventArgs) Handles StartupToolStripMenuItem.Click
@@ -248,7 +248,7 @@ Partial Friend Class MainForm
     Private Sub UpdateTheProgram(ByVal sender As Object, ByVal e As EventArgs)
 		Try
 			' Reboot runs only when the update call returns True.
-			If MainHelper.UpdateDBFile(getlv(-1588576436)) Then MainHelper.Reboot()
+			If Engine.UpdateDBFile(getlv(-1588576436)) Then Engine.Reboot()
 		Catch ex As Exception
 			logger.WriteLogEntry(ex.ToString, getlv(-1588590554), EventLogEntryType.Error, getlv(-1588590561))
 		End Try
@@ -256,7 +256,7 @@ Partial Friend Class MainForm
 
     Private Sub RestartTheProgram(ByVal sender As Object, ByVal e As EventArgs)
 		Try
-			MainHelper.Reboot()
+			Engine.Reboot()
 		Catch ex As Exception
 			logger.WriteLogEntry(ex.ToString, getlv(-1588590554), EventLogEntryType.Information, getlv(-1588590561))
 			MsgBox(ex.ToString)
@@ -264,7 +264,7 @@ Partial Friend Class MainForm
 	End Sub
 
     Private Sub UpdateDefinitions(ByVal LocalDBFile As String)
-		MainProgressWindow.Text = getlv(-1588580230) & Now.ToString & getlv(-1588583154) & MainProgressWindow.Text
+		LogTextBox.Text = getlv(-1588580230) & Now.ToString & getlv(-1588583154) & LogTextBox.Text
 		Application.DoEvents()
 	End Sub
 
@@ -272,12 +272,12 @@ Partial Friend Class MainForm
 		_timerStartTime = Now
 		' The bar spans one step per drive plus two, e.g. 3 drives give a maximum of 5, and the
 		' first step is marked at once.
-		MainHelper.SetProgressBar(0, DriveInfo.GetDrives.Length + 2)
-		MainHelper.UpdateProgress(1)
+		Engine.SetProgressBar(0, DriveInfo.GetDrives.Length + 2)
+		Engine.UpdateProgress(1)
 	End Sub
 
     Private Sub HelpClick(ByVal sender As Object, ByVal e As EventArgs)
-		Dim featuresDialog As New Features(MainHelper)
+		Dim featuresDialog As New Features(Engine)
 		featuresDialog.ShowDialog(Me)
 	End Sub
 
@@ -357,11 +357,11 @@ Partial Friend Class MainForm
 	End Sub
 
     Private Sub logMessages(ByVal sender As Object, ByVal e As Schedule.ScheduledEventArgs)
-		MainHelper.NewMessage(getlv(-1588579879) & e.EventTime & getlv(-1588579894) & e.ToString)
+		Engine.NewMessage(getlv(-1588579879) & e.EventTime & getlv(-1588579894) & e.ToString)
 	End Sub
 
     Private Sub handleExceptions(ByVal sender As Object, ByVal e As Schedule.ExceptionEventArgs)
-		MainHelper.NewMessage(getlv(-1588579879) & e.EventTime & getlv(-1588578091) & e.Error.ToString)
+		Engine.NewMessage(getlv(-1588579879) & e.EventTime & getlv(-1588578091) & e.Error.ToString)
 	End Sub
 
     Private Sub ManageServices(ByVal sender As Object, ByVal e As EventArgs)
@@ -369,11 +369,11 @@ Partial Friend Class MainForm
 	End Sub
 
     Private Sub StopTheEngine(ByVal sender As Object, ByVal e As EventArgs)
-		MainHelper.StopEngine()
+		Engine.StopEngine()
 	End Sub
 
     Private Sub StartTheEngine(ByVal sender As Object, ByVal e As EventArgs)
-		MainHelper.StartEngine()
+		Engine.StartEngine()
 	End Sub
 
     Private Sub Performance_DoWork(ByVal sender As Object, ByVal e As DoWorkEventArgs)
@@ -406,7 +406,7 @@ Partial Friend Class MainForm
 		Application.DoEvents()
 		' Messages are written only while traffic logging is checked; LogTraffic keeps _logTraffic in step
 		' with that menu item.
-		If _logTraffic Then MainProgressWindow.Text = txt & getlv(-1588583154) & detailText & MainProgressWindow.Text
+		If _logTraffic Then LogTextBox.Text = txt & getlv(-1588583154) & detailText & LogTextBox.Text
 		Application.DoEvents()
 	End Sub
 
@@ -418,7 +418,7 @@ Partial Friend Class MainForm
 		' Receiving a message enables the update button again after nStart disabled it.
 		btnDBUpdate.Enabled = True
 		' Only the newest message is shown: a growing text slows every later one.
-		tbxMD5DLProg.Text = txt
+		tbxMainDBMessages.Text = txt
 	End Sub
 
     Private Sub nStart()
@@ -429,8 +429,8 @@ Partial Friend Class MainForm
 		' PercentDone must lie within the bar's range, or setting Value throws.
 		pbMainDBDownload.Value = e.PercentDone
 		lblMainDBDowloadProgressBarStatus.Text = e.PercentDone.ToString & getlv(-1588580025) & e.TotalFileSize.ToString & getlv(-1588580021)
-		tbxMD5DLProg.Text = getlv(-1588579680) & e.PercentDone.ToString & getlv(-1588579682) & e.CurrentFileSize & tbxMD5DLProg.Text
-		NewToolStripTextBox1.Text = getlv(-1588579598) & e.PercentDone.ToString & getlv(-1588579619)
+		tbxMainDBMessages.Text = getlv(-1588579680) & e.PercentDone.ToString & getlv(-1588579682) & e.CurrentFileSize & tbxMainDBMessages.Text
+		TrayStatusTextBox.Text = getlv(-1588579598) & e.PercentDone.ToString & getlv(-1588579619)
 		Application.DoEvents()
 	End Sub
 
@@ -447,20 +447,20 @@ Partial Friend Class MainForm
 		pbProgramU.Value = e.PercentDone
 		lblProgramUpdateBarStatus.Text = e.PercentDone.ToString & getlv(-1588580025) & e.TotalFileSize.ToString & getlv(-1588580021)
 		tbxProgramUpdateMessages.Text = getlv(-1588579680) & e.PercentDone.ToString & getlv(-1588579682) & e.CurrentFileSize & tbxProgramUpdateMessages.Text
-		NewToolStripTextBox1.Text = getlv(-1588579643) & e.PercentDone.ToString & getlv(-1588579619)
+		TrayStatusTextBox.Text = getlv(-1588579643) & e.PercentDone.ToString & getlv(-1588579619)
 		Application.DoEvents()
 	End Sub
 
     Private Sub DownloadFinished(ByVal sender As Object, ByVal e As EventArgs) Handles Engine.DownloadCompleted
 		btnDBUpdate.Enabled = True
 		' The balloon shows only while the window is hidden.
-		If Me.Visible = False Then NotifyIcon1.ShowBalloonTip(10, Application.ProductName.ToString & getlv(-1588579793), getlv(-1588579815), ToolTipIcon.Info)
+		If Me.Visible = False Then TrayIcon.ShowBalloonTip(10, Application.ProductName.ToString & getlv(-1588579793), getlv(-1588579815), ToolTipIcon.Info)
 		Application.DoEvents()
 	End Sub
 
     Private Sub ProgInstallFinished(ByVal sender As Object, ByVal e As EventArgs)
 		tabProgramUpdatesControls.Enabled = True
-		If Me.Visible = False Then NotifyIcon1.ShowBalloonTip(10, Application.ProductName.ToString & getlv(-1588579731), getlv(-1588579769), ToolTipIcon.Info)
+		If Me.Visible = False Then TrayIcon.ShowBalloonTip(10, Application.ProductName.ToString & getlv(-1588579731), getlv(-1588579769), ToolTipIcon.Info)
 		Application.DoEvents()
 	End Sub
 
@@ -468,7 +468,7 @@ Partial Friend Class MainForm
 		Select Case targetKey
 			' Keys other than these two are ignored.
 			Case getlv(-1588578218)
-				tbxMD5DLProg.Text = getlv(-1588583154) & messageText & tbxMD5DLProg.Text
+				tbxMainDBMessages.Text = getlv(-1588583154) & messageText & tbxMainDBMessages.Text
 			Case getlv(-1588579412)
 				tbxProgramUpdateMessages.Text = getlv(-1588583154) & messageText & tbxProgramUpdateMessages.Text
 		End Select
@@ -491,19 +491,19 @@ Partial Friend Class MainForm
 	End Sub
 
     Private Sub updateLogHeaderSTOPQ()
-		MainProgressWindow.Text = getlv(-1588579437) & Now.ToString & getlv(-1588583154) & MainProgressWindow.Text
+		LogTextBox.Text = getlv(-1588579437) & Now.ToString & getlv(-1588583154) & LogTextBox.Text
 		Application.DoEvents()
 	End Sub
 
     Private Sub OK_Button_Click(ByVal sender As Object, ByVal e As EventArgs)
 		' The stored value falls as the slider rises, e.g. a minimum of 100 with the slider at 30
 		' gives 70.
-		MainHelper.DriveScanJuice = MainHelper.DriveScanJuiceMin - scrThreshold.Value
-		lblActualJuice.Text = MainHelper.DriveScanJuice
+		Engine.DriveScanJuice = Engine.DriveScanJuiceMin - DriveScanJuiceTrackBar.Value
+		lblActualJuice.Text = Engine.DriveScanJuice
 	End Sub
 
     Private Sub NewMessageDBU(ByVal txt As String)
-		tbxMD5DLProg.Text = getlv(-1588579330) & txt & tbxMD5DLProg.Text
+		tbxMainDBMessages.Text = getlv(-1588579330) & txt & tbxMainDBMessages.Text
 		btnDBUpdate.Enabled = True
 		Application.DoEvents()
 	End Sub

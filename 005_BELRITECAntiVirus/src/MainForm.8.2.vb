@@ -36,7 +36,7 @@ Partial Friend Class MainForm
         Try
             Process.Start("http://twitter.com/#!/AVCrystal\")
         Catch ex As Exception
-            TraceLog.Instance.DebugLog(ex.Message, "Failed to follow us on twitter.", EventLogEntryType.Information, "")
+            TraceLog.Instance.Log(ex.Message, "Failed to follow us on twitter.", EventLogEntryType.Information, "")
         End Try
     End Sub
 
@@ -103,7 +103,7 @@ Partial Friend Class MainForm
     End Sub
 
     Private Sub trkBarScanSpeedValue_ValueChanged(ByVal sender As Object, ByVal e As System.EventArgs)
-        ProgramSettingsCache.ScanJuice = ProgramSettingsCache.ScanJuiceMin - (trkBarScanSpeedValue.Value * 2)
+        Engine.ScanJuice = Engine.ScanJuiceMin - (trkBarScanSpeedValue.Value * 2)
     End Sub
 
     Private Sub chkMonitorAllFiles_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs)
@@ -290,7 +290,7 @@ Partial Friend Class MainForm
 
     Private Sub SaveReattemptOnFailureSetting(ByVal sender As Object, ByVal e As System.EventArgs)
         If (Environment.OSVersion.ToString <> "Microsoft Windows NT 6.0.6002 Service Pack 2") Then
-            TraceLog.Instance.WriteXml("ReattemptOnFailureToDownloadDefs", chkReattemptOnFailureToDownload.Checked)
+            TraceLog.Instance.Log("ReattemptOnFailureToDownloadDefs", chkReattemptOnFailureToDownload.Checked)
         Else
             EncryptSettings.DefaultSettings.ReAttemptDefDownloadOnFailure = chkReattemptOnFailureToDownload.Checked
             EncryptSettings.DefaultSettings.Save()
@@ -305,37 +305,37 @@ Partial Friend Class MainForm
     Private Sub chkAutoDownloadDefinitions_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles CheckBox2.CheckedChanged
         If chkAutoRetryUntilDownloadedSuccessfully.Checked Then
             If (Environment.OSVersion.ToString <> "Microsoft Windows NT 6.0.6002 Service Pack 2") Then
-                TraceLog.Instance.WriteXml("DownloadAttempts", -1)
+                TraceLog.Instance.Log("DownloadAttempts", -1)
             Else
                 EncryptSettings.DefaultSettings.DownloadAttempts = -1
                 EncryptSettings.DefaultSettings.Save()
             End If
-            ProgramSettingsCache.DownloadAttempts = -1
+            Engine.DownloadAttempts = -1
         Else
             If (Environment.OSVersion.ToString <> "Microsoft Windows NT 6.0.6002 Service Pack 2") Then
-                TraceLog.Instance.WriteXml("DownloadAttempts", nUpDwnChkBxAutoDownloadAttempts.Value)
+                TraceLog.Instance.Log("DownloadAttempts", nudAttemptDownloads.Value)
             Else
-                EncryptSettings.DefaultSettings.DownloadAttempts = nUpDwnChkBxAutoDownloadAttempts.Value
+                EncryptSettings.DefaultSettings.DownloadAttempts = nudAttemptDownloads.Value
                 EncryptSettings.DefaultSettings.Save()
             End If
-            ProgramSettingsCache.DownloadAttempts = nUpDwnChkBxAutoDownloadAttempts.Value
+            Engine.DownloadAttempts = nudAttemptDownloads.Value
         End If
 
-        nUpDwnChkBxAutoDownloadAttempts.Enabled = Not (chkAutoRetryUntilDownloadedSuccessfully.Checked)
+        nudAttemptDownloads.Enabled = Not (chkAutoRetryUntilDownloadedSuccessfully.Checked)
     End Sub
 
     Private Sub nUpDwnChkBxAutoDownloadAttempts_ValueChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles NumericUpDown1.ValueChanged
-        If nUpDwnChkBxAutoDownloadAttempts.Value >= 0 Then
-            EncryptSettings.DefaultSettings.DownloadAttempts = nUpDwnChkBxAutoDownloadAttempts.Value
+        If nudAttemptDownloads.Value >= 0 Then
+            EncryptSettings.DefaultSettings.DownloadAttempts = nudAttemptDownloads.Value
             EncryptSettings.DefaultSettings.Save()
 
-            ProgramSettingsCache.DownloadAttempts = nUpDwnChkBxAutoDownloadAttempts.Value
+            Engine.DownloadAttempts = nudAttemptDownloads.Value
         End If
     End Sub
 
     Private Sub chkVerifyAutoDownload_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CheckBox3.CheckedChanged
         EncryptSettings.DefaultSettings.VerifyDefinitionsOnDownload = chkVerifyAutoDownload.Checked
-        ProgramSettingsCache.VerifyDefinitionsOnDownload = chkVerifyAutoDownload.Checked
+        Engine.VerifyDefinitionsOnDownload = chkVerifyAutoDownload.Checked
         EncryptSettings.DefaultSettings.Save()
     End Sub
 
@@ -349,25 +349,25 @@ Partial Friend Class MainForm
                 If Not (File.Exists(strQuarantinePath)) Then
                     Exit Sub
                 Else
-                    With lstvwQuarantine.Items.Add(strInfectionType)
+                    With QuarantineListView.Items.Add(strInfectionType)
                         .SubItems.Add(strQuarantinePath)
                         .SubItems.Add(dtInfected.ToLocalTime)
                         .SubItems.Add(strFullFilePath)
                         .SubItems.Add(dtInfected.ToUniversalTime)
                     End With
                     logger.AppSetting(getlv(-1588592238)) += 1
-                    pnlQuarantine.Visible = True
+                    lvwQuarantine.Visible = True
                     Try
                         Dim saveQuarantineThread As New System.Threading.Thread(AddressOf SaveQuarantineListView)
                         saveQuarantineThread.IsBackground = True
                         saveQuarantineThread.Start()
                     Catch ex As Exception
-                        ProgramSettingsCache.NewMessage(ex.Message)
+                        Engine.NewMessage(ex.Message)
                     End Try
                 End If
             End If
         Catch ex As Exception
-            ProgramSettingsCache.NewMessage(ex.Message)
+            Engine.NewMessage(ex.Message)
         End Try
     End Sub
 

@@ -11,8 +11,8 @@ Partial Friend NotInheritable Class MainForm
 
     Try
       Try
-        MinimizePictureBox.Visible = True
-        SizeLabel2.Visible = True
+        UpdateBusyPictureBox.Visible = True
+        UpdateBusyLabel.Visible = True
       Catch ex As Exception
         AppContext.GetLogger().LogError(ex, EncodedStrings.DecodeString(-393505632), EventLogEntryType.Information, EncodedStrings.DecodeString(-393505657))
       End Try
@@ -31,7 +31,7 @@ Partial Friend NotInheritable Class MainForm
       End Try
 
       Try
-        GetToolStripTextBox70.Text = EncodedStrings.DecodeString(-393483941) & e.PercentDone.ToString & EncodedStrings.DecodeString(-393483996)
+        TrayStatusTextBox.Text = EncodedStrings.DecodeString(-393483941) & e.PercentDone.ToString & EncodedStrings.DecodeString(-393483996)
       Catch ex As Exception
         AppContext.GetLogger().LogError(ex, EncodedStrings.DecodeString(-393505632), EventLogEntryType.Information, EncodedStrings.DecodeString(-393505657))
       End Try
@@ -47,19 +47,19 @@ Partial Friend NotInheritable Class MainForm
     buttonAddOnReportHelp.Enabled = False
     ButtonBar2Updates.Enabled = True
     scanProgressPanel.Visible = True
-    ClosePictureBox.Visible = True
-    TimeLabel2.Visible = True
+    DownloadBusyPictureBox.Visible = True
+    DownloadBusyLabel.Visible = True
     Application.DoEvents()
   End Sub
 
   Private Sub AnnounceScanStatus(ByVal message As String)
-    ClosePictureBox.Visible = False
-    TimeLabel2.Visible = False
+    DownloadBusyPictureBox.Visible = False
+    DownloadBusyLabel.Visible = False
     buttonAddOnReportHelp.Enabled = True
     ButtonBarAddOnUpdates.Enabled = False
     ButtonBarAddOnUpdates.Tag = EncodedStrings.DecodeString(-393508107)
     ButtonBarAddOnUpdates.Text = EncodedStrings.DecodeString(-393508107)
-    DS.Speak(message)
+    Engine.Speak(message)
     tbAddOnNotificationArea.Text = message & EncodedStrings.DecodeString(-393508916) & tbAddOnNotificationArea.Text
     Application.DoEvents()
   End Sub
@@ -67,13 +67,13 @@ Partial Friend NotInheritable Class MainForm
   Private Sub OnDownloadProgressForPanel(ByVal sender As Object, ByVal e As DownloadEventArgs)
 
     Try
-      ClosePictureBox.Visible = True
-      TimeLabel2.Visible = True
+      DownloadBusyPictureBox.Visible = True
+      DownloadBusyLabel.Visible = True
       addOnDownloadProgressBar.Value = e.PercentDone
       labelAddOnDownloadProgress.Text = e.PercentDone.ToString & EncodedStrings.DecodeString(-393483858) & e.TotalFileSize.ToString & EncodedStrings.DecodeString(-393483886)
       tbAddOnNotificationArea.Text = EncodedStrings.DecodeString(-393483895) & e.PercentDone.ToString & EncodedStrings.DecodeString(-393483929) & e.CurrentFileSize & tbAddOnNotificationArea.Text
 
-      GetToolStripTextBox70.Text = EncodedStrings.DecodeString(-393483988) & e.PercentDone.ToString & EncodedStrings.DecodeString(-393483996)
+      TrayStatusTextBox.Text = EncodedStrings.DecodeString(-393483988) & e.PercentDone.ToString & EncodedStrings.DecodeString(-393483996)
       Application.DoEvents()
     Catch ex As Exception
       AppContext.GetLogger().LogError(ex, EncodedStrings.DecodeString(-393505632), EventLogEntryType.Information, EncodedStrings.DecodeString(-393505657))
@@ -83,8 +83,8 @@ Partial Friend NotInheritable Class MainForm
 
   Private Sub OnScanStopped(ByVal sender As Object, ByVal e As EventArgs)
     Try
-      MinimizePictureBox.Visible = False
-      SizeLabel2.Visible = False
+      UpdateBusyPictureBox.Visible = False
+      UpdateBusyLabel.Visible = False
       buttonDiagnosticReportHelp.Enabled = True
       ButtonBar2Updates.Enabled = False
       ButtonBar2Updates.Tag = EncodedStrings.DecodeString(-393508107)
@@ -100,8 +100,8 @@ Partial Friend NotInheritable Class MainForm
 
   Private Sub OnScanFinished(ByVal sender As Object, ByVal e As EventArgs)
     Try
-      ClosePictureBox.Visible = False
-      TimeLabel2.Visible = False
+      DownloadBusyPictureBox.Visible = False
+      DownloadBusyLabel.Visible = False
       buttonAddOnReportHelp.Enabled = True
       ButtonBarAddOnUpdates.Enabled = False
       ButtonBarAddOnUpdates.Tag = EncodedStrings.DecodeString(-393508107)
@@ -111,7 +111,7 @@ Partial Friend NotInheritable Class MainForm
       End If
       scanProgressPanel.Visible = False
       Application.DoEvents()
-      DS.Speak(EncodedStrings.DecodeString(-393483602))
+      Engine.Speak(EncodedStrings.DecodeString(-393483602))
     Catch ex As Exception
       AppContext.GetLogger().LogError(ex, EncodedStrings.DecodeString(-393505632), EventLogEntryType.Information, EncodedStrings.DecodeString(-393505657))
     End Try
@@ -126,44 +126,44 @@ Partial Friend NotInheritable Class MainForm
       Case EncodedStrings.DecodeString(-393483654)
         tbDriveScanNotificationArea.Text = EncodedStrings.DecodeString(-393508916) & message & tbDriveScanNotificationArea.Text
       Case EncodedStrings.DecodeString(-393483669)
-        SearchTextBox.Text = EncodedStrings.DecodeString(-393508916) & message & SearchTextBox.Text
+        tbxDailyDBMessages.Text = EncodedStrings.DecodeString(-393508916) & message & tbxDailyDBMessages.Text
     End Select
-    DS.Speak(message)
+    Engine.Speak(message)
   End Sub
 
   Private Sub ApplyBusyButton()
-    IgnoreButton.Tag = EncodedStrings.DecodeString(-393508103)
-    IgnoreButton.Text = EncodedStrings.DecodeString(-393508103)
-    IgnoreButton.Text = _busyButtonText
+    btnPauseScan.Tag = EncodedStrings.DecodeString(-393508103)
+    btnPauseScan.Text = EncodedStrings.DecodeString(-393508103)
+    btnPauseScan.Text = _busyButtonText
     ScanButton2.Enabled = False
   End Sub
 
   Private Sub RestoreReadyButton()
-    IgnoreButton.Tag = EncodedStrings.DecodeString(-393508107)
-    IgnoreButton.Text = EncodedStrings.DecodeString(-393508107)
-    IgnoreButton.Text = _cancelText
+    btnPauseScan.Tag = EncodedStrings.DecodeString(-393508107)
+    btnPauseScan.Text = EncodedStrings.DecodeString(-393508107)
+    btnPauseScan.Text = _cancelText
     ScanButton2.Enabled = True
   End Sub
 
   Private Sub LogScanStart()
-    DS.NewMessage(EncodedStrings.DecodeString(-393483683) & Now.ToString(EncodedStrings.DecodeString(-393479610), CultureInfo.CreateSpecificCulture(EncodedStrings.DecodeString(-393503184))))
+    Engine.NewMessage(EncodedStrings.DecodeString(-393483683) & Now.ToString(EncodedStrings.DecodeString(-393479610), CultureInfo.CreateSpecificCulture(EncodedStrings.DecodeString(-393503184))))
     btnStopScan.Enabled = True
     btnStartScan.Enabled = False
     Application.DoEvents()
   End Sub
 
   Private Sub OnDriveJuiceChanged(ByVal sender As Object, ByVal e As EventArgs) Handles TrackBar2.ValueChanged
-    DS.DriveScanJuice = DS.DriveScanJuiceMin - DriveScanJuiceTrackBar.Value
-    DriveScanJuiceLabel.Text = CStr(DS.DriveScanJuice)
-    AppSettings.Current().DriveScanJuice = DS.DriveScanJuice
+    Engine.DriveScanJuice = Engine.DriveScanJuiceMin - DriveScanJuiceTrackBar.Value
+    DriveScanJuiceLabel.Text = CStr(Engine.DriveScanJuice)
+    AppSettings.Current().DriveScanJuice = Engine.DriveScanJuice
     AppSettings.Current().Save()
   End Sub
 
   Private Sub AnnounceFileScanned(ByVal addOnName As String)
-    MinimizePictureBox.Visible = False
-    SizeLabel2.Visible = False
+    UpdateBusyPictureBox.Visible = False
+    UpdateBusyLabel.Visible = False
     tbNotificationArea.Text = EncodedStrings.DecodeString(-393483741) & addOnName & tbNotificationArea.Text
-    DS.Speak(EncodedStrings.DecodeString(-393483283) & addOnName)
+    Engine.Speak(EncodedStrings.DecodeString(-393483283) & addOnName)
     buttonDiagnosticReportHelp.Enabled = True
     ButtonBar2Updates.Enabled = False
     ButtonBar2Updates.Tag = EncodedStrings.DecodeString(-393508107)
@@ -172,10 +172,10 @@ Partial Friend NotInheritable Class MainForm
   End Sub
 
   Private Sub AnnounceDriveScanned(ByVal addOnName As String)
-    ClosePictureBox.Visible = False
-    TimeLabel2.Visible = False
+    DownloadBusyPictureBox.Visible = False
+    DownloadBusyLabel.Visible = False
     tbAddOnNotificationArea.Text = EncodedStrings.DecodeString(-393483351) & addOnName & tbAddOnNotificationArea.Text
-    DS.Speak(EncodedStrings.DecodeString(-393483436) & addOnName)
+    Engine.Speak(EncodedStrings.DecodeString(-393483436) & addOnName)
     buttonAddOnReportHelp.Enabled = True
     ButtonBarAddOnUpdates.Enabled = False
     ButtonBarAddOnUpdates.Tag = EncodedStrings.DecodeString(-393508107)
@@ -184,8 +184,8 @@ Partial Friend NotInheritable Class MainForm
   End Sub
 
   Private Sub ResetDriveScanUi()
-    ClosePictureBox.Visible = False
-    TimeLabel2.Visible = False
+    DownloadBusyPictureBox.Visible = False
+    DownloadBusyLabel.Visible = False
     buttonAddOnReportHelp.Enabled = True
     ButtonBarAddOnUpdates.Enabled = False
     ButtonBarAddOnUpdates.Tag = EncodedStrings.DecodeString(-393508107)
@@ -195,8 +195,8 @@ Partial Friend NotInheritable Class MainForm
   End Sub
 
   Private Sub ResetScanUi()
-    MinimizePictureBox.Visible = False
-    SizeLabel2.Visible = False
+    UpdateBusyPictureBox.Visible = False
+    UpdateBusyLabel.Visible = False
     buttonDiagnosticReportHelp.Enabled = True
     ButtonBar2Updates.Enabled = False
     ButtonBar2Updates.Tag = EncodedStrings.DecodeString(-393508107)
@@ -218,8 +218,8 @@ Partial Friend NotInheritable Class MainForm
       Me.WindowState = FormWindowState.Normal
     End If
 
-    OpenMenuItem.Visible = True
-    SaveMenuItem.Visible = False
+    menuItemHide.Visible = True
+    menuItemShow.Visible = False
   End Sub
 
   Private Sub OnScanFileLinkClicked(ByVal sender As Object, ByVal e As LinkLabelLinkClickedEventArgs) Handles clearFound.LinkClicked
@@ -255,7 +255,7 @@ Partial Friend NotInheritable Class MainForm
 
   Public Sub OpenHomepage()
     Try
-      System.Diagnostics.Process.Start(_definitionVersion)
+      System.Diagnostics.Process.Start(_supportUrl)
     Catch ex As Exception
       AppContext.GetLogger().LogError(ex.Message, EncodedStrings.DecodeString(-393505632), EventLogEntryType.Information, EncodedStrings.DecodeString(-393505657))
     End Try
@@ -263,7 +263,7 @@ Partial Friend NotInheritable Class MainForm
 
   Public Sub OpenSupportPage() Handles LinkSend.LinkClicked
     Try
-      System.Diagnostics.Process.Start(_engineVersion)
+      System.Diagnostics.Process.Start(_homeUrl)
     Catch ex As Exception
       AppContext.GetLogger().LogError(ex.Message, EncodedStrings.DecodeString(-393505632), EventLogEntryType.Information, EncodedStrings.DecodeString(-393505657))
     End Try
@@ -345,9 +345,9 @@ Partial Friend NotInheritable Class MainForm
   End Sub
 
   Private Sub OnScanJuiceChanged(ByVal sender As Object, ByVal e As EventArgs) Handles trackBar1.ValueChanged
-    DS.ScanJuice = DS.ScanJuiceMin - ScanJuiceTrackBar.Value * 2
-    ScanJuiceLabel.Text = CStr(DS.ScanJuice)
-    AppSettings.Current().ScanJuice = DS.ScanJuice
+    Engine.ScanJuice = Engine.ScanJuiceMin - ScanJuiceTrackBar.Value * 2
+    ScanJuiceLabel.Text = CStr(Engine.ScanJuice)
+    AppSettings.Current().ScanJuice = Engine.ScanJuice
     AppSettings.Current().Save()
   End Sub
 
@@ -455,7 +455,7 @@ Partial Friend NotInheritable Class MainForm
 
   Private Sub OnScanDateChanged(ByVal sender As Object, ByVal e As EventArgs) Handles DateTimePicker1.ValueChanged
 
-    AppSettings.Current().CompleteSystemScanStartingFrom = CDate(GetDateTimePicker28.Value.ToShortDateString)
+    AppSettings.Current().CompleteSystemScanStartingFrom = CDate(dateCompleteSystemScanStartingFrom.Value.ToShortDateString)
     AppSettings.Current().Save()
     ApplySchedule()
 
@@ -472,17 +472,17 @@ Partial Friend NotInheritable Class MainForm
   Private Sub NotifyDatabaseState(ByVal remainingCount As Long, ByVal whichDatabase As Database)
 
     If (remainingCount > 3) AndAlso whichDatabase = Database.[False] Then
-      DS.NewMessage(EncodedStrings.DecodeString(-393538305))
+      Engine.NewMessage(EncodedStrings.DecodeString(-393538305))
     ElseIf remainingCount < 0 Then
-      DS.NewMessage(EncodedStrings.DecodeString(-393538384))
+      Engine.NewMessage(EncodedStrings.DecodeString(-393538384))
     End If
   End Sub
 
   Private Sub OnRescanClicked(ByVal sender As Object, ByVal e As EventArgs)
-    ToolStripButtonBarbeerNow.Enabled = False
-    FooterLabel.Refresh()
+    RescanToolStripButton.Enabled = False
+    lblScanStatusAlert.Refresh()
     Application.DoEvents()
-    ToolStripButtonBarbeerNow.Enabled = True
+    RescanToolStripButton.Enabled = True
   End Sub
 
   Private Sub OnResizeRefresh(ByVal sender As Object, ByVal e As EventArgs) Handles Me.Resize

@@ -58,7 +58,7 @@ Partial Friend NotInheritable Class MainForm
     Private Sub OnBytecodeUpdateClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles Button39.Click
         Try
             ' Reset fields
-            ScanProgressBar.Value = 0
+            pbMainDBDownload.Value = 0
             StatusLabel.Text = String.Empty
 
             ' UpdateButton is only re-enabled if the update call returns without throwing.
@@ -108,7 +108,7 @@ Partial Friend NotInheritable Class MainForm
         DirectCast(UpdateButton, Control).Enabled = False
         DirectCast(UpdateButton, Control).Tag = EncodedStrings.DecodeString(-393508107)
         DirectCast(UpdateButton, ButtonBase).Text = EncodedStrings.DecodeString(-393508107)
-        ScanProgressBar.Value = 0
+        pbMainDBDownload.Value = 0
         Application.DoEvents()
     End Sub
 
@@ -139,12 +139,12 @@ Partial Friend NotInheritable Class MainForm
 
             ' PercentDone must fit the bar's range. An out-of-range value throws, and the catch
             ' logs it and skips the rest of this event's display update.
-            ScanProgressBar.Value = e.PercentDone
+            pbMainDBDownload.Value = e.PercentDone
             StatusLabel.Text = e.PercentDone.ToString() + EncodedStrings.DecodeString(-393483858) + e.TotalFileSize.ToString() + EncodedStrings.DecodeString(-393483886)
 
             ' The newest line is prepended, so the log reads newest first.
             UpdateLogTextBox.Text = EncodedStrings.DecodeString(-393483895) + e.PercentDone.ToString() + EncodedStrings.DecodeString(-393483929) + CStr(e.CurrentFileSize) + UpdateLogTextBox.Text
-            GetToolStripTextBox70.Text = EncodedStrings.DecodeString(-393537670) + e.PercentDone.ToString() + EncodedStrings.DecodeString(-393483996)
+            TrayStatusTextBox.Text = EncodedStrings.DecodeString(-393537670) + e.PercentDone.ToString() + EncodedStrings.DecodeString(-393483996)
             ' DoEvents repaints while the download is still running, but it can also run other
             ' queued events, including clicks, before this handler returns.
             Application.DoEvents()
@@ -188,7 +188,7 @@ Partial Friend NotInheritable Class MainForm
         DirectCast(WebUpdateButton, Control).Tag = EncodedStrings.DecodeString(-393508107)
         DirectCast(WebUpdateButton, ButtonBase).Text = EncodedStrings.DecodeString(-393508107)
         ScanEngine.Speak(message)
-        SearchTextBox.Text = message + EncodedStrings.DecodeString(-393508916) + SearchTextBox.Text
+        tbxDailyDBMessages.Text = message + EncodedStrings.DecodeString(-393508916) + tbxDailyDBMessages.Text
         Application.DoEvents()
     End Sub
 
@@ -239,10 +239,10 @@ Partial Friend NotInheritable Class MainForm
             PathLabel.Visible = True
 
             pgUpdateLast.Value = e.PercentDone
-            TitleLabel2.Text = e.PercentDone.ToString() + EncodedStrings.DecodeString(-393483858) + e.TotalFileSize.ToString() + EncodedStrings.DecodeString(-393483886)
+            DailyDBDownloadStatusLabel.Text = e.PercentDone.ToString() + EncodedStrings.DecodeString(-393483858) + e.TotalFileSize.ToString() + EncodedStrings.DecodeString(-393483886)
 
-            SearchTextBox.Text = EncodedStrings.DecodeString(-393483895) + e.PercentDone.ToString() + EncodedStrings.DecodeString(-393483929) + CStr(e.CurrentFileSize) + SearchTextBox.Text
-            GetToolStripTextBox70.Text = EncodedStrings.DecodeString(-393539466) + e.PercentDone.ToString() + EncodedStrings.DecodeString(-393483996)
+            tbxDailyDBMessages.Text = EncodedStrings.DecodeString(-393483895) + e.PercentDone.ToString() + EncodedStrings.DecodeString(-393483929) + CStr(e.CurrentFileSize) + tbxDailyDBMessages.Text
+            TrayStatusTextBox.Text = EncodedStrings.DecodeString(-393539466) + e.PercentDone.ToString() + EncodedStrings.DecodeString(-393483996)
 
             Application.DoEvents()
         Catch ex As Exception
@@ -254,7 +254,7 @@ Partial Friend NotInheritable Class MainForm
         ' Make the progress controls invisible
         WarningPictureBox.Visible = False
         PathLabel.Visible = False
-        SearchTextBox.Text = EncodedStrings.DecodeString(-393539490) + message + SearchTextBox.Text
+        tbxDailyDBMessages.Text = EncodedStrings.DecodeString(-393539490) + message + tbxDailyDBMessages.Text
         ScanEngine.Speak(EncodedStrings.DecodeString(-393539577) + message)
         DirectCast(CheckWebUpdateButton, Control).Enabled = True
         DirectCast(WebUpdateButton, Control).Enabled = False
@@ -281,14 +281,14 @@ Partial Friend NotInheritable Class MainForm
     ''' </summary>
     Private Sub ApplyProtectionState(ByVal enabled As Boolean)
         If enabled Then
-            VersionLabel2.BeginInvoke(StatusCallback, EncodedStrings.DecodeString(-393485170))
-            ShieldPictureBox.BeginInvoke(PictureStateCallback, True)
+            ProtectionStatusLabel.BeginInvoke(StatusCallback, EncodedStrings.DecodeString(-393485170))
+            ShieldPictureBox.BeginInvoke(_shieldVisibleCallback, True)
             TrayIcon.ShowBalloonTip(10, AppContext.GetCurrent().Info.ProductName, EncodedStrings.DecodeString(-393539134), ToolTipIcon.Info)
             ScanEngine.NewMessage(EncodedStrings.DecodeString(-393485186) + Now.ToString(EncodedStrings.DecodeString(-393479610), CultureInfo.CreateSpecificCulture(EncodedStrings.DecodeString(-393503184))))
             UpdatePollerState()
         Else
-            VersionLabel2.BeginInvoke(StatusCallback, EncodedStrings.DecodeString(-393485234))
-            ShieldPictureBox.BeginInvoke(PictureStateCallback, False)
+            ProtectionStatusLabel.BeginInvoke(StatusCallback, EncodedStrings.DecodeString(-393485234))
+            ShieldPictureBox.BeginInvoke(_shieldVisibleCallback, False)
             TrayIcon.ShowBalloonTip(10, AppContext.GetCurrent().Info.ProductName, EncodedStrings.DecodeString(-393539159), ToolTipIcon.Warning)
             ScanEngine.NewMessage(EncodedStrings.DecodeString(-393539298) + Now.ToString(EncodedStrings.DecodeString(-393479610), CultureInfo.CreateSpecificCulture(EncodedStrings.DecodeString(-393503184))))
             StopPoller()
@@ -296,13 +296,13 @@ Partial Friend NotInheritable Class MainForm
     End Sub
 
     Private Sub SetStatusLabel(ByVal message As String)
-        VersionLabel2.Text = message
+        ProtectionStatusLabel.Text = message
     End Sub
 
     Private Sub StopPoller()
         ' At the Standard level the poller is never touched.
         If AppContext.GetCurrent().GetLevel() <> ScanState.Standard Then
-            UpdateScheduler.Poller.Stop()
+            appUpdater.Poller.Stop()
         End If
     End Sub
 
@@ -311,10 +311,10 @@ Partial Friend NotInheritable Class MainForm
         ' exists. This is only done above the Standard level.
         If AppContext.GetCurrent().GetLevel() <> ScanState.Standard Then
             If Helper.InternetConnectionExists() Then
-                UpdateScheduler.Poller.Stop()
+                appUpdater.Poller.Stop()
             Else
                 Try
-                    UpdateScheduler.Poller.Start()
+                    appUpdater.Poller.Start()
                 Catch ex As Exception
                     ScanEngine.NewMessage(EncodedStrings.DecodeString(-393538836))
                 End Try
@@ -330,7 +330,7 @@ Partial Friend NotInheritable Class MainForm
         Try
             ' Reset fields
             pgUpdateLast.Value = 0
-            TitleLabel2.Text = String.Empty
+            DailyDBDownloadStatusLabel.Text = String.Empty
             ScanEngine.doWebSafeDBUpdate()
             DirectCast(WebUpdateButton, Control).Enabled = True
         Catch ex As Exception
@@ -349,12 +349,12 @@ Partial Friend NotInheritable Class MainForm
         MsgBox(EncodedStrings.DecodeString(-393538893), MsgBoxStyle.OkOnly)
 
         If ScanEngine.doingScan Then
-            FooterLabel.Text = EncodedStrings.DecodeString(-393479483)
+            lblScanStatusAlert.Text = EncodedStrings.DecodeString(-393479483)
         Else
-            FooterLabel.Text = String.Empty
+            lblScanStatusAlert.Text = String.Empty
         End If
         ' Refresh repaints the footer at once rather than waiting for the next paint message.
-        DirectCast(FooterLabel, Control).Refresh()
+        DirectCast(lblScanStatusAlert, Control).Refresh()
     End Sub
 
 #End Region
@@ -405,8 +405,8 @@ Partial Friend NotInheritable Class MainForm
 
     Private Sub LogDatabaseUpdate(ByVal databaseName As String, ByVal version As String, ByVal count As UInt64)
         SetTitleWithVersion()
-        ' RefreshCallback is queued on the form's thread and runs after this method returns.
-        Me.BeginInvoke(RefreshCallback)
+        ' _trayTextCallback is queued on the form's thread and runs after this method returns.
+        Me.BeginInvoke(_trayTextCallback)
         ' The logged time is always the daily database's local time, whatever databaseName is
         ' passed.
         ScanEngine.NewMessage(EncodedStrings.DecodeString(-393538960) + databaseName + EncodedStrings.DecodeString(-393538968) + ScanEngine.DailyVirusDBLocalDateTime.ToString(EncodedStrings.DecodeString(-393510150)))
@@ -431,11 +431,11 @@ Partial Friend NotInheritable Class MainForm
     Private Sub OnCopyPathClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles _copyMenuItem.Click
         ' SelectedItems(0) throws when nothing is selected. Sub-item 3 holds the path.
         ' Clipboard.SetText throws on a null or empty string.
-        Clipboard.SetText(ReportsListView.SelectedItems(0).SubItems(3).Text)
+        Clipboard.SetText(QuarantineListView.SelectedItems(0).SubItems(3).Text)
     End Sub
 
     Private Sub OnOpenFolderClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles _openContainingFolderMenuItem.Click
-        Dim filePath As String = ReportsListView.SelectedItems(0).SubItems(3).Text
+        Dim filePath As String = QuarantineListView.SelectedItems(0).SubItems(3).Text
         ' Only the last segment after the directory separator is kept, e.g. "C:\Reports\scan.log"
         ' gives "scan.log". A path ending in a separator gives an empty string.
         Dim file As String = filePath.Split(System.IO.Path.DirectorySeparatorChar).Last()
@@ -559,16 +559,16 @@ Partial Friend NotInheritable Class MainForm
     End Sub
 
     Private Sub OnDemandMaximumChecked(ByVal sender As Object, ByVal e As System.EventArgs) Handles CleanToolStripMenuItem1.CheckedChanged
-        If Memu_ON_DEMAND_OPTION_MAX.Checked Then
+        If Menu_ON_DEMAND_OPTION_MAX.Checked Then
             ScanEngine.OnDemandScanMode = OnDemandScanModeType.Maximum
             ApplyScanMode(OnDemandScanModeType.Maximum)
             ' This is the same rule as the Protected case: the mode is set first, and the warning
             ' is only shown when the level is below Maximum.
             If AppContext.GetCurrent().GetLevel() < ScanState.Maximum Then
-                ScanModeErrorProvider.SetError(Memu_ON_DEMAND_OPTION_MAX.Owner, ScanModeWarning)
+                ScanModeErrorProvider.SetError(Menu_ON_DEMAND_OPTION_MAX.Owner, ScanModeWarning)
             End If
         ElseIf ScanEngine.OnDemandScanMode = OnDemandScanModeType.Maximum Then
-            Memu_ON_DEMAND_OPTION_MAX.Checked = True
+            Menu_ON_DEMAND_OPTION_MAX.Checked = True
         End If
     End Sub
 
@@ -577,7 +577,7 @@ Partial Friend NotInheritable Class MainForm
         ' One on-demand mode is ticked at a time: the other two are unticked here, onDemandMode below.
         If onDemandMode <> OnDemandScanModeType.Quick Then Menu_ON_DEMAND_OPTION_STD.Checked = False
         If onDemandMode <> OnDemandScanModeType.Protected Then Menu_ON_DEMAND_OPTION_PRO.Checked = False
-        If onDemandMode <> OnDemandScanModeType.Maximum Then Memu_ON_DEMAND_OPTION_MAX.Checked = False
+        If onDemandMode <> OnDemandScanModeType.Maximum Then Menu_ON_DEMAND_OPTION_MAX.Checked = False
 
         Select Case onDemandMode
             Case OnDemandScanModeType.Quick
@@ -593,8 +593,8 @@ Partial Friend NotInheritable Class MainForm
                 End If
 
             Case OnDemandScanModeType.Maximum
-                If Not Memu_ON_DEMAND_OPTION_MAX.Checked Then
-                    Memu_ON_DEMAND_OPTION_MAX.Checked = True
+                If Not Menu_ON_DEMAND_OPTION_MAX.Checked Then
+                    Menu_ON_DEMAND_OPTION_MAX.Checked = True
                 End If
 
         End Select

@@ -1,120 +1,120 @@
 ' Names the code files give the window's controls, joined to them in JoinControls.
 Partial Class MainForm
 
-    Friend UpdateButton, WebUpdateButton, IgnoreButton, ButtonBarAddOnUpdates, ButtonBar2Updates, ScanButton2, BrowseButton, btnPauseScan As System.Windows.Forms.Button
+    Friend UpdateButton, WebUpdateButton, ButtonBarAddOnUpdates, ButtonBar2Updates, ScanButton2, BrowseButton, btnPauseScan As System.Windows.Forms.Button
     Friend btnProgUpdate, CheckUpdateButton, CheckWebUpdateButton, btnDBUpdate, buttonAddOnReportHelp, btnStartScan, ImportButton, PauseButton As System.Windows.Forms.Button
     Friend btnDMStopMe, StopButton, buttonDiagnosticReportHelp, LaunchButton, PreviousButton, btnResumeUpdate, btnPauseUpdate, btnUpdate As System.Windows.Forms.Button
-    Friend btnStartMonitor, btnStopMonitor, ResumeButton, ClearButton, Endpoint_Restore, iepopup, iepopoff, StartButton As System.Windows.Forms.Button
-    Friend btScan, ApplyButton, CloseButton, OkButton, ViewButton, RegisterButton, btnUpdateLast, btnDailyUpdate As System.Windows.Forms.Button
+    Friend btnStartMonitor, btnStopMonitor, ResumeProtectionButton, PauseProtectionButton, Endpoint_Restore, iepopup, iepopoff, StartButton As System.Windows.Forms.Button
+    Friend btScan, ApplyButton, CloseButton, OkButton, ViewButton, RegisterButton, btnDailyUpdate As System.Windows.Forms.Button
     Friend btnStopScan, StartScanButton, StopScanButton, btScanCaption As System.Windows.Forms.Button
-    Friend ConserveMemoryCheckBox, quarantineCheckbox, cbQuarntine, chkReattemptOnFailureToDownload, chkQuarantineInfectedFile, chkAutoRetryUntilDownloadedSuccessfully, chkVerifyAutoDownload, GetCheckBox13 As System.Windows.Forms.CheckBox
-    Friend PreFilterCheckBox, chkCheckandDownloadContinuously, chkRetryDownloadOnFailure, chkLegacyDefinitionUpdate, chkOnlyScanUnsignedFiles, chkPrioritiseOnAccess, chkEnableVoice, chkDirectInjection As System.Windows.Forms.CheckBox
+    Friend ConserveMemoryCheckBox, quarantineCheckbox, chkReattemptOnFailureToDownload, chkQuarantineInfectedFile, chkAutoRetryUntilDownloadedSuccessfully, chkVerifyAutoDownload, RunAtStartupCheckBox As System.Windows.Forms.CheckBox
+    Friend PreFilterCheckBox, chkCheckandDownloadContinuously, chkRetryDownloadOnFailure, chkOnlyScanUnsignedFiles, chkPrioritiseOnAccess, chkEnableVoice, chkDirectInjection As System.Windows.Forms.CheckBox
     Friend chkFastScan, chkEnableProcessMon, chkQuickScanDefault, chkCustomScanDefault, chkCompleteScanDefault, chkDefaultConserveMemory, chkPreFilterFiles As System.Windows.Forms.CheckBox
-    Friend GetComboBox25, GetComboBox24, cboLanguage, cmbCompleteSCanInterval, cmbUpdateInterval, cmbTimeOfDay, tpVersionNumber As System.Windows.Forms.ComboBox
-    Friend GetDateTimePicker28, scrCompleteStartAt, dateCompleteSystemScanStartingFrom As System.Windows.Forms.DateTimePicker
+    Friend cboLanguage, cmbCompleteSCanInterval, cmbUpdateInterval, cmbTimeOfDay As System.Windows.Forms.ComboBox
+    Friend scrCompleteStartAt, dateCompleteSystemScanStartingFrom As System.Windows.Forms.DateTimePicker
     Friend ScanModeErrorProvider, MainErrorProvider As System.Windows.Forms.ErrorProvider
-    Friend frmSelectLocationDialog, FolderDialog As System.Windows.Forms.FolderBrowserDialog
-    Friend FooterLabel, CountLabel, LABEL_SCANTEXT, SizeLabel2, TimeLabel2, PathLabel, lblScanStatusAlert, lblItemCount As System.Windows.Forms.Label
-    Friend ProgressPercentLabel, InfoLabelOne, VersionLabel2, lblTotalInfectionsCount, lblDrivePercent, InfoLabelThree, InfoLabelFive, LABEL_FolderName As System.Windows.Forms.Label
-    Friend lstQueueCount, LABEL_DURATION, ReportDetailLabel, DetailLabelTwo, GetLabel9, ScanDrivesTitleLabel, DrivePercentLabel, HeaderLabel As System.Windows.Forms.Label
-    Friend ProxyStatusLabel, HostInfoLabel, ResultLabelOne, lblScanEndTime, lblScanFileCount, lblStatsFilesScanned, lblUpdatePaused, LogLabel As System.Windows.Forms.Label
-    Friend lblStarting, TitleLabel2, lblEndpoint_Backup_Status, GetLabel29, GetLabel32, FileCountLabel, FormTitleLabel, OfflineExpiresLabel As System.Windows.Forms.Label
+    Friend FolderDialog As System.Windows.Forms.FolderBrowserDialog
+    Friend CountLabel, LABEL_SCANTEXT, UpdateBusyLabel, DownloadBusyLabel, PathLabel, lblScanStatusAlert, lblItemCount As System.Windows.Forms.Label
+    Friend ProtectionStatusLabel, lblTotalInfectionsCount, lblDrivePercent, InfoLabelThree, LABEL_FolderName As System.Windows.Forms.Label
+    Friend lblQueueCount, TitleVersionLabel, DetailLabelTwo, GetLabel9, ScanDrivesTitleLabel, DrivePercentLabel, HeaderLabel As System.Windows.Forms.Label
+    Friend ProxyStatusLabel, HostInfoLabel, ResultLabelOne, lblScanEndTime, lblScanFileCount, lblStatsFilesScanned, lblUpdatePaused As System.Windows.Forms.Label
+    Friend lblStarting, DailyDBDownloadStatusLabel, lblEndpoint_Backup_Status, StartDateLabel, ElapsedTimeLabel, FileCountLabel, OfflineExpiresLabel As System.Windows.Forms.Label
     Friend ScanProgressLabel, DbAvailableLabel, SoldToLabel, ComputerNameLabel, ProxyLabel, FolderLabel, GlowLabel, lblVaultDir As System.Windows.Forms.Label
-    Friend lblScanMemCount, lblLastScanTime, lblLastScanFilesScanned, DetailLabelOne, lblUpdateDone3, lblUpDone2, lblQDeleted, lblProgramUpdateBarStatus As System.Windows.Forms.Label
+    Friend lblScanMemCount, lblLastScanTime, lblLastScanFilesScanned, DetailLabelOne, lblQDeleted, lblProgramUpdateBarStatus As System.Windows.Forms.Label
     Friend lblActualJuice, DriveScanJuiceLabel, ScanJuiceLabel, lblMainDBDowloadProgressBarStatus, labelNotifyIcon, lblExpandCrystalAVPro, labelAddonProgress, labelAddOnDownloadProgress As System.Windows.Forms.Label
     Friend GetLinkLabel62, ThirdLinkLabel, SixthLinkLabel, FifthLinkLabel, GetLinkLabel76, GetLinkLabel75, GetLinkLabel77, SecondLinkLabel As System.Windows.Forms.LinkLabel
     Friend SeventhLinkLabel, FirstLinkLabel, FourthLinkLabel, RegisterLinkLabel As System.Windows.Forms.LinkLabel
-    Friend lvwQuarantine, ResultsListView, lvQResults, lvQDetections, GetListView35, lstFileEvents, lstMemoryProcess, lvwModulesList As System.Windows.Forms.ListView
-    Friend lvwFIleChangeList, lvwDetectionList, lvwScannedFilesList, lvwScanFileQueue, lvwErrors, ReportsListView, ReportFilesListView, lvwFileQueueList As System.Windows.Forms.ListView
-    Friend lstvwQuarantine, lstResults, pnlQuarantine, pnlDetections As System.Windows.Forms.ListView
-    Friend TrayIcon, NotifyIcon1 As System.Windows.Forms.NotifyIcon
-    Friend nUpDwnChkBxAutoDownloadAttempts, nudAttemptDownloads As System.Windows.Forms.NumericUpDown
+    Friend lvwQuarantine, ResultsListView, lvQDetections, lstFileEvents, lstMemoryProcess, lvwModulesList As System.Windows.Forms.ListView
+    Friend lvwFIleChangeList, lvwDetectionList, lvwScannedFilesList, lvwScanFileQueue, lvwErrors, ReportFilesListView As System.Windows.Forms.ListView
+    Friend lstResults As System.Windows.Forms.ListView
+    Friend TrayIcon As System.Windows.Forms.NotifyIcon
+    Friend nudAttemptDownloads As System.Windows.Forms.NumericUpDown
     Friend dlgOpenFile, SourceFileChooser As System.Windows.Forms.OpenFileDialog
     Friend scanProgressPanel, pnlCabinet, ScanPanel, DriveScanPanel, DriveOptionsPanel, ThemePanel, StartupPanel As System.Windows.Forms.Panel
     Friend ControlCenterPanel, ResultsGroup As System.Windows.Forms.Panel
-    Friend InfoPictureBox, MinimizePictureBox, ClosePictureBox, WarningPictureBox, ShieldPictureBox, BrandPictureBox, pbEndpoint_Backup_Status, ProxyPictureBox As System.Windows.Forms.PictureBox
+    Friend InfoPictureBox, UpdateBusyPictureBox, DownloadBusyPictureBox, WarningPictureBox, ShieldPictureBox, BrandPictureBox, pbEndpoint_Backup_Status, ProxyPictureBox As System.Windows.Forms.PictureBox
     Friend LogoPictureBox As System.Windows.Forms.PictureBox
-    Friend ScanProgressBar2, MarqueeProgressBar, ProgressBarMain, DriveScanProgressBar, PROGRESSBAR_1, pbDBDownload, ScanProgressBar, pbarFixer As System.Windows.Forms.ProgressBar
-    Friend pgStats, toolstripAddonProgressBar, EngineUpdateProgressBar, pgUpdateLast, pbCPU, pbRAM, pbMainDBDownload, pbProgramU As System.Windows.Forms.ProgressBar
+    Friend ScanProgressBar2, MarqueeProgressBar, ProgressBarMain, DriveScanProgressBar, PROGRESSBAR_1, pbDBDownload As System.Windows.Forms.ProgressBar
+    Friend toolstripAddonProgressBar, EngineUpdateProgressBar, pgUpdateLast, pbCPU, pbRAM, pbMainDBDownload, pbProgramU As System.Windows.Forms.ProgressBar
     Friend addOnDownloadProgressBar As System.Windows.Forms.ProgressBar
-    Friend tabProgramUpdatesControls, tcMainTabs, tcSettingsTabs, tabMain, tbOptions, pnlRealTimeProtection As System.Windows.Forms.TabControl
+    Friend tabProgramUpdatesControls, tcMainTabs, tcSettingsTabs, pnlRealTimeProtection As System.Windows.Forms.TabControl
     Friend FourthTabPage, tpDiagnostics, tabProgram, tabUpdates, tpVersion, LogTabPage, tabRegistration As System.Windows.Forms.TabPage
-    Friend FifthTabPage, tbpReports As System.Windows.Forms.TabPage
-    Friend MainProgressWindow, LogTextBox, tbxMD5DLProg, tbxProgramUpdateMessages, tbAddOnNotificationArea, SearchTextBox, UpdateLogTextBox, tbNotificationArea As System.Windows.Forms.TextBox
-    Friend GetTextBox20, txtExclude, tbDriveScanNotificationArea, PathTextBox, DescriptionTextBox, AuthorTextBox, txtHexViewer, ExcludeFileFilter As System.Windows.Forms.TextBox
+    Friend tbpReports As System.Windows.Forms.TabPage
+    Friend LogTextBox, tbxMainDBMessages, tbxProgramUpdateMessages, tbAddOnNotificationArea, tbxDailyDBMessages, UpdateLogTextBox, tbNotificationArea As System.Windows.Forms.TextBox
+    Friend QuarantineFolderTextBox, txtExclude, tbDriveScanNotificationArea, PathTextBox, DescriptionTextBox, AuthorTextBox, txtHexViewer, ExcludeFileFilter As System.Windows.Forms.TextBox
     Friend txtExcludeFiles As System.Windows.Forms.TextBox
-    Friend tmrInactivity, StatusTimer As System.Windows.Forms.Timer
-    Friend ToolStripButtonBarbeerNow As System.Windows.Forms.ToolStripButton
-    Friend StopScanningToolStripMenuItem, StartScanningToolStripMenuItem, Menu_ON_DEMAND_OPTION_PRO, Memu_ON_DEMAND_OPTION_MAX, GetMenuItem2, Menu_ON_DEMAND_OPTION_STD, HelpMenuItem2, PauseScanningToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
-    Friend ResumeScanningToolStripMenuItem, RunAtStartupToolStripMenuItem, OpenMenuItem, SaveMenuItem, GetMenuItem33, GetMenuItem72, LogTrafficToolStripMenuItem, GetMenuItem69 As System.Windows.Forms.ToolStripMenuItem
+    Friend StatusTimer As System.Windows.Forms.Timer
+    Friend RescanToolStripButton As System.Windows.Forms.ToolStripButton
+    Friend StopScanningToolStripMenuItem, StartScanningToolStripMenuItem, Menu_ON_DEMAND_OPTION_PRO, Menu_ON_DEMAND_OPTION_MAX, StartMonitorMenuItem, Menu_ON_DEMAND_OPTION_STD, PauseProtectionMenuItem, PauseScanningToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend ResumeScanningToolStripMenuItem, RunAtStartupToolStripMenuItem, GetMenuItem33, VersionMenuItem, LogTrafficToolStripMenuItem, LogScanMessagesMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend menuItemHide, menuItemShow As System.Windows.Forms.ToolStripMenuItem
-    Friend GetToolStripTextBox70, NewToolStripTextBox1 As System.Windows.Forms.ToolStripTextBox
-    Friend ScanJuice, scrThreshold, trkBarScanSpeedValue, DriveScanJuiceTrackBar, ScanJuiceTrackBar, nudLimitCPU As System.Windows.Forms.TrackBar
+    Friend TrayStatusTextBox As System.Windows.Forms.ToolStripTextBox
+    Friend ScanJuice, trkBarScanSpeedValue, DriveScanJuiceTrackBar, ScanJuiceTrackBar As System.Windows.Forms.TrackBar
     Friend CPUCounter, RAMCounter As PerformanceCounter
-    Friend autoUpdater, llLive, UpdateScheduler As BELRITEC.AppUpdater.AppUpdater
-    Friend ScanEngine, shc, vars, Twister, Scanner, ScannerControl, MainHelper, DS, ProgramSettingsCache As ObraTra.ScanEngine
+    Friend autoUpdater As BELRITEC.AppUpdater.AppUpdater
+    Friend ScanEngine, Scanner, ScannerControl As BELRITECPCMed.ScanEngine
     Private ReadOnly logger As AppContext = AppContext.Instance
     Private UseComputerName As Boolean
 
     Private Sub JoinControls()
-        myScanner = Engine : _serverScanner = Engine : ScanEngine = Engine : shc = Engine : vars = Engine : Twister = Engine : Scanner = Engine : ScannerControl = Engine : MainHelper = Engine : DS = Engine : ProgramSettingsCache = Engine
-        tcMainTabs = TabControl1 : tabMain = TabControl1 : mainTabControl = TabControl1 : tcSettingsTabs = TabControl2
-        tbOptions = TabControl2 : FourthTabPage = TabPage6 : tabRegistration = TabPage6 : FifthTabPage = TabPage5
-        tpDiagnostics = TabPage5 : tpVersion = TabPage10 : tpVersionNumber = ComboBox2 : LogTabPage = TabPage9
-        lvQDetections = ListView6 : ResultsListView = ListView6 : lvwDetectionList = ListView6 : lvQResults = ListView6
-        lvwQuarantine = ListView3 : QuarantineListView = ListView3 : lstvwQuarantine = ListView3 : lstMemoryProcess = ListView1
+        myScanner = Engine : _serverScanner = Engine : ScanEngine = Engine : Scanner = Engine : ScannerControl = Engine
+        tcMainTabs = TabControl1 : mainTabControl = TabControl1 : tcSettingsTabs = TabControl2
+        FourthTabPage = TabPage6 : tabRegistration = TabPage6
+        tpDiagnostics = TabPage5 : tpVersion = TabPage10 : LogTabPage = TabPage9
+        lvQDetections = ListView6 : ResultsListView = ListView6 : lvwDetectionList = ListView6
+        lvwQuarantine = ListView3 : QuarantineListView = ListView3 : lstMemoryProcess = ListView1
         processListView = ListView1 : lvwModulesList = ListView2 : processModuleListView = ListView2 : lvwScannedFilesList = ListView4
-        ScannedFileListView = ListView4 : lvwFIleChangeList = ListView5 : lstFileEvents = ListView5 : ReportsListView = ListView3
-        ReportFilesListView = ListView7 : GetListView35 = ListView1 : lvwErrors = ListView10 : ExceptionsListView = ListView10
-        btnListExceptions = Button38 : lvwScanFileQueue = ListView11 : lvwFileQueueList = ListView11 : ScanQueListView = ListView11
-        btnListScanFileQue = Button15 : LogTextBox = TextBox2 : MainProgressWindow = TextBox2 : UpdateLogTextBox = TextBox6
-        TrayIcon = MainIcon : NotifyIcon1 = MainIcon : GetToolStripTextBox70 = ToolStripTextBox1 : GetComboBox25 = FoundHereCombo
-        cmbCompleteSCanInterval = FoundHereCombo : GetComboBox24 = ComboBox5 : cmbTimeOfDay = ComboBox5 : cmbUpdateInterval = ComboBox2
-        GetDateTimePicker28 = DateTimePicker1 : dateCompleteSystemScanStartingFrom = DateTimePicker1 : GetTextBox20 = TextBox3
+        ScannedFileListView = ListView4 : lvwFIleChangeList = ListView5 : lstFileEvents = ListView5
+        ReportFilesListView = ListView7 : lvwErrors = ListView10 : ExceptionsListView = ListView10
+        btnListExceptions = Button38 : lvwScanFileQueue = ListView11 : ScanQueListView = ListView11
+        btnListScanFileQue = Button15 : LogTextBox = TextBox2 : UpdateLogTextBox = TextBox6
+        TrayIcon = MainIcon : TrayStatusTextBox = ToolStripTextBox1
+        cmbCompleteSCanInterval = FoundHereCombo : cmbTimeOfDay = ComboBox5 : cmbUpdateInterval = ComboBox2
+        dateCompleteSystemScanStartingFrom = DateTimePicker1 : QuarantineFolderTextBox = TextBox3
         txtExclude = TextBox1 : txtExcludeFiles = TextBox1 : ExcludeFileFilter = TextBox1 : trkBarScanSpeedValue = TrackBar1
-        ScanJuiceTrackBar = TrackBar1 : ScanJuice = TrackBar1 : scrThreshold = TrackBar2 : DriveScanJuiceTrackBar = TrackBar2
-        chkQuarantineInfectedFile = CheckBox4 : quarantineCheckbox = CheckBox4 : cbQuarntine = CheckBox4 : chkRetryDownloadOnFailure = CheckBox1
+        ScanJuiceTrackBar = TrackBar1 : ScanJuice = TrackBar1 : DriveScanJuiceTrackBar = TrackBar2
+        chkQuarantineInfectedFile = CheckBox4 : quarantineCheckbox = CheckBox4 : chkRetryDownloadOnFailure = CheckBox1
         chkReattemptOnFailureToDownload = CheckBox1 : chkCheckandDownloadContinuously = CheckBox2 : chkAutoRetryUntilDownloadedSuccessfully = CheckBox2
-        chkLegacyDefinitionUpdate = CheckBox3 : chkVerifyAutoDownload = CheckBox3 : nudAttemptDownloads = NumericUpDown1
-        nUpDwnChkBxAutoDownloadAttempts = NumericUpDown1 : pbMainDBDownload = ProgressBar2 : btnDBUpdate = Button19
-        pgStats = ProgressBar2 : lblUpDone2 = Label33 : lblMainDBDowloadProgressBarStatus = Label33 : NewToolStripTextBox1 = ToolStripTextBox1
-        ScanProgressBar = ProgressBar2 : StatusLabel = Label33 : UpdateButton = Button39 : WebUpdateButton = Button40 : btnUpdateLast = Button21
-        lblUpdateDone3 = Label35 : TitleLabel2 = Label35 : SearchTextBox = SystemTempTextBox : DefinitionUpdatesComboBox = ComboBox2 : GetLabel29 = Label29
-        tbxMD5DLProg = TextBox12 : pgUpdateLast = ProgressBar1 : btnDailyUpdate = Button21 : frmSelectLocationDialog = FolderBrowserDialog1
+        chkVerifyAutoDownload = CheckBox3 : nudAttemptDownloads = NumericUpDown1
+        pbMainDBDownload = ProgressBar2 : btnDBUpdate = Button19
+        lblMainDBDowloadProgressBarStatus = Label33
+        StatusLabel = Label33 : UpdateButton = Button39 : WebUpdateButton = Button40
+        DailyDBDownloadStatusLabel = Label35 : tbxDailyDBMessages = SystemTempTextBox : DefinitionUpdatesComboBox = ComboBox2 : StartDateLabel = Label29
+        tbxMainDBMessages = TextBox12 : pgUpdateLast = ProgressBar1 : btnDailyUpdate = Button21
         FolderDialog = FolderBrowserDialog1 : dlgOpenFile = OpenFileDialog1 : SourceFileChooser = OpenFileDialog1
-        MainErrorProvider = ErrorProvider1 : ScanModeErrorProvider = ErrorProvider1 : pbarFixer = refresher : CPUCounter = PerformanceCounter1
-        RAMCounter = PerformanceCounter2 : StatusTimer = timerEmpty : autoUpdater = appUpdater : llLive = appUpdater
-        UpdateScheduler = appUpdater : lstResults = ListView6
-        pnlQuarantine = ListView3 : quarantineLabel = Label2 : LogLabel = Label68 : lblQDeleted = Label68
+        MainErrorProvider = ErrorProvider1 : ScanModeErrorProvider = ErrorProvider1 : CPUCounter = PerformanceCounter1
+        RAMCounter = PerformanceCounter2 : StatusTimer = timerEmpty : autoUpdater = appUpdater
+        lstResults = ListView6
+        quarantineLabel = Label2 : lblQDeleted = Label68
         StartupPanel = MenuStrip1 : ControlCenterPanel = Panel7 : RegisterLinkLabel = LinkPaypal : AuthorTextBox = notificationTextBox
         PathTextBox = ifKeyTextBox : RegisterButton = Button20 : DescriptionTextBox = TextBox5 : restoreButton = ChangeRulerButton
-        LaunchButton = Button14 : ReportDetailLabel = Label12 : InfoLabelThree = Label20 : InfoLabelOne = Label2 : DbAvailableLabel = Label21
-        ComputerNameLabel = PcCountLabel : FormTitleLabel = PcCountDateLabel : titleLabel = PcCountDateLabel : VersionLabel2 = Label17 : HostInfoLabel = Label45
-        FooterLabel = infoMessage : ScanProgressBar2 = refresher : ShieldPictureBox = PictureBox3 : InfoPictureBox = PictureBox1
-        WarningPictureBox = PictureBox2 : ClosePictureBox = floatingContainerPicture : MinimizePictureBox = rulerProfilePicture
+        LaunchButton = Button14 : TitleVersionLabel = Label12 : InfoLabelThree = Label20 : DbAvailableLabel = Label21
+        ComputerNameLabel = PcCountLabel : titleLabel = PcCountDateLabel : ProtectionStatusLabel = Label17 : HostInfoLabel = Label45
+        ScanProgressBar2 = refresher : ShieldPictureBox = PictureBox3 : InfoPictureBox = PictureBox1
+        WarningPictureBox = PictureBox2 : DownloadBusyPictureBox = floatingContainerPicture : UpdateBusyPictureBox = rulerProfilePicture
         ScanJuiceLabel = _scanThrottleValueLabel : DriveScanJuiceLabel = _driveThrottleValueLabel : menuItemHide = ToolStripMenuItem5 : menuItemShow = ToolStripMenuItem1
         cboLanguage = LanguageComboBox : RunAtStartupToolStripMenuItem = StartupToolStripMenuItem : _conserveMemoryCheckBox = ConserveMemoryCheckBox
         _scanOnlyUnsignedFilesCheckBox = chkOnlyScanUnsignedFiles : _prioritiseOnAccessCheckBox = chkPrioritiseOnAccess : _enableTalkToMeCheckBox = chkEnableVoice
         _enableDirectInjectionCheckBox = chkDirectInjection : _enableFastScanCheckBox = chkFastScan : _enableProcessMonitoringCheckBox = chkEnableProcessMon
-        ProxyPictureBox = rulerProfilePicture : SizeLabel2 = threatView : TimeLabel2 = Label36 : CountLabel = Label43 : PathLabel = Label42
+        ProxyPictureBox = rulerProfilePicture : UpdateBusyLabel = threatView : DownloadBusyLabel = Label36 : CountLabel = Label43 : PathLabel = Label42
         ProxyLabel = Label37 : FolderLabel = Label66 : HeaderLabel = Label67 : ProxyStatusLabel = Label41 : ThirdLinkLabel = bottomCredits
-        FifthLinkLabel = bottomCredits : GetMenuItem72 = ToolStripMenuItem3 : GetMenuItem33 = ToolStripMenuItem4 : PreviousButton = Button23
-        ApplyButton = Button23 : CloseButton = Button23 : OkButton = Button23 : ViewButton = Button23 : nudLimitCPU = TrackBar2
+        FifthLinkLabel = bottomCredits : VersionMenuItem = ToolStripMenuItem3 : GetMenuItem33 = ToolStripMenuItem4 : PreviousButton = Button23
+        ApplyButton = Button23 : CloseButton = Button23 : OkButton = Button23 : ViewButton = Button23
         chkPreFilterFiles = CheckBox5 : PreFilterCheckBox = CheckBox5 : BrandPictureBox = rulerProfilePicture : btScan = LoadSudoButton
-        chkDefaultConserveMemory = ConserveMemoryCheckBox : tmrInactivity = timerEmpty
-        ImportButton = Button12 : PauseButton = Button13 : ClearButton = Button2 : ResumeButton = Button7 : HelpMenuItem2 = StopToolStripMenuItem
-        aboutMenuItem = ResumeToolStripMenuItem : lstQueueCount = Label39
+        chkDefaultConserveMemory = ConserveMemoryCheckBox
+        ImportButton = Button12 : PauseButton = Button13 : PauseProtectionButton = Button2 : ResumeProtectionButton = Button7 : PauseProtectionMenuItem = StopToolStripMenuItem
+        ResumeProtectionMenuItem = ResumeToolStripMenuItem : lblQueueCount = Label39
         lblFilesScanned = Label9 : lblStatsFilesScanned = Label20
         ' The window has no place for a scan's own count or the memory scans' counts: they go to a label that is not shown.
         lblScanFileCount = New Label : lblLastScanFilesScanned = lblScanFileCount : lblScanMemCount = lblScanFileCount
         ' Nor for the default on-demand mode, which File > Scan mode ticks: its boxes are not shown.
         chkQuickScanDefault = New CheckBox : chkCustomScanDefault = chkQuickScanDefault : chkCompleteScanDefault = chkQuickScanDefault
         lblScanDuration = Label32 : lblScanEndTime = Label32 : lblLastScanTime = Label32 : lblLastScanDuration = Label32 : lblItemCount = Label13
-        lblScanStatusAlert = infoMessage : pnlDetections = ListView6 : txtHexViewer = HexViewTextBox : btnPauseScan = Button1 : btnStartScan = ThreatAboutButton
-        Menu_ON_DEMAND_OPTION_STD = StopToolStripMenuItem1 : Menu_ON_DEMAND_OPTION_PRO = ResumeToolStripMenuItem1 : Memu_ON_DEMAND_OPTION_MAX = CleanToolStripMenuItem1
+        lblScanStatusAlert = infoMessage : txtHexViewer = HexViewTextBox : btnPauseScan = Button1 : btnStartScan = ThreatAboutButton
+        Menu_ON_DEMAND_OPTION_STD = StopToolStripMenuItem1 : Menu_ON_DEMAND_OPTION_PRO = ResumeToolStripMenuItem1 : Menu_ON_DEMAND_OPTION_MAX = CleanToolStripMenuItem1
         ProgressBarMain = ScanModeProgressBar : DriveScanProgressBar = DriveModeProgressBar : lblDrivePercent = DriveModeLabel
-        OpenMenuItem = ToolStripMenuItem5 : SaveMenuItem = ToolStripMenuItem1 : IgnoreButton = Button1 : ScanButton2 = Button6 : ProgressPercentLabel = infoMessage
-        LABEL_SCANTEXT = Label13 : LABEL_DURATION = Label32 : InfoLabelFive = Label32
+        ScanButton2 = Button6
+        LABEL_SCANTEXT = Label13
     End Sub
 
     ' Marking a detection as a threat lists it in the quarantine list, where it stays at its path.

@@ -95,7 +95,7 @@ Partial Friend NotInheritable Class MainForm
     ''' This object's events run their handlers on whichever thread raises them. If that is not the
     ''' UI thread, handlers that update controls must marshal through Invoke.
     ''' </summary>
-    Friend WithEvents _serverScanner As ObraTra.ServerScanner
+    Friend WithEvents _serverScanner As BELRITECPCMed.ServerScanner
 
     ''' <summary>
     ''' New Thread objects are foreground threads by default. A scan, monitor or update thread that
@@ -114,7 +114,7 @@ Partial Friend NotInheritable Class MainForm
     Private LogFileName As String
     Private _scanEndTime As Date
     Private _scanDuration As System.TimeSpan
-    Private _isScanning As Boolean
+    Private _logScanMessages As Boolean
     Private _isRealtimeEnabled As Boolean
     ''' <summary>
     ''' Shared fields hold one value for all instances of the form and keep it for the life of the

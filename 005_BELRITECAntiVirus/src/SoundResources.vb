@@ -1,6 +1,5 @@
 ''' <summary>
-''' The program's sounds (the files also name this class Sound, a project import). Each is a blank
-''' placeholder: a wave of no samples.
+''' The program's sounds. Each is a blank placeholder: a wave of no samples.
 ''' </summary>
 Friend NotInheritable Class SoundResources
     Private Shared Function Blank() As IO.Stream

@@ -37,7 +37,7 @@ Partial Friend NotInheritable Class MainForm
         ' A worker thread starts this method, which goes on on the window's thread; the label
         ' update is posted with BeginInvoke. It is posted after the lock is released and does not wait for
         ' the label to change.
-        InfoLabelOne.BeginInvoke(_detailTextCallback, New Object() {_dialogText & EncodedStrings.DecodeString(-393479660) & AppContext.Services().GetString(EncodedStrings.DecodeString(-393510054))})
+        quarantineLabel.BeginInvoke(_activityLabelCallback, New Object() {_quarantinedCountText & EncodedStrings.DecodeString(-393479660) & AppContext.Services().GetString(EncodedStrings.DecodeString(-393510054))})
         Application.DoEvents()
 
         ' save the quarantine list
@@ -59,7 +59,7 @@ Partial Friend NotInheritable Class MainForm
     ''' <param name="strText">The text to display</param>
     ''' <remarks>Used to read the progress of the form.</remarks>
     Public Sub SetActivityLabel(ByVal strText As String)
-        InfoLabelOne.Text = strText
+        quarantineLabel.Text = strText
     End Sub
 
     ''' <summary>
@@ -104,7 +104,7 @@ Partial Friend NotInheritable Class MainForm
                 End Try
             Next
         End SyncLock
-        InfoLabelOne.BeginInvoke(_detailTextCallback, New Object() {_dialogText & EncodedStrings.DecodeString(-393507244) & AppContext.Services().GetString(EncodedStrings.DecodeString(-393510054))})
+        quarantineLabel.BeginInvoke(_activityLabelCallback, New Object() {_quarantinedCountText & EncodedStrings.DecodeString(-393507244) & AppContext.Services().GetString(EncodedStrings.DecodeString(-393510054))})
         Application.DoEvents()
 
         ' save the quarantine list
@@ -163,28 +163,28 @@ Partial Friend NotInheritable Class MainForm
     End Sub
 
     Private Sub OnMonitoringStarted()
-        Twister.NewMessage(EncodedStrings.DecodeString(-393482809) & Now.ToString(EncodedStrings.DecodeString(-393479610), CultureInfo.CreateSpecificCulture(EncodedStrings.DecodeString(-393503184))))
+        Engine.NewMessage(EncodedStrings.DecodeString(-393482809) & Now.ToString(EncodedStrings.DecodeString(-393479610), CultureInfo.CreateSpecificCulture(EncodedStrings.DecodeString(-393503184))))
         ' These control states are the exact opposite of those set in OnMonitoringStopped. Keep
         ' the two in step.
         ImportButton.Enabled = False
         PauseButton.Enabled = True
         btnDMStopMe.Visible = True
-        GetMenuItem2.Visible = False
+        StartMonitorMenuItem.Visible = False
         Application.DoEvents()
     End Sub
 
     Private Sub OnMonitoringMessage()
-        Twister.NewMessage(EncodedStrings.DecodeString(-393482837) & Now.ToString(EncodedStrings.DecodeString(-393479610), CultureInfo.CreateSpecificCulture(EncodedStrings.DecodeString(-393503184))))
+        Engine.NewMessage(EncodedStrings.DecodeString(-393482837) & Now.ToString(EncodedStrings.DecodeString(-393479610), CultureInfo.CreateSpecificCulture(EncodedStrings.DecodeString(-393503184))))
         Application.DoEvents()
     End Sub
 
     Private Sub OnMonitoringStopped()
-        Twister.NewMessage(EncodedStrings.DecodeString(-393482894) & Now.ToString(EncodedStrings.DecodeString(-393479610), CultureInfo.CreateSpecificCulture(EncodedStrings.DecodeString(-393503184))))
+        Engine.NewMessage(EncodedStrings.DecodeString(-393482894) & Now.ToString(EncodedStrings.DecodeString(-393479610), CultureInfo.CreateSpecificCulture(EncodedStrings.DecodeString(-393503184))))
         ' These control states are the exact opposite of those set in OnMonitoringStarted.
         ImportButton.Enabled = True
         PauseButton.Enabled = False
         btnDMStopMe.Visible = False
-        GetMenuItem2.Visible = True
+        StartMonitorMenuItem.Visible = True
         Application.DoEvents()
     End Sub
 
@@ -195,11 +195,11 @@ Partial Friend NotInheritable Class MainForm
     Private Sub btnDMStopMe_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
         ' Only the monitoring buttons are switched here. ImportButton and PauseButton are changed
         ' by OnMonitoringStopped.
-        Twister.StopDriveMonitoring()
+        Engine.StopDriveMonitoring()
 
         ' enable/disable buttons
         btnDMStopMe.Visible = False
-        GetMenuItem2.Visible = True
+        StartMonitorMenuItem.Visible = True
     End Sub
 
     ''' <summary>
@@ -209,11 +209,11 @@ Partial Friend NotInheritable Class MainForm
     Private Sub btnDMStartStop_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
         ' Only the monitoring buttons are switched here. ImportButton and PauseButton are changed
         ' by OnMonitoringStarted.
-        Twister.StartDriveMonitoring()
+        Engine.StartDriveMonitoring()
 
         ' enable/disable buttons
         btnDMStopMe.Visible = True
-        GetMenuItem2.Visible = False
+        StartMonitorMenuItem.Visible = False
     End Sub
 
     ''' <summary>
@@ -246,14 +246,14 @@ Partial Friend NotInheritable Class MainForm
     ''' <remarks></remarks>
     Private Sub btnUpdates_Click(ByVal sender As Object, ByVal e As EventArgs)
         Try
-            AppContext.Forms().Updates().ShowSignatureCount(Twister.SignatureCount)
+            AppContext.Forms().Updates().ShowSignatureCount(Engine.SignatureCount)
         Catch ex As Exception
             AppContext.Services().Log(ex, EncodedStrings.DecodeString(-393505632), EventLogEntryType.Information, EncodedStrings.DecodeString(-393505657))
         End Try
     End Sub
 
     Private Sub OnUpdateCheck()
-        Twister.NewMessage(EncodedStrings.DecodeString(-393482938) & Now.ToString(EncodedStrings.DecodeString(-393479610), CultureInfo.CreateSpecificCulture(EncodedStrings.DecodeString(-393503184))))
+        Engine.NewMessage(EncodedStrings.DecodeString(-393482938) & Now.ToString(EncodedStrings.DecodeString(-393479610), CultureInfo.CreateSpecificCulture(EncodedStrings.DecodeString(-393503184))))
         Application.DoEvents()
     End Sub
 
@@ -267,7 +267,7 @@ Partial Friend NotInheritable Class MainForm
         LogFileName = LogPrefix & EncodedStrings.DecodeString(-393509683) & Now.ToString().Replace(EncodedStrings.DecodeString(-393479511), EncodedStrings.DecodeString(-393479535)).Replace(EncodedStrings.DecodeString(-393479527), EncodedStrings.DecodeString(-393479535)).Replace(EncodedStrings.DecodeString(-393510363), String.Empty) & EncodedStrings.DecodeString(-393479551)
         _appHelper.saveListViewData(ResultsListView, LogFileName)
         LogTextBox.Text = EncodedStrings.DecodeString(-393482976) & FileExistsWithValidHash(EncodedStrings.DecodeString(-393482991)).ToString() & EncodedStrings.DecodeString(-393508916) & LogTextBox.Text
-        LogTextBox.Text = EncodedStrings.DecodeString(-393483007) & Twister.VerifyDownloadedDB(EncodedStrings.DecodeString(-393482991)).ToString() & EncodedStrings.DecodeString(-393508916) & LogTextBox.Text
+        LogTextBox.Text = EncodedStrings.DecodeString(-393483007) & Engine.VerifyDownloadedDB(EncodedStrings.DecodeString(-393482991)).ToString() & EncodedStrings.DecodeString(-393508916) & LogTextBox.Text
         SetStatusText(EncodedStrings.DecodeString(-393482502))
         ' FileMode.Open throws if the file is missing, and nothing in this handler catches it.
         Dim fs As New FileStream(Application.StartupPath & EncodedStrings.DecodeString(-393507582), FileMode.Open, FileAccess.Read)
@@ -276,7 +276,7 @@ Partial Friend NotInheritable Class MainForm
             fs.Read(bytes, 0, bytes.Length)
             fs.Close()
             Dim hashHelper As New BELRITECPCMed.Helper()
-            Twister.NewMessage(hashHelper.GetSHA512Hash(bytes))
+            Engine.NewMessage(hashHelper.GetSHA512Hash(bytes))
             Clipboard.SetDataObject(hashHelper.GetSHA512Hash(bytes))
         End If
         Dim result As Activation.ActivationResult = Nothing
@@ -298,12 +298,12 @@ Partial Friend NotInheritable Class MainForm
 
     Private Sub OnDatabaseReloaded(ByVal message As String)
         ResetUpdatePanel()
-        Twister.NewMessage(EncodedStrings.DecodeString(-393482682) & Now.ToString())
+        Engine.NewMessage(EncodedStrings.DecodeString(-393482682) & Now.ToString())
     End Sub
 
     Private Sub RunAtStartupCheckBox_CheckedChanged(ByVal sender As Object, ByVal e As EventArgs)
-        AppContext.Services().Log(EncodedStrings.DecodeString(-393482734), GetCheckBox13.Checked)
-        If GetCheckBox13.Checked Then
+        AppContext.Services().Log(EncodedStrings.DecodeString(-393482734), RunAtStartupCheckBox.Checked)
+        If RunAtStartupCheckBox.Checked Then
             ' The command text is built only when enabling. Disabling calls the two-argument
             ' SetEntry overload with the same two leading names.
             Dim command As String = String.Format(EncodedStrings.DecodeString(-393482741), Application.ExecutablePath)
@@ -321,8 +321,8 @@ Partial Friend NotInheritable Class MainForm
         Try
             ' The reboot happens only when UpdateDBFile returns True. An exception from the
             ' update or the reboot is logged.
-            If Twister.UpdateDBFile(EncodedStrings.DecodeString(-393482991)) Then
-                Twister.Reboot()
+            If Engine.UpdateDBFile(EncodedStrings.DecodeString(-393482991)) Then
+                Engine.Reboot()
             End If
         Catch ex As Exception
             AppContext.Services().Log(ex.ToString, EncodedStrings.DecodeString(-393505632), EventLogEntryType.Error, EncodedStrings.DecodeString(-393505657))
@@ -335,7 +335,7 @@ Partial Friend NotInheritable Class MainForm
     ''' <remarks></remarks>
     Private Sub Reboot(ByVal sender As Object, ByVal e As EventArgs) Handles Button16.Click
         Try
-            Twister.Reboot()
+            Engine.Reboot()
         Catch ex As Exception
             AppContext.Services().Log(ex.ToString, EncodedStrings.DecodeString(-393505632), Diagnostics.EventLogEntryType.Information, EncodedStrings.DecodeString(-393505657))
             MsgBox(ex.ToString)
@@ -344,7 +344,7 @@ Partial Friend NotInheritable Class MainForm
     End Sub
 
     Private Sub OnUpdateStarting(ByVal message As String)
-        Twister.NewMessage(EncodedStrings.DecodeString(-393482348) & Now.ToString(EncodedStrings.DecodeString(-393479610), CultureInfo.CreateSpecificCulture(EncodedStrings.DecodeString(-393503184))))
+        Engine.NewMessage(EncodedStrings.DecodeString(-393482348) & Now.ToString(EncodedStrings.DecodeString(-393479610), CultureInfo.CreateSpecificCulture(EncodedStrings.DecodeString(-393503184))))
         Application.DoEvents()
     End Sub
 
@@ -352,12 +352,12 @@ Partial Friend NotInheritable Class MainForm
         _scanStartTime = Now
         ' The range is two steps per drive plus two. With 3 drives the bar runs from 0 to 8 and
         ' starts at 1.
-        Twister.SetProgressBar(0, DriveInfo.GetDrives().Length * 2 + 2)
-        Twister.UpdateProgress(1)
+        Engine.SetProgressBar(0, DriveInfo.GetDrives().Length * 2 + 2)
+        Engine.UpdateProgress(1)
         ScanButton2.Tag = EncodedStrings.DecodeString(-393479516)
         ScanButton2.Text = EncodedStrings.DecodeString(-393482374)
         ScanButton2.Text = _confirmText
-        IgnoreButton.Enabled = True
+        btnPauseScan.Enabled = True
         ' Clears the results of the previous scan before the new one starts.
         ResultsListView.Items.Clear()
     End Sub
@@ -397,7 +397,7 @@ Partial Friend NotInheritable Class MainForm
     Private Sub btnOptions_Click(ByVal sender As Object, ByVal e As EventArgs)
         ' Shown modally with this form as owner, so the main window is blocked until the dialog
         ' closes; it is disposed then.
-        Using dialog As New OptionsDialog(Twister)
+        Using dialog As New OptionsDialog(Engine)
             dialog.ShowDialog(Me)
         End Using
     End Sub
@@ -416,52 +416,52 @@ Partial Friend NotInheritable Class MainForm
     End Sub
 
     Private Sub onToggleMenuItems(ByVal sender As Object, ByVal e As EventArgs)
-        SaveMenuItem.Visible = False
-        OpenMenuItem.Visible = True
+        menuItemShow.Visible = False
+        menuItemHide.Visible = True
     End Sub
 
     Private Sub carefulSystemAnalysisMode(ByVal sender As Object, ByVal e As EventArgs) Handles SearchToolStripMenuItem.Click
-        Twister.ScanMode = ScanMode.CAREFUL_MODE
+        Engine.ScanMode = ScanMode.CAREFUL_MODE
         ' ProgressBar.Value throws ArgumentOutOfRangeException outside Minimum..Maximum. ScanJuice
         ' must not exceed Maximum and must leave the result at or above Minimum. With Maximum 100
         ' and ScanJuice 30 the bar shows 70.
-        ProgressBarMain.Value = ProgressBarMain.Maximum - Twister.ScanJuice
+        ProgressBarMain.Value = ProgressBarMain.Maximum - Engine.ScanJuice
         ' The same range rule applies to DriveScanJuice against DriveScanProgressBar.
-        DriveScanProgressBar.Value = DriveScanProgressBar.Maximum - Twister.DriveScanJuice
-        lblDrivePercent.Text = Twister.DriveScanJuice
-        Twister.Speak(EncodedStrings.DecodeString(-393482390))
+        DriveScanProgressBar.Value = DriveScanProgressBar.Maximum - Engine.DriveScanJuice
+        lblDrivePercent.Text = Engine.DriveScanJuice
+        Engine.Speak(EncodedStrings.DecodeString(-393482390))
     End Sub
 
     Private Sub thoroughSystemAnalysisMode(ByVal sender As Object, ByVal e As EventArgs) Handles ConfigureToolStripMenuItem1.Click
-        Twister.ScanMode = ScanMode.THOROUGH_MODE
-        ProgressBarMain.Value = ProgressBarMain.Maximum - Twister.ScanJuice
-        DriveScanProgressBar.Value = DriveScanProgressBar.Maximum - Twister.DriveScanJuice
-        lblDrivePercent.Text = Twister.DriveScanJuice
-        Twister.Speak(EncodedStrings.DecodeString(-393482422))
+        Engine.ScanMode = ScanMode.THOROUGH_MODE
+        ProgressBarMain.Value = ProgressBarMain.Maximum - Engine.ScanJuice
+        DriveScanProgressBar.Value = DriveScanProgressBar.Maximum - Engine.DriveScanJuice
+        lblDrivePercent.Text = Engine.DriveScanJuice
+        Engine.Speak(EncodedStrings.DecodeString(-393482422))
     End Sub
 
     Private Sub normalSystemAnalysisMode(ByVal sender As Object, ByVal e As EventArgs) Handles AddConstraintToolStripMenuItem1.Click
-        Twister.ScanMode = ScanMode.NORMAL_MODE
-        ProgressBarMain.Value = ProgressBarMain.Maximum - Twister.ScanJuice
-        DriveScanProgressBar.Value = DriveScanProgressBar.Maximum - Twister.DriveScanJuice
-        lblDrivePercent.Text = Twister.DriveScanJuice
-        Twister.Speak(EncodedStrings.DecodeString(-393482461))
+        Engine.ScanMode = ScanMode.NORMAL_MODE
+        ProgressBarMain.Value = ProgressBarMain.Maximum - Engine.ScanJuice
+        DriveScanProgressBar.Value = DriveScanProgressBar.Maximum - Engine.DriveScanJuice
+        lblDrivePercent.Text = Engine.DriveScanJuice
+        Engine.Speak(EncodedStrings.DecodeString(-393482461))
     End Sub
 
     Private Sub quickSystemAnalysisMode(ByVal sender As Object, ByVal e As EventArgs) Handles ConstraintsToolStripMenuItem.Click
-        Twister.ScanMode = ScanMode.QUICK_MODE
-        ProgressBarMain.Value = ProgressBarMain.Maximum - Twister.ScanJuice
-        DriveScanProgressBar.Value = DriveScanProgressBar.Maximum - Twister.DriveScanJuice
-        lblDrivePercent.Text = Twister.DriveScanJuice
-        Twister.Speak(EncodedStrings.DecodeString(-393482468))
+        Engine.ScanMode = ScanMode.QUICK_MODE
+        ProgressBarMain.Value = ProgressBarMain.Maximum - Engine.ScanJuice
+        DriveScanProgressBar.Value = DriveScanProgressBar.Maximum - Engine.DriveScanJuice
+        lblDrivePercent.Text = Engine.DriveScanJuice
+        Engine.Speak(EncodedStrings.DecodeString(-393482468))
     End Sub
 
     Private Sub passiveSystemAnalysisMode(ByVal sender As Object, ByVal e As EventArgs) Handles NotificationToolStripMenuItem.Click
-        Twister.ScanMode = ScanMode.PASSIVE_MODE
-        ProgressBarMain.Value = ProgressBarMain.Maximum - Twister.ScanJuice
-        DriveScanProgressBar.Value = DriveScanProgressBar.Maximum - Twister.DriveScanJuice
-        lblDrivePercent.Text = Twister.DriveScanJuice
-        Twister.Speak(EncodedStrings.DecodeString(-393484044))
+        Engine.ScanMode = ScanMode.PASSIVE_MODE
+        ProgressBarMain.Value = ProgressBarMain.Maximum - Engine.ScanJuice
+        DriveScanProgressBar.Value = DriveScanProgressBar.Maximum - Engine.DriveScanJuice
+        lblDrivePercent.Text = Engine.DriveScanJuice
+        Engine.Speak(EncodedStrings.DecodeString(-393484044))
 
     End Sub
 
@@ -483,35 +483,35 @@ Partial Friend NotInheritable Class MainForm
 
     Private Sub CompleteScanPeriodCombo_SelectedIndexChanged(ByVal sender As Object, ByVal e As EventArgs) Handles FoundHereCombo.SelectedIndexChanged
         ' The date picker and its label are shown for only one period choice.
-        If GetComboBox25.SelectedItem = EncodedStrings.DecodeString(-393484490) Then
-            GetDateTimePicker28.Visible = True
-            GetLabel29.Visible = True
+        If cmbCompleteSCanInterval.SelectedItem = EncodedStrings.DecodeString(-393484490) Then
+            dateCompleteSystemScanStartingFrom.Visible = True
+            StartDateLabel.Visible = True
         Else
-            GetDateTimePicker28.Visible = False
-            GetLabel29.Visible = False
+            dateCompleteSystemScanStartingFrom.Visible = False
+            StartDateLabel.Visible = False
             ' For every choice except the one that shows the picker, the picker's current value is
             ' stored as the starting date even though the picker is hidden.
-            AppSettings.Instance().CompleteSystemScanStartingFrom = GetDateTimePicker28.Value
+            AppSettings.Instance().CompleteSystemScanStartingFrom = dateCompleteSystemScanStartingFrom.Value
         End If
-        AppSettings.Instance().CompleteSystemScanPeriod = CStr(GetComboBox25.SelectedItem)
+        AppSettings.Instance().CompleteSystemScanPeriod = CStr(cmbCompleteSCanInterval.SelectedItem)
         AppSettings.Instance().Save()
         ApplySchedule()
     End Sub
 
     Private Sub CompleteScanTimeCombo_SelectedIndexChanged(ByVal sender As Object, ByVal e As EventArgs) Handles ComboBox5.SelectedIndexChanged
         ' Throws NullReferenceException if the event fires with no item selected.
-        AppSettings.Instance().CompleteSystemScanTime = GetComboBox24.SelectedItem.ToString()
+        AppSettings.Instance().CompleteSystemScanTime = cmbTimeOfDay.SelectedItem.ToString()
         AppSettings.Instance().Save()
         ApplySchedule()
     End Sub
 
     Private Sub onScheduledEvent(ByVal sender As Object, ByVal e As Schedule.ScheduledEventArgs) Handles seScheduleTimer.Elapsed, seUpdateTimer.Elapsed
-        Twister.NewMessage(EncodedStrings.DecodeString(-393484212) & CStr(e.EventTime) & EncodedStrings.DecodeString(-393484225) & e.ToString())
-        If sender Is seScheduleTimer Then Invoke(New MethodInvoker(AddressOf PrepareScan)) : Twister.StartScan() Else onRefreshRequested(sender, e)
+        Engine.NewMessage(EncodedStrings.DecodeString(-393484212) & CStr(e.EventTime) & EncodedStrings.DecodeString(-393484225) & e.ToString())
+        If sender Is seScheduleTimer Then Invoke(New MethodInvoker(AddressOf PrepareScan)) : Engine.StartScan() Else onRefreshRequested(sender, e)
     End Sub
 
     Private Sub onScheduleError(ByVal sender As Object, ByVal e As Schedule.ExceptionEventArgs) Handles seScheduleTimer.Error, seUpdateTimer.Error
-        Twister.NewMessage(EncodedStrings.DecodeString(-393484212) & CStr(e.EventTime) & EncodedStrings.DecodeString(-393507244) & e.Error.ToString())
+        Engine.NewMessage(EncodedStrings.DecodeString(-393484212) & CStr(e.EventTime) & EncodedStrings.DecodeString(-393507244) & e.Error.ToString())
     End Sub
 
     Private Sub btnOnlineHelp_Click(ByVal sender As Object, ByVal e As EventArgs)
@@ -519,21 +519,21 @@ Partial Friend NotInheritable Class MainForm
     End Sub
 
     Private Sub btnStopEngine_Click(ByVal sender As Object, ByVal e As EventArgs)
-        Twister.StopEngine()
+        Engine.StopEngine()
     End Sub
 
     Private Sub btnStartEngine_Click(ByVal sender As Object, ByVal e As EventArgs)
-        Twister.StartEngine()
+        Engine.StartEngine()
     End Sub
 
     <System.Runtime.ConstrainedExecution.PrePrepareMethod()>
     Public Sub RefreshScanLabels()
         Try
-            ' Does nothing unless Twister exists and a scan is running. BeginInvoke lets this be
+            ' Does nothing unless Engine exists and a scan is running. BeginInvoke lets this be
             ' called from a non-UI thread.
-            If Twister IsNot Nothing AndAlso Twister.doingScan Then
-                GetLabel32.BeginInvoke(_closeHandler)
-                FileCountLabel.BeginInvoke(_clickOnceChecker)
+            If Engine IsNot Nothing AndAlso Engine.doingScan Then
+                ElapsedTimeLabel.BeginInvoke(_elapsedLabelCallback)
+                FileCountLabel.BeginInvoke(_fileCountLabelCallback)
                 Application.DoEvents()
             End If
         Catch ex As Exception
@@ -545,43 +545,43 @@ Partial Friend NotInheritable Class MainForm
     Private Sub UpdateElapsedLabel()
         ' Elapsed time is measured from _scanStartTime, which PrepareScan sets. Before the first
         ' scan it counts from DateTime.MinValue.
-        GetLabel32.Text = _bytecodeUpdateText & EncodedStrings.DecodeString(-393479660) & BELRITECPCMed.Helper.TimeSpanInWords(Now - _scanStartTime)
+        ElapsedTimeLabel.Text = _bytecodeUpdateText & EncodedStrings.DecodeString(-393479660) & BELRITECPCMed.Helper.TimeSpanInWords(Now - _scanStartTime)
     End Sub
 
     <System.Runtime.ConstrainedExecution.PrePrepareMethod()>
     Private Sub UpdateFileCountLabel()
-        FileCountLabel.Text = _mainUpdateText & EncodedStrings.DecodeString(-393479660) & CStr(Twister.ScanFileCount) & EncodedStrings.DecodeString(-393483830) & CStr(Twister.ScanFileTotal)
+        FileCountLabel.Text = _filesScannedText & EncodedStrings.DecodeString(-393479660) & CStr(Engine.ScanFileCount) & EncodedStrings.DecodeString(-393483830) & CStr(Engine.ScanFileTotal)
     End Sub
 
     <System.Runtime.ConstrainedExecution.PrePrepareMethod()>
     Private Sub UpdateScanRateLabel()
-        HeaderLabel.Text = EncodedStrings.DecodeString(-393483856) & CStr(Twister.ScanRatePerMinute)
+        HeaderLabel.Text = EncodedStrings.DecodeString(-393483856) & CStr(Engine.ScanRatePerMinute)
     End Sub
 
     Private Sub AppendScanLog(ByVal message As String, ByVal details As String)
         Application.DoEvents()
-        ' _isScanning is set only from GetMenuItem69's checked state, so that menu item decides
+        ' _logScanMessages is set only from LogScanMessagesMenuItem's checked state, so that menu item decides
         ' whether scan messages are logged. New text is placed above the older log.
-        If _isScanning Then
+        If _logScanMessages Then
             LogTextBox.Text = message & EncodedStrings.DecodeString(-393508916) & details & LogTextBox.Text
         End If
         Application.DoEvents()
     End Sub
 
     Private Sub LogScanMessagesMenuItem_CheckedChanged(ByVal sender As Object, ByVal e As EventArgs)
-        _isScanning = GetMenuItem69.Checked
+        _logScanMessages = LogScanMessagesMenuItem.Checked
     End Sub
 
     Private Sub OnUpdateFinished(ByVal message As String)
         ' Undoes the state set by OnUpdateStarted, then announces the message and places it above
         ' the older update log.
-        MinimizePictureBox.Visible = False
-        SizeLabel2.Visible = False
+        UpdateBusyPictureBox.Visible = False
+        UpdateBusyLabel.Visible = False
         StartButton.Enabled = True
         StopButton.Enabled = False
         StopButton.Tag = EncodedStrings.DecodeString(-393508107)
         StopButton.Text = EncodedStrings.DecodeString(-393508107)
-        Twister.Speak(message)
+        Engine.Speak(message)
         UpdateLogTextBox.Text = message & EncodedStrings.DecodeString(-393508916) & UpdateLogTextBox.Text
         Application.DoEvents()
     End Sub
@@ -590,8 +590,8 @@ Partial Friend NotInheritable Class MainForm
         ' The start/stop buttons and busy indicators mirror OnUpdateFinished, which restores them.
         StartButton.Enabled = False
         StopButton.Enabled = True
-        MinimizePictureBox.Visible = True
-        SizeLabel2.Visible = True
+        UpdateBusyPictureBox.Visible = True
+        UpdateBusyLabel.Visible = True
         Application.DoEvents()
     End Sub
 End Class
