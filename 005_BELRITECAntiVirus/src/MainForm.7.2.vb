@@ -326,8 +326,8 @@ Partial Friend Class MainForm
 
     Private Sub ScheduleDefinitionsUpdateInterval(ByVal sender As Object, ByVal e As EventArgs)
 		' With nothing selected CInt yields 0; a non-numeric item makes it throw.
-		UserSettings.Settings.DefinitionUpdates = CInt(cmbUpdateInterval.SelectedItem)
-		UserSettings.Settings.Save()
+		AppSettings.Settings.DefinitionUpdates = CInt(cmbUpdateInterval.SelectedItem)
+		AppSettings.Settings.Save()
 		' Each scheduler change is saved first and then reloaded, so the scheduler works from the
 		' stored values.
 		LoadSchedulerSettings()
@@ -342,17 +342,17 @@ Partial Friend Class MainForm
 		Else
 			scrCompleteStartAt.Visible = False
 			lblStarting.Visible = False
-			UserSettings.Settings.CompleteSystemScanStartingFrom = scrCompleteStartAt.Value
+			AppSettings.Settings.CompleteSystemScanStartingFrom = scrCompleteStartAt.Value
 		End If
-		UserSettings.Settings.CompleteSystemScanPeriod = CStr(cmbCompleteSCanInterval.SelectedItem)
-		UserSettings.Settings.Save()
+		AppSettings.Settings.CompleteSystemScanPeriod = CStr(cmbCompleteSCanInterval.SelectedItem)
+		AppSettings.Settings.Save()
 		LoadSchedulerSettings()
 	End Sub
 
     Private Sub ScheduleCompleteSystemScanTime(ByVal sender As Object, ByVal e As EventArgs)
 		' An item must be selected, or ToString is called on Nothing.
-		UserSettings.Settings.CompleteSystemScanTime = cmbTimeOfDay.SelectedItem.ToString
-		UserSettings.Settings.Save()
+		AppSettings.Settings.CompleteSystemScanTime = cmbTimeOfDay.SelectedItem.ToString
+		AppSettings.Settings.Save()
 		LoadSchedulerSettings()
 	End Sub
 

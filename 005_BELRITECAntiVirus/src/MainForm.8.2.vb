@@ -192,8 +192,8 @@ Partial Friend Class MainForm
 
     Private Sub btnResetSchedules_Click(ByVal sender As Object, ByVal e As System.EventArgs)
 
-        EncryptSettings.DefaultSettings.CompleteSystemScanStartingFrom = CDate(dateCompleteSystemScanStartingFrom.Value.ToShortDateString)
-        EncryptSettings.DefaultSettings.Save()
+        AppSettings.DefaultSettings.CompleteSystemScanStartingFrom = CDate(dateCompleteSystemScanStartingFrom.Value.ToShortDateString)
+        AppSettings.DefaultSettings.Save()
 
         LoadSchedulerSettings()
     End Sub
@@ -292,8 +292,8 @@ Partial Friend Class MainForm
         If (Environment.OSVersion.ToString <> "Microsoft Windows NT 6.0.6002 Service Pack 2") Then
             TraceLog.Instance.Log("ReattemptOnFailureToDownloadDefs", chkReattemptOnFailureToDownload.Checked)
         Else
-            EncryptSettings.DefaultSettings.ReAttemptDefDownloadOnFailure = chkReattemptOnFailureToDownload.Checked
-            EncryptSettings.DefaultSettings.Save()
+            AppSettings.DefaultSettings.ReAttemptDefDownloadOnFailure = chkReattemptOnFailureToDownload.Checked
+            AppSettings.DefaultSettings.Save()
         End If
 
     End Sub
@@ -307,16 +307,16 @@ Partial Friend Class MainForm
             If (Environment.OSVersion.ToString <> "Microsoft Windows NT 6.0.6002 Service Pack 2") Then
                 TraceLog.Instance.Log("DownloadAttempts", -1)
             Else
-                EncryptSettings.DefaultSettings.DownloadAttempts = -1
-                EncryptSettings.DefaultSettings.Save()
+                AppSettings.DefaultSettings.DownloadAttempts = -1
+                AppSettings.DefaultSettings.Save()
             End If
             Engine.DownloadAttempts = -1
         Else
             If (Environment.OSVersion.ToString <> "Microsoft Windows NT 6.0.6002 Service Pack 2") Then
                 TraceLog.Instance.Log("DownloadAttempts", nudAttemptDownloads.Value)
             Else
-                EncryptSettings.DefaultSettings.DownloadAttempts = nudAttemptDownloads.Value
-                EncryptSettings.DefaultSettings.Save()
+                AppSettings.DefaultSettings.DownloadAttempts = nudAttemptDownloads.Value
+                AppSettings.DefaultSettings.Save()
             End If
             Engine.DownloadAttempts = nudAttemptDownloads.Value
         End If
@@ -326,17 +326,17 @@ Partial Friend Class MainForm
 
     Private Sub nUpDwnChkBxAutoDownloadAttempts_ValueChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles NumericUpDown1.ValueChanged
         If nudAttemptDownloads.Value >= 0 Then
-            EncryptSettings.DefaultSettings.DownloadAttempts = nudAttemptDownloads.Value
-            EncryptSettings.DefaultSettings.Save()
+            AppSettings.DefaultSettings.DownloadAttempts = nudAttemptDownloads.Value
+            AppSettings.DefaultSettings.Save()
 
             Engine.DownloadAttempts = nudAttemptDownloads.Value
         End If
     End Sub
 
     Private Sub chkVerifyAutoDownload_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CheckBox3.CheckedChanged
-        EncryptSettings.DefaultSettings.VerifyDefinitionsOnDownload = chkVerifyAutoDownload.Checked
+        AppSettings.DefaultSettings.VerifyDefinitionsOnDownload = chkVerifyAutoDownload.Checked
         Engine.VerifyDefinitionsOnDownload = chkVerifyAutoDownload.Checked
-        EncryptSettings.DefaultSettings.Save()
+        AppSettings.DefaultSettings.Save()
     End Sub
 
     Private Sub chkAutoDownloadDefinitions_CheckedChanged_1(ByVal sender As Object, ByVal e As System.EventArgs)

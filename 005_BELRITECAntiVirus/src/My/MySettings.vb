@@ -2,8 +2,8 @@ Imports System.Configuration
 
 Namespace My
     ''' <summary>
-    ''' The one settings store. The files also name it AppSettings, UserSettings and EncryptSettings
-    ''' (project imports of this class) and reach it through the accessors below.
+    ''' The one settings store. The files also name it AppSettings (a project import of this class)
+    ''' and reach it through the accessors below.
     ''' </summary>
     Partial Friend NotInheritable Class MySettings
         ' Every setting is kept per user, so that Save keeps them all.
