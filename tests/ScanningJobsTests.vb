@@ -293,7 +293,7 @@ Public Class ScanningJobsTests
     Public Sub FinishedScanSavesHistoryThatTheReportBrowserShows()
         Dim dir = EngineTests.TestFolder()
         w.Engine.ScanFile(dir)
-        Dim history = New DirectoryInfo(AppContext.Instance.awy).GetFiles().OrderBy(Function(f) f.LastWriteTime).Last()
+        Dim history = New DirectoryInfo(AppContext.Instance.ReportFolder).GetFiles().OrderBy(Function(f) f.LastWriteTime).Last()
         w.TabControl1.SelectedTab = w.TabPage15
         w.HistoryButton.PerformClick()
         Dim browser = Application.OpenForms.OfType(Of ReportBrowserForm)().Last()

@@ -98,7 +98,7 @@ Friend NotInheritable Class AppContext
     End Sub
 
     ''' <summary>The folder the scan reports are saved in.</summary>
-    Public ReadOnly Property awy As String = AppDomain.CurrentDomain.BaseDirectory & DecodeString(-393505350)
+    Public ReadOnly Property ReportFolder As String = AppDomain.CurrentDomain.BaseDirectory & DecodeString(-393505350)
 
     ''' <summary>The licence status the licence service grants the saved code: 0 (unlicensed) when it refuses.</summary>
     Friend LicenceStatus As Integer = If(IsKeyValid(My.Settings.RegCode), 1, 0)

@@ -264,7 +264,7 @@ Partial Friend NotInheritable Class MainForm
     Private Sub btnDiagnostics_Click(ByVal sender As Object, ByVal e As EventArgs) Handles DiagnosticsToolStripMenuItem.Click
         ' Now.ToString() follows the current culture, so this file name differs between user
         ' locales before the replacements are applied.
-        LogFileName = LogPrefix & EncodedStrings.DecodeString(-393509683) & Now.ToString().Replace(EncodedStrings.DecodeString(-393479511), EncodedStrings.DecodeString(-393479535)).Replace(EncodedStrings.DecodeString(-393479527), EncodedStrings.DecodeString(-393479535)).Replace(EncodedStrings.DecodeString(-393510363), String.Empty) & EncodedStrings.DecodeString(-393479551)
+        LogFileName = ReportFolder & EncodedStrings.DecodeString(-393509683) & Now.ToString().Replace(EncodedStrings.DecodeString(-393479511), EncodedStrings.DecodeString(-393479535)).Replace(EncodedStrings.DecodeString(-393479527), EncodedStrings.DecodeString(-393479535)).Replace(EncodedStrings.DecodeString(-393510363), String.Empty) & EncodedStrings.DecodeString(-393479551)
         _appHelper.saveListViewData(ResultsListView, LogFileName)
         LogTextBox.Text = EncodedStrings.DecodeString(-393482976) & FileExistsWithValidHash(EncodedStrings.DecodeString(-393482991)).ToString() & EncodedStrings.DecodeString(-393508916) & LogTextBox.Text
         LogTextBox.Text = EncodedStrings.DecodeString(-393483007) & Engine.VerifyDownloadedDB(EncodedStrings.DecodeString(-393482991)).ToString() & EncodedStrings.DecodeString(-393508916) & LogTextBox.Text

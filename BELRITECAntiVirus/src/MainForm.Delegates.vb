@@ -3,7 +3,7 @@ Partial Class MainForm
 
     Private Sub PreFilterCheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles CheckBox5.CheckedChanged
         ScannerControl.PreFilterFiles = PreFilterCheckBox.Checked
-        ApplySettings()
+        SaveEngineOptions()
     End Sub
 
     ''' <summary>

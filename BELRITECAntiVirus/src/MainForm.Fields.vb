@@ -8,7 +8,7 @@ Partial Friend NotInheritable Class MainForm
 
     Private _activeScanPath As String = String.Empty
     Private _appHelper As New Helper
-    Private LogPrefix As String = AppDomain.CurrentDomain.BaseDirectory + EncodedStrings.DecodeString(-393505350)
+    Private ReportFolder As String = AppDomain.CurrentDomain.BaseDirectory + EncodedStrings.DecodeString(-393505350)
     ''' <summary>
     ''' WithEvents wires any Handles seScheduleTimer methods to this instance. Assigning a new timer
     ''' to the field moves those handlers to it.
@@ -57,7 +57,7 @@ Partial Friend NotInheritable Class MainForm
     ''' Each callback delegate is created once per form and bound to this instance. Background work
     ''' can then hand it back to the window without building a new delegate per call.
     ''' </summary>
-    Private _dragDropHandler As New DragDropCallback(AddressOf OnDragEnterHandled)
+    Private _dragDropHandler As New DragDropCallback(AddressOf OnDragDropForwarded)
     Private _initializeHandler As New InitializeCallback(AddressOf InitProgress)
     Private _speakFileScannedCallback As New SpeakFileScannedCallback(AddressOf SpeakFileScanned)
     Private _statusTextCallback As New StatusTextCallback(AddressOf SetStatusText)

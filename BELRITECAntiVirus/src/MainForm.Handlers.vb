@@ -13,11 +13,11 @@ Partial Friend NotInheritable Class MainForm
 
     Public Sub SaveLog() Handles Engine.OnScanComplete, Engine.MemoryScanCompleted
         Try
-            IO.Directory.CreateDirectory(LogPrefix)
+            IO.Directory.CreateDirectory(ReportFolder)
             ' Now.ToString follows the current culture; "/" and ":" cannot appear in a file name,
             ' so they become "-", and "." is dropped. For example, a time of 10:05:09 gives
             ' "10-05-09". Other culture separators are left as they are.
-            LogFileName = LogPrefix & "\History - " & Now.ToString.Replace("/", "-").Replace(":", "-").Replace(".", "") & ".xml"
+            LogFileName = ReportFolder & "\History - " & Now.ToString.Replace("/", "-").Replace(":", "-").Replace(".", "") & ".xml"
             _appHelper.saveListViewData(Me.ResultsListView, LogFileName)
         Catch ex As Exception
             ' A failed save is only logged, so the caller cannot tell whether the history file was
@@ -293,8 +293,8 @@ Partial Friend NotInheritable Class MainForm
             txtExclude.Text = Engine.ExcludeFileFilter
 
             TrayIcon.ShowBalloonTip(10, String.Empty, Application.ProductName & vbCrLf & AppContext.Instance.GetVersionInfo() & EncodedStrings.DecodeString(-393479205), ToolTipIcon.None)
-            ScanThread = New Threading.Thread(AddressOf PlayEndSound)
-            ScanThread.Start()
+            EndSoundThread = New Threading.Thread(AddressOf PlayEndSound)
+            EndSoundThread.Start()
             txtExclude.Text = Engine.ExcludeFileFilter
 
             ' The bar is filled inversely to ScanJuice: Maximum 100 and ScanJuice 30 show 70. A

@@ -282,7 +282,7 @@ Partial Friend NotInheritable Class MainForm
     UpdateTrayText()
   End Sub
 
-  Private Sub OnDragEnterHandled(ByVal sender As Object, ByVal e As DragEventArgs) Handles Me.DragDrop
+  Private Sub OnDragDropForwarded(ByVal sender As Object, ByVal e As DragEventArgs) Handles Me.DragDrop
     OnFileDropped(sender, e)
   End Sub
 

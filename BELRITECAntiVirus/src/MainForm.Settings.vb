@@ -26,7 +26,7 @@ Partial Class MainForm
         RunAtStartupToolStripMenuItem.Checked = Registry.CurrentUser.OpenSubKey(getlv(-1588580157))?.GetValue(getlv(-1588580149)) IsNot Nothing
     End Sub
 
-    Private Sub ApplySettings()
+    Private Sub SaveEngineOptions()
         With My.Settings
             .FilterFilesOnScan = Engine.PreFilterFiles
             .OnlyScanUnsignedFiles = Engine.OnlyScanUnsignedFiles
@@ -47,7 +47,7 @@ Partial Class MainForm
         If sender Is chkDirectInjection Then Engine.DirectInjection = value
         If sender Is chkFastScan Then Engine.FastScan = value
         If sender Is chkEnableProcessMon Then Engine.EnableProcessMonitoring = value
-        ApplySettings()
+        SaveEngineOptions()
     End Sub
 
 End Class

@@ -103,7 +103,7 @@ Partial Friend NotInheritable Class MainForm
     ''' or the thread ends. Code on these threads may not touch the form's controls directly and has
     ''' to go through Invoke or BeginInvoke.
     ''' </summary>
-    Private ScanThread As System.Threading.Thread
+    Private EndSoundThread As System.Threading.Thread
     Private _monitorThread As System.Threading.Thread
     Private _updateThread As System.Threading.Thread
     ''' <summary>

@@ -1,7 +1,7 @@
 Imports System.IO
 
 Friend NotInheritable Class ReportBrowserForm
-    Private reportFolder As String = AppContext.Instance.awy
+    Private reportFolder As String = AppContext.Instance.ReportFolder
     Private reportHelper As BELRITECPCMed.Helper = New BELRITECPCMed.Helper()
 
     Public Sub New()
