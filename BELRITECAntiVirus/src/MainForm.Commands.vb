@@ -166,8 +166,8 @@ Partial Friend NotInheritable Class MainForm
         Engine.NewMessage(EncodedStrings.DecodeString(-393482809) & Now.ToString(EncodedStrings.DecodeString(-393479610), CultureInfo.CreateSpecificCulture(EncodedStrings.DecodeString(-393503184))))
         ' These control states are the exact opposite of those set in OnMonitoringStopped. Keep
         ' the two in step.
-        ImportButton.Enabled = False
-        PauseButton.Enabled = True
+        StartMonitorButton.Enabled = False
+        StopMonitorButton.Enabled = True
         btnDMStopMe.Visible = True
         StartMonitorMenuItem.Visible = False
         Application.DoEvents()
@@ -181,8 +181,8 @@ Partial Friend NotInheritable Class MainForm
     Private Sub OnMonitoringStopped()
         Engine.NewMessage(EncodedStrings.DecodeString(-393482894) & Now.ToString(EncodedStrings.DecodeString(-393479610), CultureInfo.CreateSpecificCulture(EncodedStrings.DecodeString(-393503184))))
         ' These control states are the exact opposite of those set in OnMonitoringStarted.
-        ImportButton.Enabled = True
-        PauseButton.Enabled = False
+        StartMonitorButton.Enabled = True
+        StopMonitorButton.Enabled = False
         btnDMStopMe.Visible = False
         StartMonitorMenuItem.Visible = True
         Application.DoEvents()
@@ -193,7 +193,7 @@ Partial Friend NotInheritable Class MainForm
     ''' </summary>
     ''' <remarks>Stops the watchers</remarks>
     Private Sub btnDMStopMe_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
-        ' Only the monitoring buttons are switched here. ImportButton and PauseButton are changed
+        ' Only the monitoring buttons are switched here. StartMonitorButton and StopMonitorButton are changed
         ' by OnMonitoringStopped.
         Engine.StopDriveMonitoring()
 
@@ -207,7 +207,7 @@ Partial Friend NotInheritable Class MainForm
     ''' </summary>
     ''' <remarks>Starts the watcher(s)</remarks>
     Private Sub btnDMStartStop_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
-        ' Only the monitoring buttons are switched here. ImportButton and PauseButton are changed
+        ' Only the monitoring buttons are switched here. StartMonitorButton and StopMonitorButton are changed
         ' by OnMonitoringStarted.
         Engine.StartDriveMonitoring()
 
@@ -354,9 +354,9 @@ Partial Friend NotInheritable Class MainForm
         ' starts at 1.
         Engine.SetProgressBar(0, DriveInfo.GetDrives().Length * 2 + 2)
         Engine.UpdateProgress(1)
-        ScanButton2.Tag = EncodedStrings.DecodeString(-393479516)
-        ScanButton2.Text = EncodedStrings.DecodeString(-393482374)
-        ScanButton2.Text = _confirmText
+        StartStopScanButton.Tag = EncodedStrings.DecodeString(-393479516)
+        StartStopScanButton.Text = EncodedStrings.DecodeString(-393482374)
+        StartStopScanButton.Text = _confirmText
         btnPauseScan.Enabled = True
         ' Clears the results of the previous scan before the new one starts.
         ResultsListView.Items.Clear()
@@ -483,7 +483,7 @@ Partial Friend NotInheritable Class MainForm
 
     Private Sub CompleteScanPeriodCombo_SelectedIndexChanged(ByVal sender As Object, ByVal e As EventArgs) Handles FoundHereCombo.SelectedIndexChanged
         ' The date picker and its label are shown for only one period choice.
-        If cmbCompleteSCanInterval.SelectedItem = EncodedStrings.DecodeString(-393484490) Then
+        If cmbCompleteScanInterval.SelectedItem = EncodedStrings.DecodeString(-393484490) Then
             dateCompleteSystemScanStartingFrom.Visible = True
             StartDateLabel.Visible = True
         Else
@@ -493,7 +493,7 @@ Partial Friend NotInheritable Class MainForm
             ' stored as the starting date even though the picker is hidden.
             AppSettings.Instance().CompleteSystemScanStartingFrom = dateCompleteSystemScanStartingFrom.Value
         End If
-        AppSettings.Instance().CompleteSystemScanPeriod = CStr(cmbCompleteSCanInterval.SelectedItem)
+        AppSettings.Instance().CompleteSystemScanPeriod = CStr(cmbCompleteScanInterval.SelectedItem)
         AppSettings.Instance().Save()
         ApplySchedule()
     End Sub

@@ -2,7 +2,7 @@ Partial Class MainForm
     Inherits System.Windows.Forms.Form
 
     Private Sub PreFilterCheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles CheckBox5.CheckedChanged
-        ScannerControl.PreFilterFiles = PreFilterCheckBox.Checked
+        Engine.PreFilterFiles = PreFilterCheckBox.Checked
         SaveEngineOptions()
     End Sub
 
@@ -12,13 +12,13 @@ Partial Class MainForm
     ''' caller does not wait for the UI thread.
     ''' </summary>
     Private Sub ReportProgress(ByVal message As String)
-        ScannerControl.UpdateProgress(CLng(ScanProgressBar2.Value + 1))
-        ScannerControl.Speak(_errorText2 & EncodedStrings.DecodeString(-393507244) & message)
+        Engine.UpdateProgress(CLng(ScanProgressBar.Value + 1))
+        Engine.Speak(_errorText2 & EncodedStrings.DecodeString(-393507244) & message)
         lblScanStatusAlert.BeginInvoke(_statusTextCallback, New Object() {SpeechPrefix & EncodedStrings.DecodeString(-393479660) & BuildDriveList()})
     End Sub
 
     Private Sub ConserveMemoryCheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles _conserveMemoryCheckBox.CheckedChanged
-        ScannerControl.ConserveMemory = ConserveMemoryCheckBox.Checked
+        Engine.ConserveMemory = ConserveMemoryCheckBox.Checked
         ' "And" does not short-circuit, so avq() is called even when the box is unchecked.
         ' Unchecking raises CheckedChanged again, and if this handler is attached that pass writes
         ' False to ConserveMemory.

@@ -324,7 +324,7 @@ Partial Friend Class MainForm
         nudAttemptDownloads.Enabled = Not (chkAutoRetryUntilDownloadedSuccessfully.Checked)
     End Sub
 
-    Private Sub nUpDwnChkBxAutoDownloadAttempts_ValueChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles NumericUpDown1.ValueChanged
+    Private Sub nudAttemptDownloads_ValueChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles NumericUpDown1.ValueChanged
         If nudAttemptDownloads.Value >= 0 Then
             AppSettings.DefaultSettings.DownloadAttempts = nudAttemptDownloads.Value
             AppSettings.DefaultSettings.Save()

@@ -151,7 +151,7 @@ Partial Friend Class MainForm
 		
 		Try
 			
-			Dim lvwItem As ListViewItem = lvwFIleChangeList.Items.Add(e.FullPath)
+			Dim lvwItem As ListViewItem = lvwFileChangeList.Items.Add(e.FullPath)
 			
 			lvwItem.SubItems.Add(e.ChangeType.ToString)
 			
@@ -170,7 +170,7 @@ Partial Friend Class MainForm
 	Private Sub mon_Renamed(ByRef sender As Object, ByRef e As System.IO.RenamedEventArgs) Handles Engine.Renamed
 		
 		Try
-			Dim lvwItem As ListViewItem = lvwFIleChangeList.Items.Add(e.FullPath)
+			Dim lvwItem As ListViewItem = lvwFileChangeList.Items.Add(e.FullPath)
 			
 			lvwItem.SubItems.Add(e.ChangeType.ToString)
 			

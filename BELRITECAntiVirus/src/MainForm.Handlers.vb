@@ -92,7 +92,7 @@ Partial Friend NotInheritable Class MainForm
 
         End If
 
-        Engine.UpdateProgress(ScanProgressBar2.Value + 1)
+        Engine.UpdateProgress(ScanProgressBar.Value + 1)
         Application.DoEvents()
 
     End Sub
@@ -162,10 +162,10 @@ Partial Friend NotInheritable Class MainForm
     ''' 1 throws; a Max above Integer.MaxValue makes CInt throw.
     ''' </summary>
     Public Sub InitProgress(ByVal Min As Long, ByVal Max As Long) Handles Engine.ProgressInit
-        ScanProgressBar2.Minimum = 1
-        ScanProgressBar2.Maximum = CInt(Max)
-        ScanProgressBar2.Step = 1
-        ScanProgressBar2.Value = 1
+        ScanProgressBar.Minimum = 1
+        ScanProgressBar.Maximum = CInt(Max)
+        ScanProgressBar.Step = 1
+        ScanProgressBar.Value = 1
         Me.Refresh()
     End Sub
 
@@ -174,12 +174,12 @@ Partial Friend NotInheritable Class MainForm
         ' above Maximum is clamped: Maximum 200 and Value 250 show 200.
         If Value <= 0 Then
 
-            ScanProgressBar2.PerformStep()
-        ElseIf Value <= ScanProgressBar2.Maximum Then
-            ScanProgressBar2.Value = CInt(Value)
+            ScanProgressBar.PerformStep()
+        ElseIf Value <= ScanProgressBar.Maximum Then
+            ScanProgressBar.Value = CInt(Value)
         Else
 
-            ScanProgressBar2.Value = ScanProgressBar2.Maximum
+            ScanProgressBar.Value = ScanProgressBar.Maximum
         End If
 
         Me.Refresh()
@@ -300,7 +300,7 @@ Partial Friend NotInheritable Class MainForm
             ' The bar is filled inversely to ScanJuice: Maximum 100 and ScanJuice 30 show 70. A
             ' result outside the bar's range throws, and the outer Catch then skips the rest of
             ' this block.
-            ScanProgressBar2.Value = ScanProgressBar2.Maximum - Engine.ScanJuice
+            ScanProgressBar.Value = ScanProgressBar.Maximum - Engine.ScanJuice
             DriveScanJuiceTrackBar.Maximum = Engine.DriveScanJuiceMin
             ' With DriveScanJuiceMin 50 and DriveScanJuice 20, the control shows 30. A value
             ' outside the control's Minimum to Maximum range throws.
@@ -439,7 +439,7 @@ Partial Friend NotInheritable Class MainForm
             tcMainTabs.TabPages.Remove(LogTabPage)
         End If
         DefinitionUpdatesComboBox.Text = CStr(AppSettings.Instance.DefinitionUpdates)
-        cmbCompleteSCanInterval.Text = AppSettings.Instance.CompleteSystemScanPeriod
+        cmbCompleteScanInterval.Text = AppSettings.Instance.CompleteSystemScanPeriod
         cmbTimeOfDay.Text = AppSettings.Instance.CompleteSystemScanTime
         ' A stored date below the picker's range (the time-only default) shows as today.
         dateCompleteSystemScanStartingFrom.Value = If(AppSettings.Instance.CompleteSystemScanStartingFrom < dateCompleteSystemScanStartingFrom.MinDate, Today, AppSettings.Instance.CompleteSystemScanStartingFrom)

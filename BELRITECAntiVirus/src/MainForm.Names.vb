@@ -1,8 +1,8 @@
 ' Names the code files give the window's controls, joined to them in JoinControls.
 Partial Class MainForm
 
-    Friend UpdateButton, WebUpdateButton, ButtonBarAddOnUpdates, ButtonBar2Updates, ScanButton2, BrowseButton, btnPauseScan As System.Windows.Forms.Button
-    Friend btnProgUpdate, CheckUpdateButton, CheckWebUpdateButton, btnDBUpdate, buttonAddOnReportHelp, btnStartScan, ImportButton, PauseButton As System.Windows.Forms.Button
+    Friend UpdateButton, WebUpdateButton, ButtonBarAddOnUpdates, ButtonBar2Updates, StartStopScanButton, BrowseButton, btnPauseScan As System.Windows.Forms.Button
+    Friend btnProgUpdate, CheckUpdateButton, CheckWebUpdateButton, btnDBUpdate, buttonAddOnReportHelp, btnStartScan, StartMonitorButton, StopMonitorButton As System.Windows.Forms.Button
     Friend btnDMStopMe, StopButton, buttonDiagnosticReportHelp, LaunchButton, PreviousButton, btnResumeUpdate, btnPauseUpdate, btnUpdate As System.Windows.Forms.Button
     Friend btnStartMonitor, btnStopMonitor, ResumeProtectionButton, PauseProtectionButton, Endpoint_Restore, iepopup, iepopoff, StartButton As System.Windows.Forms.Button
     Friend btScan, ApplyButton, CloseButton, OkButton, ViewButton, RegisterButton, btnDailyUpdate As System.Windows.Forms.Button
@@ -10,7 +10,7 @@ Partial Class MainForm
     Friend ConserveMemoryCheckBox, quarantineCheckbox, chkReattemptOnFailureToDownload, chkQuarantineInfectedFile, chkAutoRetryUntilDownloadedSuccessfully, chkVerifyAutoDownload, RunAtStartupCheckBox As System.Windows.Forms.CheckBox
     Friend PreFilterCheckBox, chkCheckandDownloadContinuously, chkRetryDownloadOnFailure, chkOnlyScanUnsignedFiles, chkPrioritiseOnAccess, chkEnableVoice, chkDirectInjection As System.Windows.Forms.CheckBox
     Friend chkFastScan, chkEnableProcessMon, chkQuickScanDefault, chkCustomScanDefault, chkCompleteScanDefault, chkDefaultConserveMemory, chkPreFilterFiles As System.Windows.Forms.CheckBox
-    Friend cboLanguage, cmbCompleteSCanInterval, cmbUpdateInterval, cmbTimeOfDay As System.Windows.Forms.ComboBox
+    Friend cboLanguage, cmbCompleteScanInterval, cmbUpdateInterval, cmbTimeOfDay As System.Windows.Forms.ComboBox
     Friend scrCompleteStartAt, dateCompleteSystemScanStartingFrom As System.Windows.Forms.DateTimePicker
     Friend ScanModeErrorProvider, MainErrorProvider As System.Windows.Forms.ErrorProvider
     Friend FolderDialog As System.Windows.Forms.FolderBrowserDialog
@@ -21,11 +21,11 @@ Partial Class MainForm
     Friend lblStarting, DailyDBDownloadStatusLabel, lblEndpoint_Backup_Status, StartDateLabel, ElapsedTimeLabel, FileCountLabel, OfflineExpiresLabel As System.Windows.Forms.Label
     Friend ScanProgressLabel, DbAvailableLabel, SoldToLabel, ComputerNameLabel, ProxyLabel, FolderLabel, GlowLabel, lblVaultDir As System.Windows.Forms.Label
     Friend lblScanMemCount, lblLastScanTime, lblLastScanFilesScanned, DetailLabelOne, lblQDeleted, lblProgramUpdateBarStatus As System.Windows.Forms.Label
-    Friend lblActualJuice, DriveScanJuiceLabel, ScanJuiceLabel, lblMainDBDowloadProgressBarStatus, labelNotifyIcon, lblExpandCrystalAVPro, labelAddonProgress, labelAddOnDownloadProgress As System.Windows.Forms.Label
+    Friend lblActualJuice, DriveScanJuiceLabel, ScanJuiceLabel, lblMainDBDownloadProgressBarStatus, labelNotifyIcon, lblExpandCrystalAVPro, labelAddonProgress, labelAddOnDownloadProgress As System.Windows.Forms.Label
     Friend GetLinkLabel62, ThirdLinkLabel, SixthLinkLabel, FifthLinkLabel, GetLinkLabel76, GetLinkLabel75, GetLinkLabel77, SecondLinkLabel As System.Windows.Forms.LinkLabel
     Friend SeventhLinkLabel, FirstLinkLabel, FourthLinkLabel, RegisterLinkLabel As System.Windows.Forms.LinkLabel
     Friend lvwQuarantine, ResultsListView, lvQDetections, lstFileEvents, lstMemoryProcess, lvwModulesList As System.Windows.Forms.ListView
-    Friend lvwFIleChangeList, lvwDetectionList, lvwScannedFilesList, lvwScanFileQueue, lvwErrors, ReportFilesListView As System.Windows.Forms.ListView
+    Friend lvwFileChangeList, lvwDetectionList, lvwScannedFilesList, lvwScanFileQueue, lvwErrors, ReportFilesListView As System.Windows.Forms.ListView
     Friend lstResults As System.Windows.Forms.ListView
     Friend TrayIcon As System.Windows.Forms.NotifyIcon
     Friend nudAttemptDownloads As System.Windows.Forms.NumericUpDown
@@ -34,7 +34,7 @@ Partial Class MainForm
     Friend ControlCenterPanel, ResultsGroup As System.Windows.Forms.Panel
     Friend InfoPictureBox, UpdateBusyPictureBox, DownloadBusyPictureBox, WarningPictureBox, ShieldPictureBox, BrandPictureBox, pbEndpoint_Backup_Status, ProxyPictureBox As System.Windows.Forms.PictureBox
     Friend LogoPictureBox As System.Windows.Forms.PictureBox
-    Friend ScanProgressBar2, MarqueeProgressBar, ProgressBarMain, DriveScanProgressBar, PROGRESSBAR_1, pbDBDownload As System.Windows.Forms.ProgressBar
+    Friend ScanProgressBar, MarqueeProgressBar, ProgressBarMain, DriveScanProgressBar, PROGRESSBAR_1, pbDBDownload As System.Windows.Forms.ProgressBar
     Friend toolstripAddonProgressBar, EngineUpdateProgressBar, pgUpdateLast, pbCPU, pbRAM, pbMainDBDownload, pbProgramU As System.Windows.Forms.ProgressBar
     Friend addOnDownloadProgressBar As System.Windows.Forms.ProgressBar
     Friend tabProgramUpdatesControls, tcMainTabs, tcSettingsTabs, pnlRealTimeProtection As System.Windows.Forms.TabControl
@@ -52,24 +52,24 @@ Partial Class MainForm
     Friend ScanJuice, trkBarScanSpeedValue, DriveScanJuiceTrackBar, ScanJuiceTrackBar As System.Windows.Forms.TrackBar
     Friend CPUCounter, RAMCounter As PerformanceCounter
     Friend autoUpdater As BELRITEC.AppUpdater.AppUpdater
-    Friend ScanEngine, Scanner, ScannerControl As BELRITECPCMed.ScanEngine
+    Friend Scanner As BELRITECPCMed.ScanEngine
     Private ReadOnly logger As AppContext = AppContext.Instance
     Private UseComputerName As Boolean
 
     Private Sub JoinControls()
-        myScanner = Engine : _serverScanner = Engine : ScanEngine = Engine : Scanner = Engine : ScannerControl = Engine
+        myScanner = Engine : _serverScanner = Engine : Scanner = Engine
         tcMainTabs = TabControl1 : mainTabControl = TabControl1 : tcSettingsTabs = TabControl2
         FourthTabPage = TabPage6 : tabRegistration = TabPage6
         tpDiagnostics = TabPage5 : tpVersion = TabPage10 : LogTabPage = TabPage9
         lvQDetections = ListView6 : ResultsListView = ListView6 : lvwDetectionList = ListView6
         lvwQuarantine = ListView3 : QuarantineListView = ListView3 : lstMemoryProcess = ListView1
         processListView = ListView1 : lvwModulesList = ListView2 : processModuleListView = ListView2 : lvwScannedFilesList = ListView4
-        ScannedFileListView = ListView4 : lvwFIleChangeList = ListView5 : lstFileEvents = ListView5
+        ScannedFileListView = ListView4 : lvwFileChangeList = ListView5 : lstFileEvents = ListView5
         ReportFilesListView = ListView7 : lvwErrors = ListView10 : ExceptionsListView = ListView10
         btnListExceptions = Button38 : lvwScanFileQueue = ListView11 : ScanQueListView = ListView11
         btnListScanFileQue = Button15 : LogTextBox = TextBox2 : UpdateLogTextBox = TextBox6
         TrayIcon = MainIcon : TrayStatusTextBox = ToolStripTextBox1
-        cmbCompleteSCanInterval = FoundHereCombo : cmbTimeOfDay = ComboBox5 : cmbUpdateInterval = ComboBox2
+        cmbCompleteScanInterval = FoundHereCombo : cmbTimeOfDay = ComboBox5 : cmbUpdateInterval = ComboBox2
         dateCompleteSystemScanStartingFrom = DateTimePicker1 : QuarantineFolderTextBox = TextBox3
         txtExclude = TextBox1 : txtExcludeFiles = TextBox1 : ExcludeFileFilter = TextBox1 : trkBarScanSpeedValue = TrackBar1
         ScanJuiceTrackBar = TrackBar1 : ScanJuice = TrackBar1 : DriveScanJuiceTrackBar = TrackBar2
@@ -77,7 +77,7 @@ Partial Class MainForm
         chkReattemptOnFailureToDownload = CheckBox1 : chkCheckandDownloadContinuously = CheckBox2 : chkAutoRetryUntilDownloadedSuccessfully = CheckBox2
         chkVerifyAutoDownload = CheckBox3 : nudAttemptDownloads = NumericUpDown1
         pbMainDBDownload = ProgressBar2 : btnDBUpdate = Button19
-        lblMainDBDowloadProgressBarStatus = Label33
+        lblMainDBDownloadProgressBarStatus = Label33
         StatusLabel = Label33 : UpdateButton = Button39 : WebUpdateButton = Button40
         DailyDBDownloadStatusLabel = Label35 : tbxDailyDBMessages = SystemTempTextBox : DefinitionUpdatesComboBox = ComboBox2 : StartDateLabel = Label29
         tbxMainDBMessages = TextBox12 : pgUpdateLast = ProgressBar1 : btnDailyUpdate = Button21
@@ -90,7 +90,7 @@ Partial Class MainForm
         PathTextBox = ifKeyTextBox : RegisterButton = Button20 : DescriptionTextBox = TextBox5 : restoreButton = ChangeRulerButton
         LaunchButton = Button14 : TitleVersionLabel = Label12 : InfoLabelThree = Label20 : DbAvailableLabel = Label21
         ComputerNameLabel = PcCountLabel : titleLabel = PcCountDateLabel : ProtectionStatusLabel = Label17 : HostInfoLabel = Label45
-        ScanProgressBar2 = refresher : ShieldPictureBox = PictureBox3 : InfoPictureBox = PictureBox1
+        ScanProgressBar = refresher : ShieldPictureBox = PictureBox3 : InfoPictureBox = PictureBox1
         WarningPictureBox = PictureBox2 : DownloadBusyPictureBox = floatingContainerPicture : UpdateBusyPictureBox = rulerProfilePicture
         ScanJuiceLabel = _scanThrottleValueLabel : DriveScanJuiceLabel = _driveThrottleValueLabel : menuItemHide = ToolStripMenuItem5 : menuItemShow = ToolStripMenuItem1
         cboLanguage = LanguageComboBox : RunAtStartupToolStripMenuItem = StartupToolStripMenuItem : _conserveMemoryCheckBox = ConserveMemoryCheckBox
@@ -102,7 +102,7 @@ Partial Class MainForm
         ApplyButton = Button23 : CloseButton = Button23 : OkButton = Button23 : ViewButton = Button23
         chkPreFilterFiles = CheckBox5 : PreFilterCheckBox = CheckBox5 : BrandPictureBox = rulerProfilePicture : btScan = LoadSudoButton
         chkDefaultConserveMemory = ConserveMemoryCheckBox
-        ImportButton = Button12 : PauseButton = Button13 : PauseProtectionButton = Button2 : ResumeProtectionButton = Button7 : PauseProtectionMenuItem = StopToolStripMenuItem
+        StartMonitorButton = Button12 : StopMonitorButton = Button13 : PauseProtectionButton = Button2 : ResumeProtectionButton = Button7 : PauseProtectionMenuItem = StopToolStripMenuItem
         ResumeProtectionMenuItem = ResumeToolStripMenuItem : lblQueueCount = Label39
         lblFilesScanned = Label9 : lblStatsFilesScanned = Label20
         ' The window has no place for a scan's own count or the memory scans' counts: they go to a label that is not shown.
@@ -113,7 +113,7 @@ Partial Class MainForm
         lblScanStatusAlert = infoMessage : txtHexViewer = HexViewTextBox : btnPauseScan = Button1 : btnStartScan = ThreatAboutButton
         Menu_ON_DEMAND_OPTION_STD = StopToolStripMenuItem1 : Menu_ON_DEMAND_OPTION_PRO = ResumeToolStripMenuItem1 : Menu_ON_DEMAND_OPTION_MAX = CleanToolStripMenuItem1
         ProgressBarMain = ScanModeProgressBar : DriveScanProgressBar = DriveModeProgressBar : lblDrivePercent = DriveModeLabel
-        ScanButton2 = Button6
+        StartStopScanButton = Button6
         LABEL_SCANTEXT = Label13
     End Sub
 

@@ -11,8 +11,8 @@ Partial Friend NotInheritable Class MainForm
     Private Sub browseQuarantineFolder(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button8.Click
 
         ' The dialog opens on the current quarantine folder only when one is set.
-        If ScanEngine.QuarantineFolder.Length > 0 Then
-            FolderDialog.SelectedPath = ScanEngine.QuarantineFolder
+        If Engine.QuarantineFolder.Length > 0 Then
+            FolderDialog.SelectedPath = Engine.QuarantineFolder
         End If
 
         FolderDialog.ShowDialog()
@@ -21,8 +21,8 @@ Partial Friend NotInheritable Class MainForm
         ' folder, so the same folder is assigned again.
         If FolderDialog.SelectedPath <> Nothing Then
             If FolderDialog.SelectedPath.Length > 0 Then
-                ScanEngine.QuarantineFolder = FolderDialog.SelectedPath
-                Me.QuarantineFolderTextBox.Text = ScanEngine.QuarantineFolder
+                Engine.QuarantineFolder = FolderDialog.SelectedPath
+                Me.QuarantineFolderTextBox.Text = Engine.QuarantineFolder
             End If
         End If
 
@@ -30,8 +30,8 @@ Partial Friend NotInheritable Class MainForm
 
     Private Sub onMemoryScanClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ThreatAboutButton.Click, CleanToolStripMenuItem.Click
         scanStartTime = Now
-        ScanEngine.StartMemoryScan()
-        ScanEngine.Speak("Scanning Memory.")
+        Engine.StartMemoryScan()
+        Engine.Speak("Scanning Memory.")
         Me.lblScanStatusAlert.Text = "Scanning Memory"
         Me.lblScanStatusAlert.Visible = True
     End Sub
@@ -43,7 +43,7 @@ Partial Friend NotInheritable Class MainForm
     Private Sub pauseProtection()
         Try
 
-            ScanEngine.PauseFileProcessing()
+            Engine.PauseFileProcessing()
 
             ' Pause and resume set these four controls to opposite states. Keep the two methods in
             ' step.
@@ -73,7 +73,7 @@ Partial Friend NotInheritable Class MainForm
     Private Sub resumeProtection()
         Try
 
-            ScanEngine.ResumeFileProcessing()
+            Engine.ResumeFileProcessing()
 
             Me.ResumeProtectionButton.Enabled = False
             Me.PauseProtectionButton.Enabled = True
@@ -98,11 +98,11 @@ Partial Friend NotInheritable Class MainForm
 
     Private Sub reportFileQueued(ByVal file As String, ByVal queueEvent As FileQueueUpdateEvent)
         Try
-            ' Invoke waits for the UI thread. Any failure is collected in ScanEngine.Exceptions
+            ' Invoke waits for the UI thread. Any failure is collected in Engine.Exceptions
             ' instead of reaching the queue's caller.
-            Me.DetailLabelOne.Invoke(Me._errorSoundCallback, New Object() {Me._scanPrefix + EncodedStrings.DecodeString(-393479660) + CStr(ScanEngine.FilesScanned)})
+            Me.DetailLabelOne.Invoke(Me._errorSoundCallback, New Object() {Me._scanPrefix + EncodedStrings.DecodeString(-393479660) + CStr(Engine.FilesScanned)})
         Catch ex As System.Exception
-            ScanEngine.Exceptions.Add(ex)
+            Engine.Exceptions.Add(ex)
         End Try
     End Sub
 
@@ -117,10 +117,10 @@ Partial Friend NotInheritable Class MainForm
     Private Sub onStopDriveMonitorClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button13.Click
 
         Try
-            ScanEngine.StopDriveMonitoring()
+            Engine.StopDriveMonitoring()
 
-            Me.ImportButton.Enabled = True
-            Me.PauseButton.Enabled = False
+            Me.StartMonitorButton.Enabled = True
+            Me.StopMonitorButton.Enabled = False
 
         Catch ex As System.Exception
             If TypeOf ex Is SecurityException Then
@@ -136,10 +136,10 @@ Partial Friend NotInheritable Class MainForm
     Private Sub onStartDriveMonitorClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button12.Click
 
         Try
-            ScanEngine.StartDriveMonitoring()
+            Engine.StartDriveMonitoring()
 
-            Me.ImportButton.Enabled = False
-            Me.PauseButton.Enabled = True
+            Me.StartMonitorButton.Enabled = False
+            Me.StopMonitorButton.Enabled = True
 
         Catch ex As System.Exception
             If TypeOf ex Is SecurityException Then
@@ -155,10 +155,10 @@ Partial Friend NotInheritable Class MainForm
     Private Sub onExcludeFilterChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TextBox1.TextChanged
 
         ' Every text change writes the filter and saves settings immediately.
-        ScanEngine.ExcludeFileFilter = Me.txtExcludeFiles.Text
+        Engine.ExcludeFileFilter = Me.txtExcludeFiles.Text
 
         'save to registry
-        AppSettings.Current().ExcludeFileFilter = ScanEngine.ExcludeFileFilter
+        AppSettings.Current().ExcludeFileFilter = Engine.ExcludeFileFilter
         AppSettings.Current().Save()
 
     End Sub
@@ -175,7 +175,7 @@ Partial Friend NotInheritable Class MainForm
 
                     Try
 
-                        ScanEngine.PauseScan()
+                        Engine.PauseScan()
 
                         PauseMarquee()
 
@@ -188,11 +188,11 @@ Partial Friend NotInheritable Class MainForm
 
                     ' While the engine reports stopped, resume is never attempted. Only a message
                     ' is shown.
-                    If Not ScanEngine.isEngineStopped Then
+                    If Not Engine.isEngineStopped Then
 
                         Try
 
-                            ScanEngine.ResumeScan()
+                            Engine.ResumeScan()
 
                             ResumeMarquee()
 
@@ -227,7 +227,7 @@ Partial Friend NotInheritable Class MainForm
         If Me.SourceFileChooser.ShowDialog() <> DialogResult.OK Then Return
 
         'scan file
-        ScanEngine.ScanFile(New ScanPath(Me.SourceFileChooser.FileName, ScanType.File))
+        Engine.ScanFile(New ScanPath(Me.SourceFileChooser.FileName, ScanType.File))
 
     End Sub
 
@@ -269,21 +269,21 @@ Partial Friend NotInheritable Class MainForm
             Me.btnPauseScan.Enabled = False
 
             'set the tag property
-            Me.ScanButton2.Tag = EncodedStrings.DecodeString(-393504448)
+            Me.StartStopScanButton.Tag = EncodedStrings.DecodeString(-393504448)
 
             'set the text on the start/stop button
-            Me.ScanButton2.Text = EncodedStrings.DecodeString(-393485691)
+            Me.StartStopScanButton.Text = EncodedStrings.DecodeString(-393485691)
 
             ' This localized text replaces the value assigned just above, so only _errorText is
             ' shown.
-            Me.ScanButton2.Text = Me._errorText
+            Me.StartStopScanButton.Text = Me._errorText
 
             Me.btnPauseScan.Tag = EncodedStrings.DecodeString(-393508107)
 
             'set the text on the pause/resume button
             Me.btnPauseScan.Text = EncodedStrings.DecodeString(-393508107)
 
-            ' Same pattern as ScanButton2: the localized _cancelText is what ends up displayed.
+            ' Same pattern as StartStopScanButton: the localized _cancelText is what ends up displayed.
             Me.btnPauseScan.Text = Me._cancelText
 
             Me.btnPauseScan.Enabled = False
@@ -316,11 +316,11 @@ Partial Friend NotInheritable Class MainForm
 
 
             'increment the progress and announce completion
-            ScanEngine.UpdateProgress(Me.ScanProgressBar2.Value + 1)
+            Engine.UpdateProgress(Me.ScanProgressBar.Value + 1)
 
             ' Fixed en-US formatting keeps the completion message the same whatever interface
             ' language is selected.
-            ScanEngine.NewMessage("Scan completed: " + Now.ToString("MM/dd/yyyy HH:mm:ss", System.Globalization.CultureInfo.CreateSpecificCulture("en-US")))
+            Engine.NewMessage("Scan completed: " + Now.ToString("MM/dd/yyyy HH:mm:ss", System.Globalization.CultureInfo.CreateSpecificCulture("en-US")))
 
         Catch ex As System.Exception
             AppContext.GetExceptionLog().LogException(ex, "Virus Scanner Client", EventLogEntryType.Information, EncodedStrings.DecodeString(-393505657))
@@ -415,7 +415,7 @@ Partial Friend NotInheritable Class MainForm
             AppSettings.Current().Save()
         End If
         'set the object value
-        ScanEngine.QuarantineInfection = Me.chkQuarantineInfectedFile.Checked
+        Engine.QuarantineInfection = Me.chkQuarantineInfectedFile.Checked
     End Sub
 
 
@@ -439,7 +439,7 @@ Partial Friend NotInheritable Class MainForm
             'clear the percent binder value
             DailyDBDownloadStatusLabel.Text = String.Empty
 
-            ScanEngine.doDailyDBUpdate()
+            Engine.doDailyDBUpdate()
 
             'enable button
             btnDailyUpdate.Enabled = True
@@ -458,9 +458,9 @@ Partial Friend NotInheritable Class MainForm
         Try
             'reset the progress counter
             pbMainDBDownload.Value = 0
-            lblMainDBDowloadProgressBarStatus.Text = String.Empty
+            lblMainDBDownloadProgressBarStatus.Text = String.Empty
 
-            ScanEngine.doMainDBUpdate()
+            Engine.doMainDBUpdate()
 
 
             'enable button
@@ -485,14 +485,14 @@ Partial Friend NotInheritable Class MainForm
     Private Sub runAllDatabaseUpdates()
 
         'get the updates
-        ScanEngine.doDailyDBUpdate()
-        ScanEngine.doMainDBUpdate()
-        ScanEngine.doBytecodeDBUpdate()
+        Engine.doDailyDBUpdate()
+        Engine.doMainDBUpdate()
+        Engine.doBytecodeDBUpdate()
 
         ' The web-safe database is fetched only for licence types above 2. The other three are
         ' always requested, in this order.
         If AppContext.GetExceptionLog().GetLicenceType > 2 Then
-            ScanEngine.doWebSafeDBUpdate()
+            Engine.doWebSafeDBUpdate()
         End If
 
     End Sub
@@ -541,7 +541,7 @@ Partial Friend NotInheritable Class MainForm
                         MessageBox.Show("Update Successful.  The Program will automatically shut down Please repair your installation to restore your computer's security functionality and application health")
 
                         'shutdown threads
-                        ScanEngine.ShutDown()
+                        Engine.ShutDown()
 
                         Application.Restart()
 
@@ -570,7 +570,7 @@ Partial Friend NotInheritable Class MainForm
     Public Sub saveQuarantineListState()
         ' This shares _listLock with deleteCheckedItems, so a save cannot overlap a delete pass.
         SyncLock Me._listLock
-            Me._appHelper.saveListViewData(Me.ResultsListView, ScanEngine.QuarantineFolder + EncodedStrings.DecodeString(-393479310))
+            Me._appHelper.saveListViewData(Me.ResultsListView, Engine.QuarantineFolder + EncodedStrings.DecodeString(-393479310))
         End SyncLock
     End Sub
 
@@ -587,12 +587,12 @@ Partial Friend NotInheritable Class MainForm
     End Sub
 
     ''' <summary>
-    ''' The row is removed only when ScanEngine.DeleteFile returns True. A file that fails to delete
+    ''' The row is removed only when Engine.DeleteFile returns True. A file that fails to delete
     ''' keeps its row and leaves both counters unchanged.
     ''' </summary>
     Private Sub deleteListItem(ByVal resultItem As ListViewItem)
         Try
-            If ScanEngine.DeleteFile(resultItem.SubItems(1).Text) Then
+            If Engine.DeleteFile(resultItem.SubItems(1).Text) Then
                 SyncLock Me._deleteLock
                     Me.ResultsListView.Items.Remove(resultItem)
                 End SyncLock

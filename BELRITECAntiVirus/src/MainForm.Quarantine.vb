@@ -336,7 +336,7 @@ Partial Friend Class MainForm
     Private Sub ScheduleCompleteSystemScanInterval(ByVal sender As Object, ByVal e As EventArgs)
 		' The start-at slider and its label show only for this one period; for any other period
 		' the slider's current value is stored.
-		If cmbCompleteSCanInterval.SelectedItem = getlv(-1588577964) Then
+		If cmbCompleteScanInterval.SelectedItem = getlv(-1588577964) Then
 			scrCompleteStartAt.Visible = True
 			lblStarting.Visible = True
 		Else
@@ -344,7 +344,7 @@ Partial Friend Class MainForm
 			lblStarting.Visible = False
 			AppSettings.Settings.CompleteSystemScanStartingFrom = scrCompleteStartAt.Value
 		End If
-		AppSettings.Settings.CompleteSystemScanPeriod = CStr(cmbCompleteSCanInterval.SelectedItem)
+		AppSettings.Settings.CompleteSystemScanPeriod = CStr(cmbCompleteScanInterval.SelectedItem)
 		AppSettings.Settings.Save()
 		LoadSchedulerSettings()
 	End Sub
@@ -428,7 +428,7 @@ Partial Friend Class MainForm
     Private Sub OnMainDownloadProgress(ByVal sender As Object, ByVal e As BELRITECPCMed.DownloadEventArgs) Handles Engine.MainDownloadProgress
 		' PercentDone must lie within the bar's range, or setting Value throws.
 		pbMainDBDownload.Value = e.PercentDone
-		lblMainDBDowloadProgressBarStatus.Text = e.PercentDone.ToString & getlv(-1588580025) & e.TotalFileSize.ToString & getlv(-1588580021)
+		lblMainDBDownloadProgressBarStatus.Text = e.PercentDone.ToString & getlv(-1588580025) & e.TotalFileSize.ToString & getlv(-1588580021)
 		tbxMainDBMessages.Text = getlv(-1588579680) & e.PercentDone.ToString & getlv(-1588579682) & e.CurrentFileSize & tbxMainDBMessages.Text
 		TrayStatusTextBox.Text = getlv(-1588579598) & e.PercentDone.ToString & getlv(-1588579619)
 		Application.DoEvents()

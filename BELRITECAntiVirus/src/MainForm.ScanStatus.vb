@@ -135,14 +135,14 @@ Partial Friend NotInheritable Class MainForm
     btnPauseScan.Tag = EncodedStrings.DecodeString(-393508103)
     btnPauseScan.Text = EncodedStrings.DecodeString(-393508103)
     btnPauseScan.Text = _busyButtonText
-    ScanButton2.Enabled = False
+    StartStopScanButton.Enabled = False
   End Sub
 
   Private Sub RestoreReadyButton()
     btnPauseScan.Tag = EncodedStrings.DecodeString(-393508107)
     btnPauseScan.Text = EncodedStrings.DecodeString(-393508107)
     btnPauseScan.Text = _cancelText
-    ScanButton2.Enabled = True
+    StartStopScanButton.Enabled = True
   End Sub
 
   Private Sub LogScanStart()

@@ -111,8 +111,8 @@ Partial Friend NotInheritable Class MainForm
                 Try
                     ' A missing quarantine file leaves the list empty without logging. A load
                     ' failure is logged as Error, unlike the other steps here.
-                    If File.Exists(Me.ScanEngine.QuarantineFolder & getlv(-1588582506)) Then
-                        _appHelper.loadListViewData(Me.QuarantineListView, Me.ScanEngine.QuarantineFolder & getlv(-1588582506))
+                    If File.Exists(Me.Engine.QuarantineFolder & getlv(-1588582506)) Then
+                        _appHelper.loadListViewData(Me.QuarantineListView, Me.Engine.QuarantineFolder & getlv(-1588582506))
                     End If
                 Catch ex As Exception
                     AppContext.GetCurrent().WriteEntry(ex.Message, "", EventLogEntryType.Error, "")
@@ -190,13 +190,13 @@ Partial Friend NotInheritable Class MainForm
                     Me.ScanPanel.Visible = True
                     Me.ScanProgressLabel.Visible = True
                     Me.ScanDrivesTitleLabel.Visible = True
-                    Me.ScanDrivesTitleLabel.Text = CStr(Me.ScanEngine.ScanJuice)
+                    Me.ScanDrivesTitleLabel.Text = CStr(Me.Engine.ScanJuice)
                 End If
                 If AppContext.GetCurrent().CurrentLicenseStatus() > 1 Then
                     Me.DriveScanPanel.Visible = True
                     Me.DriveOptionsPanel.Visible = True
                     Me.DrivePercentLabel.Visible = True
-                    Me.DrivePercentLabel.Text = CStr(Me.ScanEngine.DriveScanJuice)
+                    Me.DrivePercentLabel.Text = CStr(Me.Engine.DriveScanJuice)
                 End If
                 If AppContext.GetCurrent().CurrentLicenseStatus() > 3 Then
                     Me.GetLinkLabel62.Visible = True
@@ -207,7 +207,7 @@ Partial Friend NotInheritable Class MainForm
                     ' definitions database, so an update is started and the notice label is shown.
                     If Not File.Exists(AppDomain.CurrentDomain.BaseDirectory & "0.dat") Then
                         Me.DbAvailableLabel.Visible = True
-                        Me.ScanEngine.doMainDBUpdate()
+                        Me.Engine.doMainDBUpdate()
                     End If
                 Catch ex As Exception
                     AppContext.GetCurrent().WriteEntry(ex.ToString(), "", EventLogEntryType.Information, "")
@@ -216,7 +216,7 @@ Partial Friend NotInheritable Class MainForm
                 ' This runs after the licence Select, so a client install disables BrowseButton
                 ' even where a status made it visible.
                 If AppContext.GetCurrent().GetIsClientInstall() Then
-                    Me.ScanButton2.Enabled = False
+                    Me.StartStopScanButton.Enabled = False
                     Me.DeleteButton.Enabled = False
                     Me.SoldToLabel.Visible = True
                     Me.BrowseButton.Enabled = False
@@ -235,17 +235,17 @@ Partial Friend NotInheritable Class MainForm
                 AppContext.GetCurrent().WriteEntry(ex.ToString(), "", EventLogEntryType.Information, "")
             End Try
             Try
-                If Me.ScanEngine.IsOnline Then
+                If Me.Engine.IsOnline Then
                     ' Both branches are identical except for the Boolean passed to the shield
                     ' picture.
                     Me.ProtectionStatusLabel.BeginInvoke(Me.StatusCallback, "")
                     ' The timestamp uses a fixed culture, so its format does not depend on the
                     ' machine's regional settings.
-                    Me.ScanEngine.NewMessage("" & Now.ToString("G", CultureInfo.CreateSpecificCulture("es-MX")))
+                    Me.Engine.NewMessage("" & Now.ToString("G", CultureInfo.CreateSpecificCulture("es-MX")))
                     Me.ShieldPictureBox.BeginInvoke(Me._shieldVisibleCallback, True)
                 Else
                     Me.ProtectionStatusLabel.BeginInvoke(Me.StatusCallback, "")
-                    Me.ScanEngine.NewMessage("" & Now.ToString("G", CultureInfo.CreateSpecificCulture("es-MX")))
+                    Me.Engine.NewMessage("" & Now.ToString("G", CultureInfo.CreateSpecificCulture("es-MX")))
                     Me.ShieldPictureBox.BeginInvoke(Me._shieldVisibleCallback, False)
                 End If
             Catch ex As Exception
@@ -264,7 +264,7 @@ Partial Friend NotInheritable Class MainForm
 
                 ' The proxy controls are only ever hidden here. ProxyStatusLabel is handled
                 ' separately further down.
-                If Not Me.ScanEngine.isProxyRunning Then
+                If Not Me.Engine.isProxyRunning Then
                     Me.ProxyLabel.Visible = False
                     Me.ProxyPictureBox.Visible = False
                 End If
@@ -288,7 +288,7 @@ Partial Friend NotInheritable Class MainForm
         Try
             ' Reparenting onto the progress bar makes the label draw over the bar. From here on,
             ' Location is relative to the bar's client area, not the form.
-            Me.lblScanStatusAlert.Parent = Me.ScanProgressBar2
+            Me.lblScanStatusAlert.Parent = Me.ScanProgressBar
             Me.lblScanStatusAlert.ForeColor = Color.Black
             Me.lblScanStatusAlert.Location = New System.Drawing.Point(115, 2)
         Catch ex As Exception
@@ -296,7 +296,7 @@ Partial Friend NotInheritable Class MainForm
         End Try
 
         Try
-            If Me.ScanEngine.isProxyRunning Then
+            If Me.Engine.isProxyRunning Then
                 Me.ProxyStatusLabel.Visible = True
             Else
                 Me.ProxyStatusLabel.Visible = False

@@ -62,7 +62,7 @@ Partial Friend NotInheritable Class MainForm
             StatusLabel.Text = String.Empty
 
             ' UpdateButton is only re-enabled if the update call returns without throwing.
-            ScanEngine.doBytecodeDBUpdate()
+            Engine.doBytecodeDBUpdate()
             ' now set items back
             DirectCast(UpdateButton, Control).Enabled = True
         Catch ex As Exception
@@ -84,7 +84,7 @@ Partial Friend NotInheritable Class MainForm
         DirectCast(UpdateButton, Control).Enabled = False
         DirectCast(UpdateButton, Control).Tag = EncodedStrings.DecodeString(-393508107)
         DirectCast(UpdateButton, ButtonBase).Text = EncodedStrings.DecodeString(-393508107)
-        ScanEngine.Speak(message)
+        Engine.Speak(message)
         UpdateLogTextBox.Text = message + EncodedStrings.DecodeString(-393508916) + UpdateLogTextBox.Text
         ' DoEvents lets the reset buttons and the log repaint before the caller continues.
         Application.DoEvents()
@@ -158,7 +158,7 @@ Partial Friend NotInheritable Class MainForm
         InfoPictureBox.Visible = False
         CountLabel.Visible = False
         UpdateLogTextBox.Text = EncodedStrings.DecodeString(-393537723) + message + UpdateLogTextBox.Text
-        ScanEngine.Speak(EncodedStrings.DecodeString(-393537791) + message)
+        Engine.Speak(EncodedStrings.DecodeString(-393537791) + message)
         DirectCast(CheckUpdateButton, Control).Enabled = True
         DirectCast(UpdateButton, Control).Enabled = False
         DirectCast(UpdateButton, Control).Tag = EncodedStrings.DecodeString(-393508107)
@@ -187,7 +187,7 @@ Partial Friend NotInheritable Class MainForm
         DirectCast(WebUpdateButton, Control).Enabled = False
         DirectCast(WebUpdateButton, Control).Tag = EncodedStrings.DecodeString(-393508107)
         DirectCast(WebUpdateButton, ButtonBase).Text = EncodedStrings.DecodeString(-393508107)
-        ScanEngine.Speak(message)
+        Engine.Speak(message)
         tbxDailyDBMessages.Text = message + EncodedStrings.DecodeString(-393508916) + tbxDailyDBMessages.Text
         Application.DoEvents()
     End Sub
@@ -255,7 +255,7 @@ Partial Friend NotInheritable Class MainForm
         WarningPictureBox.Visible = False
         PathLabel.Visible = False
         tbxDailyDBMessages.Text = EncodedStrings.DecodeString(-393539490) + message + tbxDailyDBMessages.Text
-        ScanEngine.Speak(EncodedStrings.DecodeString(-393539577) + message)
+        Engine.Speak(EncodedStrings.DecodeString(-393539577) + message)
         DirectCast(CheckWebUpdateButton, Control).Enabled = True
         DirectCast(WebUpdateButton, Control).Enabled = False
         DirectCast(WebUpdateButton, Control).Tag = EncodedStrings.DecodeString(-393508107)
@@ -284,13 +284,13 @@ Partial Friend NotInheritable Class MainForm
             ProtectionStatusLabel.BeginInvoke(StatusCallback, EncodedStrings.DecodeString(-393485170))
             ShieldPictureBox.BeginInvoke(_shieldVisibleCallback, True)
             TrayIcon.ShowBalloonTip(10, AppContext.GetCurrent().Info.ProductName, EncodedStrings.DecodeString(-393539134), ToolTipIcon.Info)
-            ScanEngine.NewMessage(EncodedStrings.DecodeString(-393485186) + Now.ToString(EncodedStrings.DecodeString(-393479610), CultureInfo.CreateSpecificCulture(EncodedStrings.DecodeString(-393503184))))
+            Engine.NewMessage(EncodedStrings.DecodeString(-393485186) + Now.ToString(EncodedStrings.DecodeString(-393479610), CultureInfo.CreateSpecificCulture(EncodedStrings.DecodeString(-393503184))))
             UpdatePollerState()
         Else
             ProtectionStatusLabel.BeginInvoke(StatusCallback, EncodedStrings.DecodeString(-393485234))
             ShieldPictureBox.BeginInvoke(_shieldVisibleCallback, False)
             TrayIcon.ShowBalloonTip(10, AppContext.GetCurrent().Info.ProductName, EncodedStrings.DecodeString(-393539159), ToolTipIcon.Warning)
-            ScanEngine.NewMessage(EncodedStrings.DecodeString(-393539298) + Now.ToString(EncodedStrings.DecodeString(-393479610), CultureInfo.CreateSpecificCulture(EncodedStrings.DecodeString(-393503184))))
+            Engine.NewMessage(EncodedStrings.DecodeString(-393539298) + Now.ToString(EncodedStrings.DecodeString(-393479610), CultureInfo.CreateSpecificCulture(EncodedStrings.DecodeString(-393503184))))
             StopPoller()
         End If
     End Sub
@@ -316,7 +316,7 @@ Partial Friend NotInheritable Class MainForm
                 Try
                     appUpdater.Poller.Start()
                 Catch ex As Exception
-                    ScanEngine.NewMessage(EncodedStrings.DecodeString(-393538836))
+                    Engine.NewMessage(EncodedStrings.DecodeString(-393538836))
                 End Try
             End If
         End If
@@ -331,7 +331,7 @@ Partial Friend NotInheritable Class MainForm
             ' Reset fields
             pgUpdateLast.Value = 0
             DailyDBDownloadStatusLabel.Text = String.Empty
-            ScanEngine.doWebSafeDBUpdate()
+            Engine.doWebSafeDBUpdate()
             DirectCast(WebUpdateButton, Control).Enabled = True
         Catch ex As Exception
             If (TypeOf ex Is Security.SecurityException) Then
@@ -348,7 +348,7 @@ Partial Friend NotInheritable Class MainForm
         ' when it was opened.
         MsgBox(EncodedStrings.DecodeString(-393538893), MsgBoxStyle.OkOnly)
 
-        If ScanEngine.doingScan Then
+        If Engine.doingScan Then
             lblScanStatusAlert.Text = EncodedStrings.DecodeString(-393479483)
         Else
             lblScanStatusAlert.Text = String.Empty
@@ -363,7 +363,7 @@ Partial Friend NotInheritable Class MainForm
 
     Private Sub OnStopEngineClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles Button11.Click
         Try
-            ScanEngine.StopEngine()
+            Engine.StopEngine()
         Catch ex As Exception
             If (TypeOf ex Is Security.SecurityException) Then
                 Dim dialog As SecurityPermissionDialog = New SecurityPermissionDialog()
@@ -376,7 +376,7 @@ Partial Friend NotInheritable Class MainForm
 
     Private Sub OnStartEngineClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles Button10.Click
         Try
-            ScanEngine.StartEngine()
+            Engine.StartEngine()
         Catch ex As Exception
             If (TypeOf ex Is Security.SecurityException) Then
                 Dim dialog As SecurityPermissionDialog = New SecurityPermissionDialog()
@@ -390,7 +390,7 @@ Partial Friend NotInheritable Class MainForm
 #End Region
 
     Private Sub OnScanStarted()
-        ScanEngine.NewMessage(EncodedStrings.DecodeString(-393538902) + Now.ToString(EncodedStrings.DecodeString(-393479610), CultureInfo.CreateSpecificCulture(EncodedStrings.DecodeString(-393503184))))
+        Engine.NewMessage(EncodedStrings.DecodeString(-393538902) + Now.ToString(EncodedStrings.DecodeString(-393479610), CultureInfo.CreateSpecificCulture(EncodedStrings.DecodeString(-393503184))))
 
         ' Start and Stop are toggled together, so only one of them can be used while a scan is
         ' running.
@@ -409,7 +409,7 @@ Partial Friend NotInheritable Class MainForm
         Me.BeginInvoke(_trayTextCallback)
         ' The logged time is always the daily database's local time, whatever databaseName is
         ' passed.
-        ScanEngine.NewMessage(EncodedStrings.DecodeString(-393538960) + databaseName + EncodedStrings.DecodeString(-393538968) + ScanEngine.DailyVirusDBLocalDateTime.ToString(EncodedStrings.DecodeString(-393510150)))
+        Engine.NewMessage(EncodedStrings.DecodeString(-393538960) + databaseName + EncodedStrings.DecodeString(-393538968) + Engine.DailyVirusDBLocalDateTime.ToString(EncodedStrings.DecodeString(-393510150)))
     End Sub
 
 #Region "AV Version"
@@ -418,7 +418,7 @@ Partial Friend NotInheritable Class MainForm
         ' NotifyIcon.Text rejects text of 64 characters or more. Any failure here is swallowed and
         ' leaves the previous tooltip text.
         Try
-            TrayIcon.Text = Application.ProductName + EncodedStrings.DecodeString(-393507244) + AppContext.GetCurrent().GetVersion() + EncodedStrings.DecodeString(-393539008) + ScanEngine.VirusDBVersion
+            TrayIcon.Text = Application.ProductName + EncodedStrings.DecodeString(-393507244) + AppContext.GetCurrent().GetVersion() + EncodedStrings.DecodeString(-393539008) + Engine.VirusDBVersion
         Catch ex As Exception
 
         End Try
@@ -522,11 +522,11 @@ Partial Friend NotInheritable Class MainForm
     End Sub
 
     Private Sub OnStopSentinelClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles Button18.Click
-        ScanEngine.StopINetSentinel()
+        Engine.StopINetSentinel()
     End Sub
 
     Private Sub OnStartSentinelClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles Button17.Click
-        ScanEngine.StartINetSentinel()
+        Engine.StartINetSentinel()
     End Sub
 
 #End Region
@@ -536,9 +536,9 @@ Partial Friend NotInheritable Class MainForm
         ' The mode is only changed when the item becomes checked; unticking the current mode ticks it again.
         If Menu_ON_DEMAND_OPTION_STD.Checked Then
             ' SET ON-DEMAND SCAN MODE
-            ScanEngine.OnDemandScanMode = OnDemandScanModeType.Quick
+            Engine.OnDemandScanMode = OnDemandScanModeType.Quick
             ApplyScanMode(OnDemandScanModeType.Quick)
-        ElseIf ScanEngine.OnDemandScanMode = OnDemandScanModeType.Quick Then
+        ElseIf Engine.OnDemandScanMode = OnDemandScanModeType.Quick Then
             Menu_ON_DEMAND_OPTION_STD.Checked = True
         End If
     End Sub
@@ -548,26 +548,26 @@ Partial Friend NotInheritable Class MainForm
             ' The mode is applied even when the current level is lower. The error provider only
             ' warns and does not block or revert the choice. This relies on ScanState values being
             ' ordered by level.
-            ScanEngine.OnDemandScanMode = OnDemandScanModeType.Protected
+            Engine.OnDemandScanMode = OnDemandScanModeType.Protected
             ApplyScanMode(OnDemandScanModeType.Protected)
             If AppContext.GetCurrent().GetLevel() < ScanState.Protected Then
                 ScanModeErrorProvider.SetError(Menu_ON_DEMAND_OPTION_PRO.Owner, ScanModeWarning)
             End If
-        ElseIf ScanEngine.OnDemandScanMode = OnDemandScanModeType.Protected Then
+        ElseIf Engine.OnDemandScanMode = OnDemandScanModeType.Protected Then
             Menu_ON_DEMAND_OPTION_PRO.Checked = True
         End If
     End Sub
 
     Private Sub OnDemandMaximumChecked(ByVal sender As Object, ByVal e As System.EventArgs) Handles CleanToolStripMenuItem1.CheckedChanged
         If Menu_ON_DEMAND_OPTION_MAX.Checked Then
-            ScanEngine.OnDemandScanMode = OnDemandScanModeType.Maximum
+            Engine.OnDemandScanMode = OnDemandScanModeType.Maximum
             ApplyScanMode(OnDemandScanModeType.Maximum)
             ' This is the same rule as the Protected case: the mode is set first, and the warning
             ' is only shown when the level is below Maximum.
             If AppContext.GetCurrent().GetLevel() < ScanState.Maximum Then
                 ScanModeErrorProvider.SetError(Menu_ON_DEMAND_OPTION_MAX.Owner, ScanModeWarning)
             End If
-        ElseIf ScanEngine.OnDemandScanMode = OnDemandScanModeType.Maximum Then
+        ElseIf Engine.OnDemandScanMode = OnDemandScanModeType.Maximum Then
             Menu_ON_DEMAND_OPTION_MAX.Checked = True
         End If
     End Sub
