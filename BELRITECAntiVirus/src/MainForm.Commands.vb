@@ -545,7 +545,7 @@ Partial Friend NotInheritable Class MainForm
     Private Sub UpdateElapsedLabel()
         ' Elapsed time is measured from _scanStartTime, which PrepareScan sets. Before the first
         ' scan it counts from DateTime.MinValue.
-        ElapsedTimeLabel.Text = _bytecodeUpdateText & EncodedStrings.DecodeString(-393479660) & BELRITECPCMed.Helper.TimeSpanInWords(Now - _scanStartTime)
+        ElapsedTimeLabel.Text = _elapsedTimeText & EncodedStrings.DecodeString(-393479660) & BELRITECPCMed.Helper.TimeSpanInWords(Now - _scanStartTime)
     End Sub
 
     <System.Runtime.ConstrainedExecution.PrePrepareMethod()>

@@ -13,7 +13,7 @@ Partial Class MainForm
     ''' </summary>
     Private Sub ReportProgress(ByVal message As String)
         Engine.UpdateProgress(CLng(ScanProgressBar.Value + 1))
-        Engine.Speak(_errorText2 & EncodedStrings.DecodeString(-393507244) & message)
+        Engine.Speak(_progressSpeechText & EncodedStrings.DecodeString(-393507244) & message)
         lblScanStatusAlert.BeginInvoke(_statusTextCallback, New Object() {SpeechPrefix & EncodedStrings.DecodeString(-393479660) & BuildDriveList()})
     End Sub
 

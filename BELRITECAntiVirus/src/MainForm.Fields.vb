@@ -23,7 +23,7 @@ Partial Friend NotInheritable Class MainForm
     Private _headerText As String = AppContext.GetInstance().GetResourceManager().GetString(EncodedStrings.DecodeString(-393508462))
     Private ElapsedPrefix As String = AppContext.GetInstance().GetResourceManager().GetString(EncodedStrings.DecodeString(-393508480))
     Private _filesScannedText As String = AppContext.GetInstance().GetResourceManager().GetString(EncodedStrings.DecodeString(-393508495))
-    Private _bytecodeUpdateText As String = AppContext.GetInstance().GetResourceManager().GetString(EncodedStrings.DecodeString(-393508497))
+    Private _elapsedTimeText As String = AppContext.GetInstance().GetResourceManager().GetString(EncodedStrings.DecodeString(-393508497))
     Private SpeechPrefix As String = AppContext.GetInstance().GetResourceManager().GetString(EncodedStrings.DecodeString(-393508516))
     Private _activeThreatText As String = AppContext.GetInstance().GetResourceManager().GetString(EncodedStrings.DecodeString(-393508531))
     Private _detectedFileText As String = AppContext.GetInstance().GetResourceManager().GetString(EncodedStrings.DecodeString(-393508569))
@@ -44,7 +44,7 @@ Partial Friend NotInheritable Class MainForm
     ''' later follows it.
     ''' </summary>
     Private ScanModeWarning As String = _logBuilder.AppendFormat(AppContext.GetInstance().GetResourceManager().GetString(EncodedStrings.DecodeString(-393508180)) & "", AppContext.GetInstance().GetProductName()).ToString()
-    Private _errorText2 As String = AppContext.GetInstance().GetResourceManager().GetString(EncodedStrings.DecodeString(-393508234))
+    Private _progressSpeechText As String = AppContext.GetInstance().GetResourceManager().GetString(EncodedStrings.DecodeString(-393508234))
     Private _rowLimit As Integer = 25
     Private _isBusy As Boolean = False
     Private _pendingItems As New List(Of DriveScanForm)

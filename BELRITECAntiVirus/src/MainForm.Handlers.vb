@@ -189,8 +189,8 @@ Partial Friend NotInheritable Class MainForm
     Public Sub RefreshProcessListAsync()
         ' The delegate runs RefreshProcessList on a thread-pool thread, and the caller does not
         ' wait for it.
-        Dim TaskDelegate As New ProcessListCallback(AddressOf RefreshProcessList)
-        TaskDelegate.BeginInvoke(Nothing, Nothing)
+        Dim listRefresher As New ProcessListCallback(AddressOf RefreshProcessList)
+        listRefresher.BeginInvoke(Nothing, Nothing)
 
     End Sub
 
