@@ -37,11 +37,13 @@ Public Class ControlsTests
     End Sub
 
     ' Counts the pixels of a red-glowing gLabel, on black, that show the glow colour.
-    Private Shared Function GlowPixels(mouseOver As Boolean) As Integer
+    ' With laterText, the label is painted once more after its text changed.
+    Private Shared Function GlowPixels(mouseOver As Boolean, Optional laterText As String = Nothing) As Integer
         Using l As New gLabel With {.Size = New Size(160, 50), .BackColor = Color.Black, .ForeColor = Color.Blue,
                 .Text = "Scan", .Font = New Font(FontFamily.GenericSansSerif, 20), .Glow = 6, .GlowColor = Color.Red,
                 .MouseOver = mouseOver, .TextAlign = ContentAlignment.MiddleCenter}, bmp As New Bitmap(160, 50)
             l.DrawToBitmap(bmp, New Rectangle(0, 0, 160, 50))
+            If laterText IsNot Nothing Then l.Text = laterText : l.DrawToBitmap(bmp, New Rectangle(0, 0, 160, 50))
             Dim n = 0
             For x = 0 To 159
                 For y = 0 To 49
@@ -56,6 +58,12 @@ Public Class ControlsTests
     <Fact>
     Public Sub GlowingLabelPaintsItsGlowColour()
         Assert.True(GlowPixels(False) > 20)
+    End Sub
+
+    ' The glow kept between pulse ticks is drawn anew for a new text.
+    <Fact>
+    Public Sub GlowFollowsTheLabelsNewText()
+        Assert.Equal(0, GlowPixels(False, ""))
     End Sub
 
     <Fact>

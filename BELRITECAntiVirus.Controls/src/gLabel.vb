@@ -23,6 +23,7 @@ Public Class gLabel
 
     Private WithEvents pulseTimer As New Timer With {.Interval = 50}
     Private intensity As Integer = 255, fading As Boolean, hovered As Boolean
+    Private glowImages As New Dictionary(Of Integer, Bitmap), glowKey As Object
 
     Public Property FillType As eFillType
     Public Property FillTypeLinear As LinearGradientMode
@@ -83,13 +84,28 @@ Public Class gLabel
             sf.LineAlignment = If(a < &H10, StringAlignment.Near, If(a < &H100, StringAlignment.Center, StringAlignment.Far))
             path.AddString(Text, Font.FontFamily, Font.Style, g.DpiY * Font.SizeInPoints / 72, r, sf)
             If Glow > 0 AndAlso (Not MouseOver OrElse hovered) Then
-                ' Widest, faintest pen first; the innermost ring takes the full glow colour.
-                For w = Glow To 1 Step -1
-                    Using p As New Pen(Color.FromArgb(intensity * (Glow - w + 1) \ Glow, GlowColor), w)
-                        p.LineJoin = LineJoin.Round
-                        g.DrawPath(p, path)
+                ' The glow of each pulse intensity is drawn once, and kept while what shapes it stays as it was.
+                Dim key = Tuple.Create(r.Size, Text, Font, TextAlign, Glow, GlowColor), glowImage As Bitmap = Nothing
+                If Not key.Equals(glowKey) Then
+                    For Each b In glowImages.Values : b.Dispose() : Next
+                    glowImages.Clear()
+                    glowKey = key
+                End If
+                If Not glowImages.TryGetValue(intensity, glowImage) Then
+                    glowImage = New Bitmap(r.Width, r.Height)
+                    Using gi = Graphics.FromImage(glowImage)
+                        gi.SmoothingMode = SmoothingMode.AntiAlias
+                        ' Widest, faintest pen first; the innermost ring takes the full glow colour.
+                        For w = Glow To 1 Step -1
+                            Using p As New Pen(Color.FromArgb(intensity * (Glow - w + 1) \ Glow, GlowColor), w)
+                                p.LineJoin = LineJoin.Round
+                                gi.DrawPath(p, path)
+                            End Using
+                        Next
                     End Using
-                Next
+                    glowImages(intensity) = glowImage
+                End If
+                g.DrawImage(glowImage, r)
             End If
             Dim c = ForeColorBlend?.iColor
             Using b As Brush = If(c Is Nothing OrElse c.Length < 2, New SolidBrush(ForeColor),
@@ -106,7 +122,7 @@ Public Class gLabel
     End Sub
 
     Protected Overrides Sub Dispose(disposing As Boolean)
-        If disposing Then pulseTimer.Dispose()
+        If disposing Then pulseTimer.Dispose() : For Each b In glowImages.Values : b.Dispose() : Next
         MyBase.Dispose(disposing)
     End Sub
 End Class
